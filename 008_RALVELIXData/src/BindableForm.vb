@@ -1,0 +1,6 @@
+''' <summary>
+''' The base class and components container come from the designer part.
+''' </summary>
+Friend Class BindableForm
+
+End Class

@@ -1,0 +1,31 @@
+''' <summary>
+''' The filter types that indicate the datatype used for filtering.
+''' </summary>
+Public Enum FilterType
+
+    ''' <summary>
+    ''' A string filter, where data items are pre-assembled.
+    ''' </summary>
+    [String]
+
+    ''' <summary>
+    ''' An object returned by the GetFilterableValues procedure.
+    ''' </summary>
+    Group
+
+    ''' <summary>
+    ''' A programmatic boolean value.
+    ''' </summary>
+    [Boolean]
+
+    ''' <summary>
+    ''' A filter based on a passed date value.
+    ''' </summary>
+    [Date]
+
+    ''' <summary>
+    ''' A numeric filter type.
+    ''' </summary>
+    [Numeric]
+
+End Enum

@@ -1,0 +1,10 @@
+Public Enum CustomButtonStyle
+    Disabled
+    ExternalProgram
+    ExternalProgramWait
+    HtmlWindow
+    InternalCommand
+    InternalHtmlWindow
+    ComObjectNoParameter
+    ComObjectSessionObject
+End Enum

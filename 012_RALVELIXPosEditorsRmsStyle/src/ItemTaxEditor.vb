@@ -1,0 +1,72 @@
+''' <summary>
+''' Lookup editor for item taxes; it supplies only the list query, grid columns and title.
+''' </summary>
+Public Class ItemTaxEditor
+    Inherits EntityEditorBase(Of Pos.Entities.IItemTax)
+
+#Region "Constructors"
+
+    ''' <summary>
+    ''' An empty provider name is passed when none is given.
+    ''' </summary>
+    Public Sub New(ByVal connection As IDbConnection)
+        Me.New(connection, String.Empty)
+    End Sub
+
+    Public Sub New(ByVal connection As IDbConnection, ByVal providerName As String)
+        MyBase.New(connection, providerName)
+    End Sub
+
+    ''' <summary>
+    ''' Creates a new instance of the EntityEditor class. 
+    ''' Entities are obtained using the connection string specified in the connection argument.
+    ''' </summary>
+    Public Sub New(ByVal connection As Common.DatabaseConnection)
+        Me.New(connection, String.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' connection must not be Nothing: CreateDbConnection is called on it while the arguments
+    ''' are evaluated.
+    ''' </summary>
+    Public Sub New(ByVal connection As Common.DatabaseConnection, ByVal providerName As String)
+        Me.New(connection.CreateDbConnection, providerName)
+    End Sub
+
+    Public Sub New(ByVal parentEditor As IEntityEditor)
+        MyBase.new(parentEditor)
+    End Sub
+
+#End Region
+    '==========================================================================================
+    'END Constructors
+    '==========================================================================================
+
+#Region " Protected Overrides "
+
+    ''' <summary>
+    ''' Item taxes are listed in Code order.
+    ''' </summary>
+    Protected Overrides Function FetchLookupData() As IEnumerable(Of Pos.Entities.IItemTax)
+        Return EditorDataContext.RetrieveDataLayer(Of Pos.Entities.IItemTax).OrderBy(Function(tax) tax.Code)
+    End Function
+
+    Protected Overrides ReadOnly Property EntityLookupFormDataGridViewColumns() As System.Windows.Forms.DataGridViewColumn()
+        Get
+            Return EntityColumnManager.GenerateItemTaxListColumns(False)
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property EntityLookupFormTitle() As String
+        Get
+            Return My.Resources.ItemTaxLookup_Title
+        End Get
+    End Property
+
+#End Region
+
+    '==========================================================================================
+    ' END Protected Overrides 
+    '==========================================================================================
+
+End Class

@@ -1,0 +1,6 @@
+Public Enum LogonRights
+    Any
+    Manager
+    Administrator
+    ManagerOrAdministrator
+End Enum
