@@ -490,7 +490,6 @@ Imports System.Security.Principal
             ' Exceptions other than the five caught below leave the phase method uncaught.
             Dim assembly As System.Reflection.Assembly = _
                 System.Reflection.Assembly.LoadFrom(assemblyPath)
-            Context.LogMessage(My.Resources.AssemblyLoadErrorMessage)
             Return assembly
 
         Catch ex As System.IO.FileNotFoundException
@@ -556,14 +555,14 @@ Imports System.Security.Principal
     Private Sub ProcessCommands()
 
         ' 1. Read the parameters passed by the .rvt installer.
-        Dim application As String = EscapePath(Context.Parameters.Item(ApplicationParameter))
-        ' EscapePath wraps a value in double quotes unless it already starts or ends with one. So
-        ' Application, RegisterAssembly, UnregisterAssembly and HelpFile arrive quoted, for
-        ' example C:\a b\x.chm becomes "C:\a b\x.chm". A one-character value is left bare, because
-        ' the pattern needs at least two characters. CopyFrom, CopyTo and RebuildPipelineCache are
-        ' read exactly as given.
-        Dim registerAssemblyPath As String = EscapePath(Context.Parameters.Item(RegisterAssemblyParameter))
-        Dim unregisterAssemblyPath As String = EscapePath(Context.Parameters.Item(UnregisterAssemblyParameter))
+        Dim application As String = Context.Parameters.Item(ApplicationParameter)
+        ' EscapePath wraps a value in double quotes unless it already starts or ends with one, so
+        ' only HelpFile, which is passed as a command-line argument, arrives quoted, for example
+        ' C:\a b\x.chm becomes "C:\a b\x.chm". Application, RegisterAssembly and
+        ' UnregisterAssembly are file names for Process.Start and Assembly.LoadFrom, and like
+        ' CopyFrom, CopyTo and RebuildPipelineCache they are read exactly as given.
+        Dim registerAssemblyPath As String = Context.Parameters.Item(RegisterAssemblyParameter)
+        Dim unregisterAssemblyPath As String = Context.Parameters.Item(UnregisterAssemblyParameter)
         Dim copyFrom As String = Context.Parameters.Item(CopyFromParameter)
         Dim copyTo As String = Context.Parameters.Item(CopyToParameter)
         Dim rebuildPath As String = Context.Parameters.Item(RebuildPipelineCacheParameter)

@@ -82,7 +82,7 @@ Public Class [LookupForm]
   End Sub
 
   Private Sub lookupControl_DataSourceModified(ByVal sender As Object, ByVal e As EventArgs) Handles LookupControl.DataSourceChanged
-    Me.OkButton.Enabled = Me.LookupControl.ItemCount < 0
+    Me.RefreshOkButton()
   End Sub
 
   Private Sub lookupControl_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs) Handles LookupControl.ListChanged
@@ -205,6 +205,8 @@ Public Class [LookupForm]
   Protected Overrides Sub OnLoad(ByVal e As EventArgs)
     Me.Cursor = Cursors.WaitCursor
     Try
+      MyBase.OnLoad(e)
+
       ' These are set again at load so a designer change cannot break Enter/Escape handling or the
       ' item-selected path.
       Me.AcceptButton = Me.OkButton

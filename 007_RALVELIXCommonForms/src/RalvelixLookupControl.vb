@@ -104,7 +104,7 @@ Public Class RalvelixLookupControl
   ''' </summary>
   Private Sub LookupDataGridView_ColumnHeaderAutoFilterUpdated(sender As Object, e As DataGridViewAutoFilterExpressionEventArgs) Handles LookupDataGridView.ColumnHeaderAutoFilterUpdated
     If Me.bindingSource.SupportsFiltering Then
-      If e.ColumnIndex > Me.Columns.Count Then Return
+      If e.ColumnIndex > Me.Columns.Count - 1 Then Return
 
       Dim column = Me.Columns(e.ColumnIndex)
 
@@ -1209,6 +1209,7 @@ Public Class RalvelixLookupControl
       ' raises.
       bindingSource.DataMember = value
       Me.ResumeLayout()
+      RaiseEvent DataMemberChanged(Me, EventArgs.Empty)
 
     End Set
   End Property
@@ -1219,7 +1220,7 @@ Public Class RalvelixLookupControl
   <Category("Data"), Description("Indicates the source of data for the LookupControl.")> _
   Public Overridable Property DataSource() As Object
     Get
-      Return LookupDataGridView.DataSource
+      Return bindingSource.DataSource
     End Get
     Set(ByVal value As Object)
       'If the current data source equals the incoming value then simply return.
@@ -1234,6 +1235,7 @@ Public Class RalvelixLookupControl
 
       'Resume normal layout behavior.
       Me.ResumeLayout(performLayout:=True)
+      RaiseEvent DataSourceChanged(Me, EventArgs.Empty)
 
     End Set
   End Property

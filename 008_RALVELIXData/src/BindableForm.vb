@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The base class and components container come from the designer part.
 ''' </summary>
-Friend Class BindableForm
+Partial Friend Class BindableForm
 
 End Class

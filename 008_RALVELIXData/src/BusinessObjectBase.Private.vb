@@ -541,7 +541,7 @@ Public MustInherit Class BusinessObjectBase
 	''' Used internally to get the edit level when the child
 	''' was added to the collection.
 	''' </summary>
-	Friend Property EditLevelAdded() As Integer
+	Friend Property EditLevelAdded() As Integer Implements IEditableBusinessObject.EditLevelAdded
 		Get
 			Return Me.m_EditLevelAdded
 		End Get
@@ -582,7 +582,7 @@ Public MustInherit Class BusinessObjectBase
 	''' <summary>
 	''' Indicates whether this is a child object.
 	''' </summary>
-	Protected Friend ReadOnly Property IsChild() As Boolean
+	Protected Friend ReadOnly Property IsChild() As Boolean Implements IEditableBusinessObject.IsChild
 
 		Get
 

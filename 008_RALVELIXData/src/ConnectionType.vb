@@ -32,4 +32,15 @@ Public Enum ConnectionType
     ''' </summary>
     Other
 
+    ' Names the data layers use for SqlConnection, the kind whose @-named parameters stay as
+    ' written.
+    Sql = SqlConnection
+    SqlServer = SqlConnection
+    SqlServerSync = SqlConnection
+    Microsoft = SqlConnection
+    MSAccess = SqlConnection
+    Access = SqlConnection
+    OleDb = SqlConnection
+    Odbc = SqlConnection
+
 End Enum

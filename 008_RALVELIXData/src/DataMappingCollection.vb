@@ -35,9 +35,11 @@ Public Class DataMappingCollection
     ''' </summary>
     ''' <param name="propertyName">Name of the property.</param>
     ''' <param name="dataPropertyName">Name of the data property.</param>
-    Public Overloads Sub Add(ByVal propertyName As String, ByVal dataPropertyName As String)
-        Me.Add(New DataMapping(propertyName, dataPropertyName))
-    End Sub
+    Public Overloads Function Add(ByVal propertyName As String, ByVal dataPropertyName As String) As DataMapping
+        Dim mapping As New DataMapping(propertyName, dataPropertyName)
+        Me.Add(mapping)
+        Return mapping
+    End Function
 
     ''' <summary>
     ''' Adds the specified property name.
@@ -45,9 +47,11 @@ Public Class DataMappingCollection
     ''' <param name="propertyName">Name of the property.</param>
     ''' <param name="dataPropertyName">Name of the data property.</param>
     ''' <param name="filterType">Type of the filter.</param>
-    Public Overloads Sub Add(ByVal propertyName As String, ByVal dataPropertyName As String, ByVal filterType As FilterType)
-        Me.Add(New DataMapping(propertyName, dataPropertyName, filterType))
-    End Sub
+    Public Overloads Function Add(ByVal propertyName As String, ByVal dataPropertyName As String, ByVal filterType As FilterType) As DataMapping
+        Dim mapping As New DataMapping(propertyName, dataPropertyName, filterType)
+        Me.Add(mapping)
+        Return mapping
+    End Function
 
     ''' <summary>
     ''' Adds the specified property name.
@@ -55,9 +59,11 @@ Public Class DataMappingCollection
     ''' <param name="propertyName">Name of the property.</param>
     ''' <param name="dataPropertyName">Name of the data property.</param>
     ''' <param name="filterType">Type of the filter.</param>
-    Public Overloads Sub Add(ByVal propertyName As String, ByVal dataPropertyName As String, ByVal filterType As FilterType, ByVal [readOnly] As Boolean)
-        Me.Add(New DataMapping(propertyName, dataPropertyName, filterType, [readOnly]))
-    End Sub
+    Public Overloads Function Add(ByVal propertyName As String, ByVal dataPropertyName As String, ByVal filterType As FilterType, ByVal [readOnly] As Boolean) As DataMapping
+        Dim mapping As New DataMapping(propertyName, dataPropertyName, filterType, [readOnly])
+        Me.Add(mapping)
+        Return mapping
+    End Function
 #End Region
 
 #Region "Clear"

@@ -15,6 +15,7 @@ Public Module ExtensionMethods
     ''' </summary>
     ''' <param name="input">The input to clone.</param>
     ''' <returns>A copy of <paramref name="input"/>.</returns>
+    <System.Runtime.CompilerServices.Extension()> _
     Public Function BinaryClone(ByVal input As Object) As Object
         Return BinaryClone(Of Object)(input)
 
@@ -26,6 +27,7 @@ Public Module ExtensionMethods
     ''' <typeparam name="T">The type of object being cloned.</typeparam>
     ''' <param name="input">The input to clone.</param>
     ''' <returns>A copy of <paramref name="input"/>.</returns>
+    <System.Runtime.CompilerServices.Extension()> _
     Public Function BinaryClone(Of T)(ByVal input As Object) As T
         If (input Is Nothing) Then ExceptionHelper.ThrowNullObjectArgumentNullException("input", GetType(Object))
 

@@ -28,4 +28,26 @@ Public Enum FilterType
     ''' </summary>
     [Numeric]
 
+    ' Names the data layers give these same kinds.
+    Bool = [Boolean]
+    BooleanEquals = [Boolean]
+    YesNo = [Boolean]
+    DateTime = [Date]
+    DateTimeEquals = [Date]
+    Time = [Date]
+    Between = [Date]
+    [Decimal] = [Numeric]
+    [Integer] = [Numeric]
+    Int32 = [Numeric]
+    Int32Equals = [Numeric]
+    Number = [Numeric]
+    Id = [Numeric]
+    Exact = [Numeric]
+    [Equals] = [Numeric]
+    NotEqual = [Numeric]
+    Common = [String]
+    [Default] = [String]
+    Text = [String]
+    StringContains = [String]
+
 End Enum

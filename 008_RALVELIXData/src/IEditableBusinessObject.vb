@@ -36,6 +36,16 @@ Public Interface IEditableBusinessObject
     ReadOnly Property EditLevel() As Int32
 
     ''' <summary>
+    ''' The edit level of the parent list when this object was added to it.
+    ''' </summary>
+    Property EditLevelAdded() As Int32
+
+    ''' <summary>
+    ''' Gets a value indicating if this object is a child of a list.
+    ''' </summary>
+    ReadOnly Property IsChild() As Boolean
+
+    ''' <summary>
     ''' Gets a value indicating if this object has been deleted.
     ''' </summary>
     ReadOnly Property IsDeleted() As Boolean

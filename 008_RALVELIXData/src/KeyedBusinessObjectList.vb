@@ -103,9 +103,10 @@ Public MustInherit Class KeyedBusinessObjectList(Of T As KeyedBusinessObjectList
     ''' <exception cref="ArgumentException">An element with the same key already exists; -or- <paramref name="key" /> can be of a reference type and is null.</exception>
     Public Overloads Sub Add(ByVal key As K, ByVal item As V)
         ' The key is registered before the item is added. A duplicate key therefore throws while
-        ' the list is still unchanged.
+        ' the list is still unchanged. The base insert is called directly, as this list's own
+        ' InsertItem would register the item's key a second time.
         AddKey(key, item)
-        MyBase.Add(item)
+        MyBase.InsertItem(Me.Count, item)
     End Sub
 
     ''' <summary>

@@ -154,7 +154,9 @@ Public MustInherit Class SqlDataLayerBase
     ''' <param name="isolationLevel">Specifies the <see cref="IsolationLevel">transaction isolation level</see> for this transaction.</param>
     Protected Sub BeginTransaction(ByVal isolationLevel As IsolationLevel)
         ' Only the outermost call opens a transaction. Inner calls only raise the level, and their
-        ' isolationLevel is ignored.
+        ' isolationLevel is ignored. A transaction left behind by a failed save is over once its
+        ' connection has closed (Connection is then Nothing), so a new one is begun.
+        If Me._Transaction IsNot Nothing AndAlso Me._Transaction.Connection Is Nothing Then Me._Transaction = Nothing : Me._TransactionLevel = 0
         If Me._Transaction Is Nothing Then Me._Transaction = Me.Connection.BeginTransaction(isolationLevel)
         Me._TransactionLevel += 1
 

@@ -6,6 +6,14 @@ Public Interface IDriversLicense
 
 #Region " Properties "
 
+	ReadOnly Property FirstName() As String
+
+	ReadOnly Property MiddleName() As String
+
+	ReadOnly Property LastName() As String
+
+	ReadOnly Property LicenseNumber() As String
+
 	''' <summary>
 	''' Gets the subject's birth date.
 	''' </summary>

@@ -6,7 +6,7 @@ Imports RALVELIX.Common
 ''' <summary>
 ''' Represents a control that will parse text input from a Drivers License into an <see cref="IDriversLicense"/> instance.
 ''' </summary>
-<EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+<EditorBrowsable(EditorBrowsableState.Never)> _
 <Obsolete("This control should be dropped in lieu of using IdentificationParser methods.")> _
 Public Partial Class LicenseParserControl
 	Inherits TextBox
@@ -184,7 +184,7 @@ Public Partial Class LicenseParserControl
        ''' <summary>
        ''' Legacy method signature.  Use <see cref="LicenseParserControl.ParseText"/> instead.
        ''' </summary>
-       <EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+       <EditorBrowsable(EditorBrowsableState.Never)> _
        <Obsolete("This should not be an externally available method.", True)> _
        Public Sub Parse()
            ' Marked obsolete as an error, so source that calls it no longer compiles.

@@ -73,7 +73,7 @@ Public Class Currency
     End Get
   End Property
 
-  Private ReadOnly Property Id_IEntity() As Integer Implements RALVELIX.Common.IEntity.Id
+  Private ReadOnly Property Id_IEntity() As Integer Implements RALVELIX.Pos.Entities.IEntity.Id
     Get
       Return Id
     End Get
@@ -88,7 +88,7 @@ Public Class Currency
     End Set
   End Property
 
-  Private ReadOnly Property IsNew_IEntity() As Boolean Implements RALVELIX.Common.IEntity.IsNew
+  Private ReadOnly Property IsNew_IEntity() As Boolean Implements RALVELIX.Pos.Entities.IEntity.IsNew
     Get
       Return Me.Id = 0
     End Get

@@ -51,7 +51,7 @@ Public Class CustomCaption
     End Get
   End Property
 
-  Private ReadOnly Property Id_IEntity() As Integer Implements RALVELIX.Common.IEntity.Id
+  Private ReadOnly Property Id_IEntity() As Integer Implements RALVELIX.Pos.Entities.IEntity.Id
     Get
       Return Id
     End Get
@@ -66,7 +66,7 @@ Public Class CustomCaption
     End Set
   End Property
 
-  Private ReadOnly Property IsNew_IEntity() As Boolean Implements RALVELIX.Common.IEntity.IsNew
+  Private ReadOnly Property IsNew_IEntity() As Boolean Implements RALVELIX.Pos.Entities.IEntity.IsNew
     Get
       Return False
     End Get

@@ -369,13 +369,13 @@ Public Class TransactionHoldEntry
 
 #Region "IEntity"
 
-	Private ReadOnly Property IEntity_Id() As Integer Implements Common.IEntity.Id
+	Private ReadOnly Property IEntity_Id() As Integer Implements Entities.IEntity.Id
 		 Get
 				Return Me.Id
 		 End Get
 	End Property
 
-	Private ReadOnly Property IEntity_IsNew() As Boolean Implements Common.IEntity.IsNew
+	Private ReadOnly Property IEntity_IsNew() As Boolean Implements Entities.IEntity.IsNew
 		 Get
 				' This is true only until LINQ to SQL inserts the row; AutoSync.OnInsert then
 				' copies the database identity into _Id.

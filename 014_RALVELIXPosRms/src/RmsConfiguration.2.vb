@@ -36,7 +36,7 @@ Public Enum CashierRights
     ChangeTaxStatus = 2048
     PerformNoSales = 4096
     PerformDropsAndPayouts = 8192
-    PutTransactionsOnHold = 16284
+    PutTransactionsOnHold = 16384
     PerformCloseouts = 32768
     AdministratorRights = 65536
     GenerateZAndZZReports = 131072

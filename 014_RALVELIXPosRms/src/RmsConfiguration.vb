@@ -670,7 +670,7 @@ Public Class RmsConfiguration
     ''' This type has no separate name for IAddress, so the interface always sees an empty string.
     ''' The store's name is in StoreName.
     ''' </summary>
-    Private ReadOnly Property IStore_Name() As String Implements IAddress.Name
+    Private ReadOnly Property IStore_Name() As String
         Get
             Return String.Empty
         End Get

@@ -267,7 +267,7 @@ Public Class SerialEntry
 	''' <summary>
 	''' This single property serves both the ISerialEntry and the IEntity HqId members.
 	''' </summary>
-	Private ReadOnly Property ISerialEntry_HQId() As Integer Implements Entities.ISerialEntry.HQId, Entities.IEntity.HqId
+	Private ReadOnly Property ISerialEntry_HQId() As Integer Implements Entities.ISerialEntry.HQId
 		Get
 			Return Me.HQId
 		End Get
@@ -279,7 +279,7 @@ Public Class SerialEntry
 		End Get
 	End Property
 
-	Private ReadOnly Property ISerialEntry_LastUpdated() As Date Implements Entities.ISerialEntry.LastUpdated, Entities.IEntity.LastUpdated
+	Private ReadOnly Property ISerialEntry_LastUpdated() As Date Implements Entities.ISerialEntry.LastUpdated
 		Get
 			Return Me.LastUpdated
 		End Get

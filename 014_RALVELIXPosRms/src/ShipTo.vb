@@ -10,7 +10,7 @@ Imports RALVELIX.Pos.Entities
 ''' </summary>
 <Table(Name:="dbo.ShipTo")> _
 Public Class ShipTo
-    Implements IRevertableEntity, IShipTo
+    Implements IRevertableEntity, IShipTo, INotifyPropertyChanging, INotifyPropertyChanged
 
 #Region "Entity Constructors"
 

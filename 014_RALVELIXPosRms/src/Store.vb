@@ -12,7 +12,7 @@ Public Class Store
     Implements INotifyPropertyChanging, INotifyPropertyChanged
     Implements IStore
     Implements IAddress
-    Implements Common.IEntity
+    Implements Entities.IEntity
     
     ''' <summary>
     ''' Brings a store row in line with its column sizes and stamps the update time before it is
@@ -184,13 +184,13 @@ Public Class Store
 #End Region
 
 #Region " IEntity "
-    Private ReadOnly Property IEntityId() As Integer Implements Common.IEntity.Id
+    Private ReadOnly Property IEntityId() As Integer Implements Entities.IEntity.Id
         Get
             Return Me.Id
         End Get
     End Property
 
-    Private ReadOnly Property IEntityIsNew() As Boolean Implements Common.IEntity.IsNew
+    Private ReadOnly Property IEntityIsNew() As Boolean Implements Entities.IEntity.IsNew
         Get
             ' An Id of 0 is taken to mean the row has not been inserted yet.
             Return Me.Id = 0

@@ -82,6 +82,14 @@ Public Class RmsDataContext
 		OrderHistory.PrepareInstanceForUpdate(instance)
 		Me.ExecuteDynamicInsert(instance)
 	End Sub
+	Private Sub InsertPhysicalInventory(ByVal instance As PhysicalInventory)
+		PhysicalInventory.PrepareInstanceForUpdate(instance, GetSystemDate())
+		Me.ExecuteDynamicInsert(instance)
+	End Sub
+	Private Sub InsertPhysicalInventoryEntry(ByVal instance As PhysicalInventoryEntry)
+		PhysicalInventoryEntry.PrepareInstanceForUpdate(instance, GetSystemDate())
+		Me.ExecuteDynamicInsert(instance)
+	End Sub
     Private Sub InsertPurchaseOrder(ByVal instance As PurchaseOrder)
         PurchaseOrder.PrepareInstanceForUpdate(instance, GetSystemDate())
         Me.ExecuteDynamicInsert(instance)
@@ -205,6 +213,12 @@ Public Class RmsDataContext
 		Me.ExecuteDynamicUpdate(instance)
 	End Sub
     Private Sub UpdateCurrency(ByVal instance As Currency)
+		Currency.PrepareInstanceForUpdate(instance)
+		Dim changes As ModifiedMemberInfo() = Me.Currencies.GetModifiedMembers(instance)
+		If (changes.Length = 0) Then
+			Return
+		End If
+		Me.ExecuteDynamicUpdate(instance)
     End Sub
 	''' <summary>
 	''' Only an update hook is defined for CustomCaption here, so inserts of this type take the
@@ -307,6 +321,22 @@ Public Class RmsDataContext
 		Dim count As Integer
 		count = changes.Length
 		If (count = 0) Then
+			Return
+		End If
+		Me.ExecuteDynamicUpdate(instance)
+	End Sub
+	Private Sub UpdatePhysicalInventory(ByVal instance As PhysicalInventory)
+		PhysicalInventory.PrepareInstanceForUpdate(instance, GetSystemDate())
+		Dim changes As ModifiedMemberInfo() = Me.PhysicalInventories.GetModifiedMembers(instance)
+		If (changes.Length = 0) Then
+			Return
+		End If
+		Me.ExecuteDynamicUpdate(instance)
+	End Sub
+	Private Sub UpdatePhysicalInventoryEntry(ByVal instance As PhysicalInventoryEntry)
+		PhysicalInventoryEntry.PrepareInstanceForUpdate(instance, GetSystemDate())
+		Dim changes As ModifiedMemberInfo() = Me.PhysicalInventoryEntries.GetModifiedMembers(instance)
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)

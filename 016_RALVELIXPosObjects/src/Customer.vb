@@ -107,6 +107,14 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
         Me.m_ZipCode = String.Empty
     End Sub
 
+''' <summary>
+''' Initializes a new customer of the given store, marked as new. Its account opens now.
+''' </summary>
+Public Sub New(ByVal storeId As Integer)
+    Me.New(DateTime.Now, 0, 0, 0, 0, 0, 0D, Nothing, Nothing, DateTime.Now, DateTime.Now, 0, 0, storeId, 0D, 0D, 0)
+    MarkNew()
+End Sub
+
 #End Region
 
 #Region " ICopyable Methods "
@@ -197,12 +205,12 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
         Return AddressUtility.GenerateShippingAddress(Me, type)
     End Function
 
-    Public Overloads Overrides Function ToString() As String Implements IShippable.ToString
+    Public Overloads Overrides Function ToString() As String
         ' An empty format is not "F", so this returns only the account number.
         Return ToString(String.Empty)
     End Function
 
-    Overloads Function ToString(ByVal format As String) As String Implements IShippable.ToString
+    Overloads Function ToString(ByVal format As String) As String
         ' The match ignores case, so "f" also selects the full form. Example: account "A100"
         ' with empty first and last names gives "A100 -  ", a dash followed by two spaces.
         If String.Equals(format, "F", StringComparison.CurrentCultureIgnoreCase) Then
@@ -281,7 +289,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the address line 1 of the customer address.
     ''' </summary>
-    Public Overridable Property Address1() As String
+    Public Overridable Property Address1() As String Implements IShippable.Address1
         Get
             Return m_Address1
         End Get
@@ -298,7 +306,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the address line 2 of the customer address.
     ''' </summary>
-    Public Overridable Property Address2() As String
+    Public Overridable Property Address2() As String Implements IShippable.Address2
         Get
             Return m_Address2
         End Get
@@ -340,7 +348,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the city portion of the customer address.
     ''' </summary>
-    Public Overridable Property City() As String
+    Public Overridable Property City() As String Implements IShippable.City
         Get
             Return m_City
         End Get
@@ -357,7 +365,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the company the customer works for.
     ''' </summary>
-    Public Overridable Property CompanyName() As String
+    Public Overridable Property CompanyName() As String Implements IShippable.CompanyName
         Get
             Return m_Company
         End Get
@@ -374,7 +382,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the country that contains the customers mailing address.
     ''' </summary>
-    Public Overridable Property Country() As String
+    Public Overridable Property Country() As String Implements IShippable.Country
         Get
             Return m_Country
         End Get
@@ -682,7 +690,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the fax number of the customer.
     ''' </summary>
-    Public Overridable Property FaxNumber() As String
+    Public Overridable Property FaxNumber() As String Implements IShippable.FaxNumber
         Get
             Return m_FaxNumber
         End Get
@@ -714,7 +722,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     Private m_FirstName As String
 
     <Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Naming", "CA1725:ParameterNamesShouldMatchBaseDeclaration", MessageId:="0#", Justification:="Odd bug from mismatch capitalization in base class.")> _
-    Public Overridable Overloads ReadOnly Property Name() As String
+    Public Overridable Overloads ReadOnly Property Name() As String Implements IShippable.Name
         Get
             ' Both names are always non-null, so this never yields Nothing. Empty names give a
             ' single space, and an empty first name leaves a leading space, for example " X".
@@ -895,7 +903,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the phone number of the customer.
     ''' </summary>
-    Public Overridable Property PhoneNumber() As String
+    Public Overridable Property PhoneNumber() As String Implements IShippable.PhoneNumber
         Get
             Return m_PhoneNumber
         End Get
@@ -997,7 +1005,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the state part of the customer address.
     ''' </summary>
-    Public Overridable Property State() As State
+    Public Overridable Property State() As State Implements IShippable.State
         Get
             Return m_State
         End Get
@@ -1104,7 +1112,7 @@ Protected Friend Sub New(ByVal accountOpened As DateTime, ByVal accountTypeId As
     ''' <summary>
     ''' Gets or sets the ZIP code for the customer's address.
     ''' </summary>
-    Public Overridable Property ZipCode() As String
+    Public Overridable Property ZipCode() As String Implements IShippable.ZipCode
         Get
             Return m_ZipCode
         End Get

@@ -83,13 +83,13 @@ Public Class ItemClass
     End Function
 
 #Region " Public Properties "
-    Public ReadOnly Property ItemType() As ItemType
+    Public ReadOnly Property ItemType() As ItemType Implements IItemBase.ItemType
         Get
             Return m_ClassType
         End Get
     End Property
 
-    Public ReadOnly Property Components() As ItemClassComponentCollection Implements IItemBase.Components
+    Public ReadOnly Property Components() As ItemClassComponentCollection
         Get
             Return m_Components
         End Get
@@ -107,7 +107,7 @@ Public Class ItemClass
         End Set
     End Property
 
-    Public Property Dimensions() As Integer Implements IItemBase.Dimensions
+    Public Property Dimensions() As Integer
         Get
             Return m_Dimensions
         End Get
@@ -158,7 +158,7 @@ Public Class ItemClass
         End Get
     End Property
 
-    Public Property Title1() As String Implements IItemBase.Title1
+    Public Property Title1() As String
         Get
             Return m_Title1
         End Get
@@ -168,7 +168,7 @@ Public Class ItemClass
         End Set
     End Property
 
-    Public Property Title2() As String Implements IItemBase.Title2
+    Public Property Title2() As String
         Get
             Return m_Title2
         End Get
@@ -178,7 +178,7 @@ Public Class ItemClass
         End Set
     End Property
 
-    Public Property Title3() As String Implements IItemBase.Title3
+    Public Property Title3() As String
         Get
             Return m_Title3
         End Get
@@ -188,7 +188,7 @@ Public Class ItemClass
         End Set
     End Property
 
-    Public Property UseComponentPrice() As Boolean Implements IItemBase.UseComponentPrice
+    Public Property UseComponentPrice() As Boolean
         Get
             Return m_UseComponentPrice
         End Get

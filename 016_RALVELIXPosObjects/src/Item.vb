@@ -99,6 +99,14 @@ Public Class Item
 
   End Sub
 
+  ''' <summary>
+  ''' Initializes a new item, marked as new.
+  ''' </summary>
+  Public Sub New()
+    Me.New(0, 0, DateTime.Now, 0, 0, 0, 0D, Nothing, Nothing, Nothing, DateTime.Now, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+    MarkNew()
+  End Sub
+
 #End Region
 
 
@@ -444,7 +452,7 @@ Public Class Item
     End Set
   End Property
 
-  Public Overridable Property Description() As String
+  Public Overridable Property Description() As String Implements IItemBase.Description
     Get
       Return m_Description
     End Get
@@ -527,7 +535,7 @@ Public Class Item
     End Get
   End Property
 
-  Public Overridable Property ItemLookupCode() As String
+  Public Overridable Property ItemLookupCode() As String Implements IItemBase.ItemLookupCode
     Get
       Return m_ItemLookupCode
     End Get
@@ -561,7 +569,7 @@ Public Class Item
     End Set
   End Property
 
-  Public Overridable ReadOnly Property ItemTypeText() As String
+  Public Overridable ReadOnly Property ItemTypeText() As String Implements IItemBase.ItemTypeText
     Get
       Select Case Me.ItemType
         Case PosObjects.ItemType.Assembly

@@ -136,7 +136,7 @@ Public Class OrderEntry
   ''' </summary>
   Public Overridable ReadOnly Property ExtendedPriceSold() As Decimal
     Get
-      Return CDec(QuantityOnOrder * Convert.ToDouble(PriceSold))
+      Return CDec(QuantityOnOrder * System.Convert.ToDouble(PriceSold))
     End Get
   End Property
 

@@ -11,7 +11,7 @@ Imports RALVELIX.Data
 ''' </summary>
 <Serializable()> _
 Public Class RmsConfigurationOptions
-    Inherits BusinessObjectBase(Of Batch)
+    Inherits BusinessObjectBase(Of RmsConfigurationOptions)
 
 
 #Region "Ctors"

@@ -160,12 +160,12 @@ Public Overrides Function GetIdValue() As Integer
 End Function
 
 <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", Justification:="Method is appropriate.")> _
-Public Function GetShippingAddress() As String
+Public Function GetShippingAddress() As String Implements IShippable.GetShippingAddress
   Return GetShippingAddress(AddressType.Standard)
 End Function
 
 <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", Justification:="Method is appropriate.")> _
-Public Function GetShippingAddress(ByVal type As AddressType) As String
+Public Function GetShippingAddress(ByVal type As AddressType) As String Implements IShippable.GetShippingAddress
   ' Text is built by AddressUtility from the IShippable members. For this type that includes Name.
   Return AddressUtility.GenerateShippingAddress(Me, type)
 End Function
@@ -237,7 +237,7 @@ Public Overridable Property City() As String Implements IShippable.City
   End Set
 End Property
 
-Public Overridable Property CompanyName() As String
+Public Overridable Property CompanyName() As String Implements IShippable.CompanyName
   Get
     Return m_Company
   End Get

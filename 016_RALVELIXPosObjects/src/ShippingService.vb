@@ -45,6 +45,14 @@ Public Class ShippingService
     m_Schedule15 = New ShippingChargeValuePair()
   End Sub
 
+  ''' <summary>
+  ''' Creates an unsaved service for the given carrier with HqId and Id of 0.
+  ''' </summary>
+  Protected Friend Sub New(ByVal carrierId As Integer)
+    Me.New(carrierId, 0, 0, Nothing)
+    Me.MarkNew()
+  End Sub
+
 #End Region
 
 #Region " Business Rules "

@@ -96,12 +96,12 @@ Public Overrides Function GetIdValue() As Integer
 End Function
 
 <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", Justification:="Method is appropriate.")> _
-Public Function GetShippingAddress() As String
+Public Function GetShippingAddress() As String Implements IShippable.GetShippingAddress
   Return GetShippingAddress(AddressType.Standard)
 End Function
 
 <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", Justification:="Method is appropriate.")> _
-Public Function GetShippingAddress(ByVal type As AddressType) As String
+Public Function GetShippingAddress(ByVal type As AddressType) As String Implements IShippable.GetShippingAddress
   Return AddressUtility.GenerateShippingAddress(Me, type)
 End Function
 
@@ -198,7 +198,7 @@ End Property
 ''' Backed by m_Name and reported as "Name", so change notifications and the 50-character rule use
 ''' "Name", not "CompanyName".
 ''' </summary>
-Public Overridable Property CompanyName() As String
+Public Overridable Property CompanyName() As String Implements IShippable.CompanyName
   Get
     Return m_Name
   End Get

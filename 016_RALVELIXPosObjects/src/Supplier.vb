@@ -159,14 +159,14 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
 
     <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", _
         Justification:="Method is appropriate.")> _
-    Public Function GetShippingAddress() As String
+    Public Function GetShippingAddress() As String Implements IShippable.GetShippingAddress
         ' With no type given, the standard address type is used.
         Return GetShippingAddress(AddressType.Standard)
     End Function
 
     <SuppressMessage("Microsoft.Design", "CA1024:UsePropertiesWhereAppropriate", _
         Justification:="Method is appropriate.")> _
-    Public Function GetShippingAddress(ByVal type As AddressType) As String
+    Public Function GetShippingAddress(ByVal type As AddressType) As String Implements IShippable.GetShippingAddress
         ' Formatting is left to AddressUtility. This class only picks the address type and
         ' passes itself.
         Return AddressUtility.GenerateShippingAddress(Me, type)
@@ -194,7 +194,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property Address1() As String
+    Public Overridable Property Address1() As String Implements IShippable.Address1
         Get
             Return m_Address1
         End Get
@@ -204,7 +204,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property Address2() As String
+    Public Overridable Property Address2() As String Implements IShippable.Address2
         Get
             Return m_Address2
         End Get
@@ -214,7 +214,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property City() As String
+    Public Overridable Property City() As String Implements IShippable.City
         Get
             Return m_City
         End Get
@@ -244,7 +244,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property Country() As String
+    Public Overridable Property Country() As String Implements IShippable.Country
         Get
             Return m_Country
         End Get
@@ -416,7 +416,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property FaxNumber() As String
+    Public Overridable Property FaxNumber() As String Implements IShippable.FaxNumber
         Get
             Return m_FaxNumber
         End Get
@@ -477,7 +477,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property PhoneNumber() As String
+    Public Overridable Property PhoneNumber() As String Implements IShippable.PhoneNumber
         Get
             Return m_PhoneNumber
         End Get
@@ -487,7 +487,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property State() As State
+    Public Overridable Property State() As State Implements IShippable.State
         Get
             Return m_State
         End Get
@@ -537,7 +537,7 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         End Set
     End Property
 
-    Public Overridable Property ZipCode() As String
+    Public Overridable Property ZipCode() As String Implements IShippable.ZipCode
         Get
             Return m_ZipCode
         End Get

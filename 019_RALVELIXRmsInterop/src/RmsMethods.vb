@@ -30,6 +30,18 @@ Public NotInheritable Class RmsMethods
     End Sub
 
     ''' <summary>
+    ''' The class registered under a ProgID, or Nothing when there is none. There is no COM
+    ''' registry here: CreateObject makes the loaded class whose ProgId attribute fits.
+    ''' </summary>
+    Private Shared Function GetTypeFromProgID(ByVal progId As String) As System.Type
+        Try
+            Return CreateObject(progId).GetType()
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Authenticate cashier rules
     ''' </summary>
     ''' <param name="username">username to be validated</param>
@@ -50,7 +62,7 @@ Public NotInheritable Class RmsMethods
         As Boolean
         ' This overload returns Nothing rather than throwing when the ProgID is not
         ' registered, which is why the result is checked next.
-        Dim dllType As System.Type = Type.GetTypeFromProgID( _
+        Dim dllType As System.Type = GetTypeFromProgID( _
             QsRulesWrapperProgID)
 
         If dllType Is Nothing Then
@@ -89,7 +101,7 @@ Public NotInheritable Class RmsMethods
     ''' <param name="input">String to compress</param>
     ''' <returns>Compressed string</returns>
     Public Shared Function Compress(ByVal input As String) As String
-        Dim dllType As System.Type = Type.GetTypeFromProgID( _
+        Dim dllType As System.Type = GetTypeFromProgID( _
             CompressorWrapperProgID)
 
         If dllType Is Nothing Then
@@ -126,7 +138,7 @@ Public NotInheritable Class RmsMethods
     ''' <param name="input">String to decompress</param>
     ''' <returns>Decompressed string</returns>
     Public Shared Function Decompress(ByVal input As String) As String
-        Dim dllType As System.Type = Type.GetTypeFromProgID( _
+        Dim dllType As System.Type = GetTypeFromProgID( _
             CompressorWrapperProgID)
 
         If dllType Is Nothing Then

@@ -13,6 +13,70 @@ Partial Friend NotInheritable Class MySettings
             Return defaultInstance
         End Get
     End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")> _
+    Public ReadOnly Property DatabaseServer() As String
+        Get
+            Return CType(Me("DatabaseServer"), String)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("14330")> _
+    Public ReadOnly Property DatabasePort() As Integer
+        Get
+            Return CType(Me("DatabasePort"), Integer)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("sa")> _
+    Public ReadOnly Property DatabaseUserName() As String
+        Get
+            Return CType(Me("DatabaseUserName"), String)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("ralvelix")> _
+    Public ReadOnly Property DatabasePassword() As String
+        Get
+            Return CType(Me("DatabasePassword"), String)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("rmsstore")> _
+    Public ReadOnly Property PrimaryDatabaseName() As String
+        Get
+            Return CType(Me("PrimaryDatabaseName"), String)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("rmshq")> _
+    Public ReadOnly Property HeadquartersDatabaseName() As String
+        Get
+            Return CType(Me("HeadquartersDatabaseName"), String)
+        End Get
+    End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:14380/ApplicationServices/Portal.asmx")> _
+    Public ReadOnly Property RALVELIX_RALVELIXApplicationServices_Portal() As String
+        Get
+            Return CType(Me("RALVELIX_RALVELIXApplicationServices_Portal"), String)
+        End Get
+    End Property
 End Class
 End Namespace
 

@@ -86,7 +86,7 @@ Namespace DataAccess
 
         End Function
 
-        Public Overridable Function GetSingle(ByVal code As String) As AccountType
+        Public Overridable Overloads Function GetSingle(ByVal code As String) As AccountType
             If code Is Nothing Then code = String.Empty
             Dim Id As Integer = GetAccountTypeId(code)
             If Id = Nothing Then Return Nothing

@@ -110,7 +110,7 @@ Namespace DataAccess
             End Try
         End Function
 
-        Public Overridable Function GetSingle(ByVal number As String) As Cashier
+        Public Overridable Overloads Function GetSingle(ByVal number As String) As Cashier
             If number Is Nothing Then number = String.Empty
             Dim Id As Integer = GetCashierId(number)
             If Id = Nothing Then Return Nothing

@@ -36,8 +36,8 @@ Namespace DataAccess
                 dataMappings.Add("Amount", "[AccountReceivableHistory].[Amount]", FilterType.Integer, True)
                 dataMappings.Add("Date", "[AccountReceivableHistory].[Date]", FilterType.DateTime, True)
                 dataMappings.Add("Id", "[AccountReceivableHistory].[ID]", FilterType.Integer, True)
-                dataMappings.Add("ReferenceNumber", "[AccountReceivableHistory].", FilterType.Integer, True)
-                dataMappings.Add("Type", "[AccountReceivableHistory].", FilterType.Integer, True)
+                dataMappings.Add("ReferenceNumber", "[AccountReceivableHistory].[ReferenceNumber]", FilterType.Integer, True)
+                dataMappings.Add("Type", "[AccountReceivableHistory].[HistoryType]", FilterType.Integer, True)
 
                 m_DataMappings = dataMappings.GetReadOnlyCopy()
             End If
@@ -77,7 +77,7 @@ Namespace DataAccess
         End Property
 
         ''' <summary>
-        ''' These command texts are empty because the write operations that would use them always
+        ''' The write command texts are empty because the write operations that would use them always
         ''' throw.
         ''' </summary>
         Protected Overrides ReadOnly Property DeleteCommand() As String
@@ -94,7 +94,8 @@ Namespace DataAccess
 
         Protected Overrides ReadOnly Property SelectCommand() As String
             Get
-                Return ""
+                Return "SELECT [AccountReceivableHistory].[Amount], [AccountReceivableHistory].[Date], [AccountReceivableHistory].[ID], " & _
+                       "[AccountReceivableHistory].[ReferenceNumber], [AccountReceivableHistory].[HistoryType] FROM [AccountReceivableHistory]"
             End Get
         End Property
 

@@ -171,7 +171,7 @@ Namespace DataAccess
       End Try
     End Function
 
-    Public Overridable Function GetSingle(ByVal code As String) As Department
+    Public Overridable Overloads Function GetSingle(ByVal code As String) As Department
 
       ' A null code is looked up as an empty string rather than as a null parameter.
       If code Is Nothing Then

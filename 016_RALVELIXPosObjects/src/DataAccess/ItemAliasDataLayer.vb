@@ -147,7 +147,7 @@ Namespace DataAccess
 
       ' Zero is rejected along with negative values.
       If (itemId < 1) Then
-        Throw ExceptionHelper.ThrowCannotBeNegativeArgumentOutOfRangeException("itemId")
+        ExceptionHelper.ThrowCannotBeNegativeArgumentOutOfRangeException("itemId")
       End If
 
       ' Filters on [Alias].[ItemID] through the ItemId mapping.

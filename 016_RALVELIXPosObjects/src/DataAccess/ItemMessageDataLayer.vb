@@ -83,7 +83,7 @@ Namespace DataAccess
       End Try
     End Function 'GetItemMessageID
 
-    Public Overridable Function GetSingle(ByVal title As String) As ItemMessage
+    Public Overridable Overloads Function GetSingle(ByVal title As String) As ItemMessage
       ' A null title is searched as an empty title instead of being passed on as null.
       If (title Is Nothing) Then
         title = String.Empty

@@ -111,7 +111,7 @@ Namespace DataAccess
       End Try
     End Function 'GetItemTaxID
 
-    Public Overridable Function GetSingle(ByVal code As String) As ItemTax
+    Public Overridable Overloads Function GetSingle(ByVal code As String) As ItemTax
       ' A null code is searched as an empty code.
       If (code Is Nothing) Then
         code = String.Empty

@@ -69,7 +69,7 @@ Namespace DataAccess
     ''' Nothing is looked up as an empty code. Returns Nothing when no session matches. Because 0
     ''' means not found, a row whose ID is 0 cannot be fetched this way.
     ''' </summary>
-    Public Overridable Function GetSingle(ByVal code As String) As PhysicalInventory
+    Public Overridable Overloads Function GetSingle(ByVal code As String) As PhysicalInventory
       If code Is Nothing Then
         code = String.Empty
       End If

@@ -136,19 +136,19 @@ Public Class QuantityDiscountDataLayer
             ' either of those two values.
             Dim filters As New DataFilterCollection
             If (discountTypes And QuantityDiscountQueryType.BuyXGetYPercentOff) = QuantityDiscountQueryType.BuyXGetYPercentOff Then
-                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.BuyXGetYPercentOff, OperatorType.Equals, JoinType.OrElse)
+                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.BuyXGetYPercentOff, OperatorType.Equal, JoinType.Or)
             End If
             If (discountTypes And QuantityDiscountQueryType.BuyXGetYUnitPrice) = QuantityDiscountQueryType.BuyXGetYUnitPrice Then
-                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.BuyXGetYUnitPrice, OperatorType.Equals, JoinType.OrElse)
+                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.BuyXGetYUnitPrice, OperatorType.Equal, JoinType.Or)
             End If
             If (discountTypes And QuantityDiscountQueryType.ItemDefined) = QuantityDiscountQueryType.ItemDefined Then
-                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.ItemDefined, OperatorType.Equals, JoinType.OrElse)
+                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.ItemDefined, OperatorType.Equal, JoinType.Or)
             End If
             If (discountTypes And QuantityDiscountQueryType.MixAndMatchPercentOff) = QuantityDiscountQueryType.MixAndMatchPercentOff Then
-                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.MixAndMatchPercentOff, OperatorType.Equals, JoinType.OrElse)
+                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.MixAndMatchPercentOff, OperatorType.Equal, JoinType.Or)
             End If
             If (discountTypes And QuantityDiscountQueryType.MixAndMatchUnitPrice) = QuantityDiscountQueryType.MixAndMatchUnitPrice Then
-                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.MixAndMatchUnitPrice, OperatorType.Equals, JoinType.OrElse)
+                filters.Add(DataMappings.Item("DiscountType"), String.Empty, QuantityDiscountType.MixAndMatchUnitPrice, OperatorType.Equal, JoinType.Or)
             End If
             Return Query(New DataQuery(filters.ToArray))
         End If

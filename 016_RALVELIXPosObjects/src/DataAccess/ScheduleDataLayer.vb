@@ -1,4 +1,5 @@
 Imports RALVELIX.Data
+Imports RALVELIX.Common
 
 Namespace DataAccess
 

@@ -1,4 +1,5 @@
 Imports RALVELIX.Data
+Imports RALVELIX.Common
 
 Namespace DataAccess
 
@@ -82,7 +83,7 @@ Namespace DataAccess
 
         End Function
 
-        Public Overridable Function GetSingle(ByVal code As String) As ShippingCarrier
+        Public Overridable Overloads Function GetSingle(ByVal code As String) As ShippingCarrier
             ' A Nothing code is searched for as an empty string.
             If code Is Nothing Then code = String.Empty
 

@@ -179,7 +179,7 @@ Namespace DataAccess
         ''' A Nothing code is looked up as an empty string. The lookup's 0 means not found, so this
         ''' returns Nothing instead of calling GetSingle(0).
         ''' </summary>
-        Public Overridable Function GetSingle(ByVal code As String) As ShippingService
+        Public Overridable Overloads Function GetSingle(ByVal code As String) As ShippingService
             If code Is Nothing Then code = String.Empty
 
             Dim id As Integer = GetShippingServiceId(code)

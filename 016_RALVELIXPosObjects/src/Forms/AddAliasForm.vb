@@ -1,5 +1,6 @@
 Imports RALVELIX.Data
 Imports RALVELIX.Common
+Imports RALVELIX.Common.ExceptionHelper
 
 Namespace Forms
 Public Class AddAliasForm

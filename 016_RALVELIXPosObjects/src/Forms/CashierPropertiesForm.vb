@@ -6,7 +6,7 @@ Namespace Forms
 ''' A form used for displaying and editing cashier objects.
 ''' </summary>
 Public Class CashierPropertiesForm
-    Inherits BindableFormInternal
+    Inherits RALVELIX.Common.Forms.BindableFormInternal
 #Region "- Constructors -"
 
 
@@ -29,13 +29,16 @@ Public Class CashierPropertiesForm
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-
+        ShowHelp()
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Me.Cursor = Cursors.WaitCursor
         Try
-
+            If Not Me.ValidateChildren() Then Return
+            Me.UpdateUIBindings(True, False)
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.Close()
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -81,11 +84,12 @@ Public Class CashierPropertiesForm
 
     Private Sub cmbCashDrawer_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbCashDrawer.SelectedIndexChanged
         Dim cmbSender As ComboBox = DirectCast(sender, ComboBox)
+        If cmbSender.SelectedIndex >= 0 Then Me.Cashier.CashDrawerNumber = CType(cmbSender.SelectedIndex, CashierDrawerNumber)
     End Sub
 
     Private Sub cmbSecuirtyLevel_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbSecuirtyLevel.SelectedIndexChanged
         Dim cmbSender As ComboBox = DirectCast(sender, ComboBox)
-
+        If cmbSender.SelectedIndex >= 0 Then Me.Cashier.SecurityLevel = cmbSender.SelectedIndex
     End Sub
 
     Private Sub rdoLimitAmount_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoLimitAmount.CheckedChanged
@@ -152,6 +156,22 @@ Public Class CashierPropertiesForm
 #End Region
 
 #Region "- Methods -"
+    ''' <summary>
+    ''' The combo boxes and radio buttons are not bound, so they are set from the cashier once the
+    ''' base class has bound it.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
+        If Me.DesignMode OrElse Me.Cashier Is Nothing Then Return
+        cmbCashDrawer.SelectedIndex = CInt(Me.Cashier.CashDrawerNumber)
+        cmbSecuirtyLevel.SelectedIndex = Me.Cashier.SecurityLevel
+        Select Case Me.Cashier.OverShortLimitType
+            Case OverShortLimitType.LimitAmount : rdoLimitAmount.Checked = True
+            Case OverShortLimitType.LimitPercent : rdoLimitPercent.Checked = True
+            Case Else : rdoNoLimit.Checked = True
+        End Select
+    End Sub
+
     Protected Sub ShowHelp()
 
     End Sub

@@ -169,5 +169,42 @@ Partial Public Class ItemPropertiesForm
     <Description("Called when an item's lookup code is to be validated for uniqueness"), Category("Behavior")> _
     Public Event ValidatingUniqueLookupCode As EventHandler(Of ValidationEventArgs(Of String))
 #End Region
+
+#Region " Properties "
+    ''' <summary>
+    ''' The item being edited; setting it binds the form to the item.
+    ''' </summary>
+    Public Property Item() As Item
+        Get
+            Return DirectCast(Me.DataSource, Item)
+        End Get
+        Set(ByVal value As Item)
+            If value Is Nothing Then ExceptionHelper.ThrowNullObjectArgumentNullException("value", GetType(Item))
+            Me.DataSource = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The folder the item pictures are read from and browsed in.
+    ''' </summary>
+    Public Property PictureDirectory() As String
+
+    Protected Overrides ReadOnly Property ParentBindingSource() As System.Windows.Forms.BindingSource
+        Get
+            Return bsItem
+        End Get
+    End Property
+#End Region
+
+    ''' <summary>
+    ''' One row of the custom quantity discount price table: a quantity and its price at each level.
+    ''' </summary>
+    Public Class QuantityDiscountPriceTableEntry
+        Public Property Quantity() As Double
+        Public Property Price() As Decimal
+        Public Property PriceA() As Decimal
+        Public Property PriceB() As Decimal
+        Public Property PriceC() As Decimal
+    End Class
 End Class
 End Namespace

@@ -1,4 +1,5 @@
 Imports RALVELIX.Common
+Imports RALVELIX.Common.ExceptionHelper
 Imports System.ComponentModel
 
 Namespace Forms

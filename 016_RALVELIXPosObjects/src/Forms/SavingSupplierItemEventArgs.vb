@@ -1,6 +1,7 @@
 Imports RALVELIX.Data
 Imports RALVELIX.PosObjects.DataAccess
 Imports RALVELIX.Common
+Imports RALVELIX.Common.ExceptionHelper
 
 Namespace Forms
 Public Class SavingSupplierItemEventArgs

@@ -1,4 +1,5 @@
 Imports RALVELIX.Common
+Imports RALVELIX.Common.ExceptionHelper
 
 Namespace Forms
 ''' <summary>

@@ -44,6 +44,25 @@ Namespace Processes
 
 #End Region
 
+        ''' <summary>
+        ''' Opens the selected cashier in the properties form and saves it when the form closes
+        ''' with OK.
+        ''' </summary>
+        Protected Overrides Sub OnEditingObject(ByVal e As RALVELIX.Data.SelectionMadeEventArgs)
+            If e.Selections.Count = 0 Then Return
+            Dim cashier As Cashier = TryCast(e.Selections(0), Cashier)
+            If cashier Is Nothing Then Return
+
+            Using form As New PosObjects.Forms.CashierPropertiesForm()
+                form.Cashier = cashier
+                If form.ShowDialog(Me.ActiveLookupForm) <> System.Windows.Forms.DialogResult.OK Then Return
+            End Using
+
+            Dim index As Integer = Me.DataSource.IndexOf(cashier)
+            Dim saved As Cashier = Me.CashierDataLayer.SaveBusinessObject(cashier)
+            If index >= 0 Then Me.DataSource(index) = saved
+        End Sub
+
 #End Region
 
 #Region " Properties "

@@ -18,7 +18,7 @@ Namespace Processes
 
 ''' <summary>
 ''' Lookup controller whose grid holds ReadOnlyItem summaries, while edit, copy and delete reload
-''' the full Core.Item by Id. Every helper data layer, child lookup controller and form is created
+''' the full Item by Id. Every helper data layer, child lookup controller and form is created
 ''' on first use over this controller's Connection with disposeOfConnection False. Each is
 ''' registered through AddDisposableItem, so only this controller decides when the shared connection
 ''' is closed.
@@ -71,23 +71,23 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         OnAddingAlias(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_AddingSubstitution(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Private Sub ItemPropertiesForm_AddingSubstitution(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Item))
         OnAddingSubstitution(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_AddingSupplier(sender As Object, e As LookupEventArgs(Of Core.Supplier))
+    Private Sub ItemPropertiesForm_AddingSupplier(sender As Object, e As LookupEventArgs(Of Supplier))
         OnAddingSupplier(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_DeletingAlias(sender As Object, e As ValidationEventArgs(Of Core.ItemAlias))
+    Private Sub ItemPropertiesForm_DeletingAlias(sender As Object, e As ValidationEventArgs(Of ItemAlias))
         OnDeletingAlias(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_DeletingSubstitue(ByVal sender As Object, ByVal e As Data.ValidationEventArgs(Of Core.Item))
+    Private Sub ItemPropertiesForm_DeletingSubstitue(ByVal sender As Object, ByVal e As Data.ValidationEventArgs(Of Item))
         OnDeletingSubstitue(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_DeletingSupplier(sender As Object, e As ValidationEventArgs(Of Core.SupplierListItem))
+    Private Sub ItemPropertiesForm_DeletingSupplier(sender As Object, e As ValidationEventArgs(Of SupplierListItem))
         OnDeletingSupplier(e)
     End Sub
 
@@ -95,7 +95,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         OnListingCustomCaptions(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ListingItemTaxes(ByVal sender As Object, ByVal e As Data.LookupListEventArgs(Of Core.ItemTax))
+    Private Sub ItemPropertiesForm_ListingItemTaxes(ByVal sender As Object, ByVal e As Data.LookupListEventArgs(Of ItemTax))
         OnListingItemTaxes(e)
     End Sub
 
@@ -103,43 +103,43 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         OnListingQuantityDiscounts(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ListingSchedules(ByVal sender As Object, ByVal e As Data.LookupListEventArgs(Of Core.Schedule))
+    Private Sub ItemPropertiesForm_ListingSchedules(ByVal sender As Object, ByVal e As Data.LookupListEventArgs(Of Schedule))
         OnListingSchedules(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ListingSerialNumbers(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.SerialEntry))
+    Private Sub ItemPropertiesForm_ListingSerialNumbers(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, SerialEntry))
         OnListingSerialNumbers(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ListingItemSubstitutes(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.ItemSubstitution))
+    Private Sub ItemPropertiesForm_ListingItemSubstitutes(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, ItemSubstitution))
         OnListingItemSubstitutes(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ListingSuppliersForItem(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.SupplierListItem))
+    Private Sub ItemPropertiesForm_ListingSuppliersForItem(ByVal sender As Object, ByVal e As Data.LookupListByIdEventArgs(Of Integer, SupplierListItem))
         OnListingSuppliersForItem(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_RequestingDefaultItemTax(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Core.ItemTax))
+    Private Sub ItemPropertiesForm_RequestingDefaultItemTax(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of ItemTax))
         OnRequestingDefaultItemTax(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingCategory(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Category))
+    Private Sub ItemPropertiesForm_ResolvingCategory(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Category))
         OnResolvingCategory(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingDepartment(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Department))
+    Private Sub ItemPropertiesForm_ResolvingDepartment(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Department))
         OnResolvingDepartment(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingItem(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Item))
+    Private Sub ItemPropertiesForm_ResolvingItem(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Item))
         OnResolvingItem(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingItemMessage(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.ItemMessage))
+    Private Sub ItemPropertiesForm_ResolvingItemMessage(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, ItemMessage))
         OnResolvingItemMessage(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingItemTax(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.ItemTax))
+    Private Sub ItemPropertiesForm_ResolvingItemTax(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, ItemTax))
         OnResolvingItemTax(e)
     End Sub
 
@@ -147,11 +147,11 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         OnResolvingQuantityDiscount(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_ResolvingSupplier(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Supplier))
+    Private Sub ItemPropertiesForm_ResolvingSupplier(ByVal sender As Object, ByVal e As Data.LookupByIdEventArgs(Of Integer, Supplier))
         OnResolvingSupplier(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_SavingItem(ByVal sender As Object, ByVal e As Data.SavingEventArgs(Of Core.Item))
+    Private Sub ItemPropertiesForm_SavingItem(ByVal sender As Object, ByVal e As Data.SavingEventArgs(Of Item))
         OnSavingItem(e)
     End Sub
 
@@ -175,15 +175,15 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         OnSelectingDepartment(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_SelectingItemMessage(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Core.ItemMessage))
+    Private Sub ItemPropertiesForm_SelectingItemMessage(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of ItemMessage))
         OnSelectingItemMessage(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_SelectingParentItem(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Private Sub ItemPropertiesForm_SelectingParentItem(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Item))
         OnSelectingParentItem(e)
     End Sub
 
-    Private Sub ItemPropertiesForm_SelectingTagAlongItem(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Private Sub ItemPropertiesForm_SelectingTagAlongItem(ByVal sender As Object, ByVal e As Data.LookupEventArgs(Of Item))
         OnSelectingTagAlongItem(e)
     End Sub
 
@@ -196,20 +196,20 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
 #Region " Methods "
 
     ''' <summary>
-    ''' Returns a full Core.Item, not a ReadOnlyItem; the callers here cast it back to Core.Item.
+    ''' Returns a full Item, not a ReadOnlyItem; the callers here cast it back to Item.
     ''' </summary>
     Protected Overrides Function CreateNewObject() As Object
-        Return New Core.Item
+        Return New Item
     End Function
 
     ''' <summary>
     ''' Opens the editor with no owner window.
     ''' </summary>
-    Public Function EditItem(ByVal item As Core.Item) As DialogResult
+    Public Function EditItem(ByVal item As Item) As DialogResult
         Return EditItem(item, Nothing)
     End Function
 
-    Public Overridable Function EditItem(ByVal item As Core.Item, ByVal parent As IWin32Window) As DialogResult
+    Public Overridable Function EditItem(ByVal item As Item, ByVal parent As IWin32Window) As DialogResult
         Return ShowItemPropertiesForm(item, parent)
     End Function
 
@@ -232,7 +232,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         ShowAddAliasForm(e, ItemPropertiesForm)
     End Sub
 
-    Protected Overridable Sub OnAddingSubstitution(ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Protected Overridable Sub OnAddingSubstitution(ByVal e As Data.LookupEventArgs(Of Item))
         SelectItem(e)
     End Sub
 
@@ -240,9 +240,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' The supplier picker is shown modally over the properties form, and its SelectedObject
     ''' afterwards becomes e.Result.
     ''' </summary>
-    Protected Overridable Sub OnAddingSupplier(e As LookupEventArgs(Of Core.Supplier))
+    Protected Overridable Sub OnAddingSupplier(e As LookupEventArgs(Of Supplier))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Core.Supplier)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Supplier)))
         End If
         SupplierLookupProcess.LookupObjects(LookupProcessModes.Default, ItemPropertiesForm)
         e.Result = SupplierLookupProcess.SelectedObject
@@ -259,16 +259,16 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
             Return
         End If
         Dim selectedReadOnlyItem As ReadOnlyItem
-        Dim itemToCopy As Core.Item = Nothing
-        Dim itemCopy As Core.Item
+        Dim itemToCopy As Item = Nothing
+        Dim itemCopy As Item
         selectedReadOnlyItem = TryCast(e.Selections(0), ReadOnlyItem)
         If selectedReadOnlyItem IsNot Nothing Then
             itemToCopy = ItemDataLayer.GetSingle(selectedReadOnlyItem.Id)
         End If
         If itemToCopy Is Nothing Then
-            itemToCopy = CType(CreateNewObject(), Core.Item)
+            itemToCopy = CType(CreateNewObject(), Item)
         End If
-        itemCopy = CType(itemToCopy.Copy, Core.Item)
+        itemCopy = CType(itemToCopy.Copy, Item)
         ShowItemPropertiesForm(itemCopy, ActiveLookupForm)
     End Sub
 
@@ -317,9 +317,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' Button2 (No) is the default, so pressing Enter keeps the alias. Any answer other than Yes
     ''' cancels the delete.
     ''' </summary>
-    Protected Overridable Sub OnDeletingAlias(e As ValidationEventArgs(Of Core.ItemAlias))
+    Protected Overridable Sub OnDeletingAlias(e As ValidationEventArgs(Of ItemAlias))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of Core.ItemAlias)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of ItemAlias)))
         End If
         Dim deleteResult As DialogResult
         deleteResult = RalvelixMessageBox.Show(My.Resources.DeleteEntryMessage, My.Resources.DeleteAlias, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
@@ -335,7 +335,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If e Is Nothing Then
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.SelectionMadeEventArgs))
         End If
-        Dim itemToDelete As Core.Item
+        Dim itemToDelete As Item
         Dim itemSelection As Object
         Dim selectedReadOnlyItem As ReadOnlyItem
         For Each itemSelection In e.Selections
@@ -361,9 +361,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' Confirmation only; the substitute is removed by the form when e.Cancel stays False. No is
     ''' the default button.
     ''' </summary>
-    Protected Overridable Sub OnDeletingSubstitue(e As ValidationEventArgs(Of Core.Item))
+    Protected Overridable Sub OnDeletingSubstitue(e As ValidationEventArgs(Of Item))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of Core.Item)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of Item)))
         End If
         Dim deleteResult As DialogResult
         deleteResult = RalvelixMessageBox.Show(My.Resources.DeleteEntryMessage, My.Resources.DeleteItemSubstitute, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
@@ -377,9 +377,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' Confirmation only, with No as the default; the form removes the supplier entry when e.Cancel
     ''' stays False.
     ''' </summary>
-    Protected Overridable Sub OnDeletingSupplier(e As ValidationEventArgs(Of Core.SupplierListItem))
+    Protected Overridable Sub OnDeletingSupplier(e As ValidationEventArgs(Of SupplierListItem))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of Core.SupplierListItem)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidationEventArgs(Of SupplierListItem)))
         End If
         Dim deleteResult As DialogResult
         deleteResult = RalvelixMessageBox.Show(My.Resources.DeleteEntryMessage, My.Resources.DeleteItemSupplier, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
@@ -398,7 +398,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.SelectionMadeEventArgs))
         End If
         Dim selectedReadOnlyItem As ReadOnlyItem
-        Dim itemToEdit As Core.Item = Nothing
+        Dim itemToEdit As Item = Nothing
         Dim editResult As DialogResult
         If e.Selections.Count > 0 Then
             selectedReadOnlyItem = TryCast(e.Selections(0), ReadOnlyItem)
@@ -407,7 +407,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
             End If
         End If
         If itemToEdit Is Nothing Then
-            itemToEdit = CType(CreateNewObject(), Core.Item)
+            itemToEdit = CType(CreateNewObject(), Item)
         End If
         editResult = ShowItemPropertiesForm(itemToEdit, ActiveLookupForm)
         If editResult <> DialogResult.OK Then
@@ -425,9 +425,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         End If
         ' e.Key holds the filters chosen in the find form, built from FindFilters.
         Dim query As DataQuery = New DataQuery(e.Key)
-        Dim listOfItems As IList(Of Core.Item) = ItemDataLayer.Query(query)
+        Dim listOfItems As IList(Of Item) = ItemDataLayer.Query(query)
         Dim readonlyItems As RalvelixBindingListView(Of ReadOnlyItem) = New RalvelixBindingListView(Of ReadOnlyItem)
-        For Each foundItem As Core.Item In listOfItems
+        For Each foundItem As Item In listOfItems
             readonlyItems.Add(foundItem.GetReadOnlyVersion)
         Next
         readonlyItems.GenerateComparerHandler = AddressOf ReadOnlyItemComparer.CreateComparer
@@ -442,39 +442,39 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If e Is Nothing Then
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(CustomCaptionLookupEventArgs))
         End If
-        Dim customCaptions As IEnumerable(Of Core.CustomCaption)
+        Dim customCaptions As IEnumerable(Of CustomCaption)
         customCaptions = CustomCaptionDataLayer.GetCaptionsForStyle(e.CaptionStyles)
         If customCaptions Is Nothing Then
             Return
         End If
-        For Each caption As Core.CustomCaption In customCaptions
+        For Each caption As CustomCaption In customCaptions
             e.Results.Add(caption)
         Next
     End Sub
 
-    Protected Overridable Sub OnListingItemSubstitutes(ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.ItemSubstitution))
+    Protected Overridable Sub OnListingItemSubstitutes(ByVal e As Data.LookupListByIdEventArgs(Of Integer, ItemSubstitution))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, Core.ItemSubstitution)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, ItemSubstitution)))
         End If
-        Dim relationshipCollection As IEnumerable(Of Core.ItemSubstitution) = SubstituteDataLayer.RetrieveSubstitutionsForItem(e.Key)
+        Dim relationshipCollection As IEnumerable(Of ItemSubstitution) = SubstituteDataLayer.RetrieveSubstitutionsForItem(e.Key)
         If relationshipCollection Is Nothing Then
             Return
         End If
-        For Each relationship As Core.ItemSubstitution In relationshipCollection
+        For Each relationship As ItemSubstitution In relationshipCollection
             e.Results.Add(relationship)
         Next
     End Sub
 
-    Protected Overridable Sub OnListingItemTaxes(ByVal e As Data.LookupListEventArgs(Of Core.ItemTax))
+    Protected Overridable Sub OnListingItemTaxes(ByVal e As Data.LookupListEventArgs(Of ItemTax))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListEventArgs(Of Core.ItemTax)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListEventArgs(Of ItemTax)))
         End If
-        Dim taxes As IEnumerable(Of Core.ItemTax)
+        Dim taxes As IEnumerable(Of ItemTax)
         taxes = ItemTaxDataLayer.ListBusinessObjects()
         If taxes Is Nothing Then
             Return
         End If
-        For Each tax As Core.ItemTax In taxes
+        For Each tax As ItemTax In taxes
             e.Results.Add(tax)
         Next
     End Sub
@@ -493,44 +493,44 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         Next
     End Sub
 
-    Protected Overridable Sub OnListingSchedules(ByVal e As Data.LookupListEventArgs(Of Core.Schedule))
+    Protected Overridable Sub OnListingSchedules(ByVal e As Data.LookupListEventArgs(Of Schedule))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListEventArgs(Of Core.Schedule)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListEventArgs(Of Schedule)))
         End If
-        Dim schedules As IEnumerable(Of Core.Schedule)
+        Dim schedules As IEnumerable(Of Schedule)
         schedules = ScheduleDataLayer.ListBusinessObjects()
         If schedules Is Nothing Then
             Return
         End If
-        For Each scheduleEntry As Core.Schedule In schedules
+        For Each scheduleEntry As Schedule In schedules
             e.Results.Add(scheduleEntry)
         Next
     End Sub
 
-    Protected Overridable Sub OnListingSerialNumbers(ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.SerialEntry))
+    Protected Overridable Sub OnListingSerialNumbers(ByVal e As Data.LookupListByIdEventArgs(Of Integer, SerialEntry))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, Core.SerialEntry)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, SerialEntry)))
         End If
-        Dim serialEntries As IEnumerable(Of Core.SerialEntry)
+        Dim serialEntries As IEnumerable(Of SerialEntry)
         serialEntries = SerialEntryDataLayer.ListSerialNumbersForItem(e.Key)
         If serialEntries Is Nothing Then
             Return
         End If
-        For Each serialNumEntries As Core.SerialEntry In serialEntries
+        For Each serialNumEntries As SerialEntry In serialEntries
             e.Results.Add(serialNumEntries)
         Next
     End Sub
 
-    Protected Overridable Sub OnListingSuppliersForItem(ByVal e As Data.LookupListByIdEventArgs(Of Integer, Core.SupplierListItem))
+    Protected Overridable Sub OnListingSuppliersForItem(ByVal e As Data.LookupListByIdEventArgs(Of Integer, SupplierListItem))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, Core.SupplierListItem)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupListByIdEventArgs(Of Integer, SupplierListItem)))
         End If
-        Dim supplierList As IEnumerable(Of Core.SupplierListItem)
+        Dim supplierList As IEnumerable(Of SupplierListItem)
         supplierList = SupplierListDataLayer.ListSuppliersForItem(e.Key)
         If supplierList Is Nothing Then
             Return
         End If
-        For Each supplierEntry As Core.SupplierListItem In supplierList
+        For Each supplierEntry As SupplierListItem In supplierList
             e.Results.Add(supplierEntry)
         Next
     End Sub
@@ -561,9 +561,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' When there is no local store configuration, e.Result is left untouched. Otherwise it is
     ''' whatever ItemTaxDataLayer returns for DefaultItemTaxId.
     ''' </summary>
-    Protected Overridable Sub OnRequestingDefaultItemTax(ByVal e As Data.LookupEventArgs(Of Core.ItemTax))
+    Protected Overridable Sub OnRequestingDefaultItemTax(ByVal e As Data.LookupEventArgs(Of ItemTax))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Core.ItemTax)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of ItemTax)))
         End If
         Dim config As RmsConfigurationOptions = ConfigurationDataLayer.RetrieveLocalStoreConfiguration
         If config Is Nothing Then
@@ -573,37 +573,37 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         e.Result = ItemTaxDataLayer.GetSingle(defaultItemTaxId)
     End Sub
 
-    Protected Overridable Sub OnResolvingCategory(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Category))
+    Protected Overridable Sub OnResolvingCategory(ByVal e As Data.LookupByIdEventArgs(Of Integer, Category))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.Category)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Category)))
         End If
         e.Result = CategoryDataLayer.GetSingle(e.Key)
     End Sub
 
-    Protected Overridable Sub OnResolvingDepartment(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Department))
+    Protected Overridable Sub OnResolvingDepartment(ByVal e As Data.LookupByIdEventArgs(Of Integer, Department))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.Department)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Department)))
         End If
         e.Result = DepartmentDataLayer.GetSingle(e.Key)
     End Sub
 
-    Protected Overridable Sub OnResolvingItem(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Item))
+    Protected Overridable Sub OnResolvingItem(ByVal e As Data.LookupByIdEventArgs(Of Integer, Item))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.Item)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Item)))
         End If
         e.Result = ItemDataLayer.GetSingle(e.Key)
     End Sub
 
-    Protected Overridable Sub OnResolvingItemMessage(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.ItemMessage))
+    Protected Overridable Sub OnResolvingItemMessage(ByVal e As Data.LookupByIdEventArgs(Of Integer, ItemMessage))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.ItemMessage)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, ItemMessage)))
         End If
         e.Result = ItemMessageDataLayer.GetSingle(e.Key)
     End Sub
 
-    Protected Overridable Sub OnResolvingItemTax(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.ItemTax))
+    Protected Overridable Sub OnResolvingItemTax(ByVal e As Data.LookupByIdEventArgs(Of Integer, ItemTax))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.ItemTax)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, ItemTax)))
         End If
         e.Result = ItemTaxDataLayer.GetSingle(e.Key)
     End Sub
@@ -615,9 +615,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         e.Result = QuantityDiscountDataLayer.GetSingle(e.Key)
     End Sub
 
-    Protected Overridable Sub OnResolvingSupplier(ByVal e As Data.LookupByIdEventArgs(Of Integer, Core.Supplier))
+    Protected Overridable Sub OnResolvingSupplier(ByVal e As Data.LookupByIdEventArgs(Of Integer, Supplier))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Core.Supplier)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupByIdEventArgs(Of Integer, Supplier)))
         End If
         e.Result = SupplierDataLayer.GetSingle(e.Key)
     End Sub
@@ -635,13 +635,13 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' (index -1), is appended. Otherwise the row is replaced in place so the item keeps its grid
     ''' position.
     ''' </summary>
-    Protected Overridable Sub OnSavingItem(ByVal e As Data.SavingEventArgs(Of Core.Item))
+    Protected Overridable Sub OnSavingItem(ByVal e As Data.SavingEventArgs(Of Item))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.SavingEventArgs(Of Core.Item)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.SavingEventArgs(Of Item)))
         End If
         Dim isNew As Boolean = e.Item.IsNew
         Dim itemIndex As Integer = DataSource.IndexOf(e.Item.GetReadOnlyVersion)
-        Dim newItem As Core.Item = SaveItem(e.Item)
+        Dim newItem As Item = SaveItem(e.Item)
         ' The form gets the saved instance back through e.Item, so later events from the form see
         ' the stored values.
         e.Item = newItem
@@ -665,10 +665,10 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If e Is Nothing Then
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(SavingItemSubstitutionsEventArgs))
         End If
-        Dim newSubSet As New Collection(Of Core.ItemSubstitution)
-        For Each substitute As Core.ItemSubstitution In e.Item
+        Dim newSubSet As New Collection(Of ItemSubstitution)
+        For Each substitute As ItemSubstitution In e.Item
             If substitute.ItemId = 0 Then
-                newSubSet.Add(New Core.ItemSubstitution(substitute.Id, e.Owner.ID, substitute.SubstituteItemId))
+                newSubSet.Add(New ItemSubstitution(substitute.Id, e.Owner.ID, substitute.SubstituteItemId))
             Else
                 newSubSet.Add(substitute)
             End If
@@ -686,10 +686,10 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If e Is Nothing Then
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(SavingSupplierItemEventArgs))
         End If
-        Dim newSubSet As New Collection(Of Core.SupplierListItem)
-        For Each supplierEntry As Core.SupplierListItem In e.Item
+        Dim newSubSet As New Collection(Of SupplierListItem)
+        For Each supplierEntry As SupplierListItem In e.Item
             If supplierEntry.ItemId = 0 Then
-                newSubSet.Add(New Core.SupplierListItem(supplierEntry.Id, e.Owner.ID, supplierEntry.SupplierId))
+                newSubSet.Add(New SupplierListItem(supplierEntry.Id, e.Owner.ID, supplierEntry.SupplierId))
             Else
                 newSubSet.Add(supplierEntry)
             End If
@@ -710,25 +710,25 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If e Is Nothing Then
             ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(LookupItemGroupEventArgs))
         End If
-        Dim allDepartments As IEnumerable(Of Core.Department)
+        Dim allDepartments As IEnumerable(Of Department)
         allDepartments = DepartmentDataLayer.ListBusinessObjects()
         DepartmentLookupProcess.LookupObjects(ItemPropertiesForm)
         e.Result = DepartmentLookupProcess.SelectedObject
     End Sub
 
-    Protected Overridable Sub OnSelectingItemMessage(ByVal e As Data.LookupEventArgs(Of Core.ItemMessage))
+    Protected Overridable Sub OnSelectingItemMessage(ByVal e As Data.LookupEventArgs(Of ItemMessage))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Core.ItemMessage)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of ItemMessage)))
         End If
         ItemMessageLookupProcess.LookupObjects(LookupProcessModes.Default, ItemPropertiesForm)
         e.Result = ItemMessageLookupProcess.SelectedObject
     End Sub
 
-    Protected Overridable Sub OnSelectingParentItem(ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Protected Overridable Sub OnSelectingParentItem(ByVal e As Data.LookupEventArgs(Of Item))
         SelectItem(e)
     End Sub
 
-    Protected Overridable Sub OnSelectingTagAlongItem(ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Protected Overridable Sub OnSelectingTagAlongItem(ByVal e As Data.LookupEventArgs(Of Item))
         SelectItem(e)
     End Sub
 
@@ -782,8 +782,8 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         End If
     End Sub
 
-    Private Function SaveItem(ByVal item As Core.Item) As Core.Item
-        Dim returnValue As Core.Item = ItemDataLayer.SaveBusinessObject(item)
+    Private Function SaveItem(ByVal item As Item) As Item
+        Dim returnValue As Item = ItemDataLayer.SaveBusinessObject(item)
         Return returnValue
     End Function
 
@@ -792,9 +792,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' this controller's DataSource. The picker is modal over the properties form, and whatever
     ''' SelectedItem holds afterwards becomes e.Result.
     ''' </summary>
-    Private Sub SelectItem(ByVal e As Data.LookupEventArgs(Of Core.Item))
+    Private Sub SelectItem(ByVal e As Data.LookupEventArgs(Of Item))
         If e Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Core.Item)))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(Data.LookupEventArgs(Of Item)))
         End If
         ItemLookupProcess.LookupObjects(LookupProcessModes.Default, ItemPropertiesForm)
         e.Result = ItemLookupProcess.SelectedItem
@@ -817,9 +817,9 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     ''' One properties form is reused for every item, so Item is reassigned on each call before the
     ''' dialog opens.
     ''' </summary>
-    Protected Overridable Function ShowItemPropertiesForm(ByVal item As Core.Item, parent As IWin32Window) As DialogResult
+    Protected Overridable Function ShowItemPropertiesForm(ByVal item As Item, parent As IWin32Window) As DialogResult
         If item Is Nothing Then
-            ExceptionHelper.ThrowNullObjectArgumentNullException("item", GetType(Core.Item))
+            ExceptionHelper.ThrowNullObjectArgumentNullException("item", GetType(Item))
         End If
         ItemPropertiesForm.Item = item
         Return ItemPropertiesForm.ShowDialog(parent)
@@ -886,7 +886,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     Private m_QuantityDiscountDataLayer As QuantityDiscountDataLayer
     Private m_ReadOnlyItemDataLayer As ReadOnlyItemDataLayer
     Private m_ScheduleDataLayer As ScheduleDataLayer
-    Private m_SelectedItem As Core.Item
+    Private m_SelectedItem As Item
     Private m_SerialEntryDataLayer As SerialEntryDataLayer
     Private m_ShowInactiveItems As Boolean
     Private m_SubstituteDataLayer As SubstituteDataLayer
@@ -1175,7 +1175,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         End Get
     End Property
 
-    Protected Overridable ReadOnly Property SelectedItem As Core.Item
+    Protected Overridable ReadOnly Property SelectedItem As Item
         Get
             Return m_SelectedItem
         End Get

@@ -23,6 +23,32 @@ Namespace Processes
 
         End Sub
         ''' <summary>
+        ''' Authenticates the cashier named in a log-on request. The request is refused when no
+        ''' cashier has that number and password, or when the cashier lacks the requested rights.
+        ''' </summary>
+        Protected Overridable Sub OnLogonRequested(ByVal e As LogOnEventArgs)
+
+            Me.m_AuthenticatedUser = Nothing
+            Dim user As Cashier = Me.PerformDatabaseAuthentication(e)
+            If user Is Nothing Then
+                e.Cancel = True
+                Return
+            End If
+
+            Dim isManager As Boolean = (user.Privileges And UserRights.ManagerRights) = UserRights.ManagerRights
+            Dim isAdministrator As Boolean = (user.Privileges And UserRights.AdministratorRights) = UserRights.AdministratorRights
+            Select Case Me.LogonRights
+                Case LogonRights.Manager : e.Cancel = Not isManager
+                Case LogonRights.Administrator : e.Cancel = Not isAdministrator
+                Case LogonRights.ManagerOrAdministrator : e.Cancel = Not (isManager OrElse isAdministrator)
+            End Select
+            If e.Cancel Then Return
+
+            user.MarkAsAuthenicated()
+            Me.m_AuthenticatedUser = user
+
+        End Sub
+        ''' <summary>
         ''' Performs Database Authentication.
         ''' </summary>
         Private Function PerformDatabaseAuthentication(ByVal e As LogOnEventArgs) As Cashier
@@ -81,11 +107,11 @@ Namespace Processes
 
             ' Hiding the configuration maps to None, which also turns off connection editing.
             ' Otherwise only the primary connection is shown.
-            Return Me.Start(applicationName, rights, owner, If(hideDatabaseConfiguration, DatabaseConnectionTypes.None, DatabaseConnectionTypes.PrimaryRmsDatabaseConnection))
+            Return Me.Start(applicationName, rights, owner, If(hideDatabaseConfiguration, RALVELIX.Common.DatabaseConnectionTypes.None, RALVELIX.Common.DatabaseConnectionTypes.PrimaryRmsDatabaseConnection))
 
         End Function
 
-        Public Function Start(ByVal applicationName As String, ByVal rights As LogonRights, ByVal owner As IWin32Window, ByVal visibleConnections As DatabaseConnectionTypes) As Cashier
+        Public Function Start(ByVal applicationName As String, ByVal rights As LogonRights, ByVal owner As IWin32Window, ByVal visibleConnections As RALVELIX.Common.DatabaseConnectionTypes) As Cashier
 
             ' A Nothing name is stored as empty, so ApplicationName never returns Nothing.
             If applicationName Is Nothing Then
@@ -99,13 +125,13 @@ Namespace Processes
             Me.m_LogonRights = rights
 
             ' Use booleans to improve readability.
-            Dim allowEdit As Boolean = (visibleConnections <> DatabaseConnectionTypes.None)
+            Dim allowEdit As Boolean = (visibleConnections <> RALVELIX.Common.DatabaseConnectionTypes.None)
             ' Editing is allowed whenever any flag is set, while each Show property below follows
             ' its own flag.
-            Dim showCustom As Boolean = visibleConnections.HasFlag(DatabaseConnectionTypes.CustomDatabaseConnections)
-            Dim showHq As Boolean = visibleConnections.HasFlag(DatabaseConnectionTypes.HeadquartersDatabaseConnection)
-            Dim showOffline As Boolean = visibleConnections.HasFlag(DatabaseConnectionTypes.OfflineDatabaseConnection)
-            Dim showPrimary As Boolean = visibleConnections.HasFlag(DatabaseConnectionTypes.PrimaryRmsDatabaseConnection)
+            Dim showCustom As Boolean = visibleConnections.HasFlag(RALVELIX.Common.DatabaseConnectionTypes.CustomDatabaseConnections)
+            Dim showHq As Boolean = visibleConnections.HasFlag(RALVELIX.Common.DatabaseConnectionTypes.HeadquartersDatabaseConnection)
+            Dim showOffline As Boolean = visibleConnections.HasFlag(RALVELIX.Common.DatabaseConnectionTypes.OfflineDatabaseConnection)
+            Dim showPrimary As Boolean = visibleConnections.HasFlag(RALVELIX.Common.DatabaseConnectionTypes.PrimaryRmsDatabaseConnection)
 
             ' Configure which database connections will be available to the End-User.
             Me.LogonForm.AllowDatabaseConnectionEditing = allowEdit

@@ -141,7 +141,7 @@ ByVal connection As DatabaseConnection)
             Dim filter As New DataFilter( _
                 Me.DataMappings.Item("AccountNumber"), _
                 accountNumber, _
-                OperatorType.Equals)
+                OperatorType.Equal)
 
             Dim customers As IList(Of ReadOnlyCustomer) = Me.Query(New DataQuery(filter))
             If customers Is Nothing OrElse customers.Count = 0 Then
@@ -157,7 +157,7 @@ ByVal connection As DatabaseConnection)
             Dim filter As New DataFilter( _
                 Me.DataMappings.Item("Id"), _
                 itemId, _
-                OperatorType.Equals)
+                OperatorType.Equal)
 
             ' Returns Nothing when no customer has this ID.
             Dim customers As IList(Of ReadOnlyCustomer) = Me.Query(New DataQuery(filter))

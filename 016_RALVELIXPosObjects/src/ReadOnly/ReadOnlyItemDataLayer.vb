@@ -177,7 +177,7 @@ ByVal connection As DatabaseConnection)
             Dim filter As New DataFilter( _
                 Me.DataMappings.Item("ItemLookupCode"), _
                 itemLookupCode, _
-                OperatorType.Equals)
+                OperatorType.Equal)
 
             Dim items As IList(Of ReadOnlyItem) = Me.Query(New DataQuery(filter))
             If items Is Nothing OrElse items.Count = 0 Then
@@ -193,7 +193,7 @@ ByVal connection As DatabaseConnection)
             Dim filter As New DataFilter( _
                 Me.DataMappings.Item("Id"), _
                 itemId, _
-                OperatorType.Equals)
+                OperatorType.Equal)
 
             ' Returns Nothing when no item has this ID.
             Dim items As IList(Of ReadOnlyItem) = Me.Query(New DataQuery(filter))

@@ -230,7 +230,7 @@ Namespace RALVELIX.Common
         '''     Opens and closes the connection.
         ''' </summary>
         ''' <returns>True when the connection could be opened.</returns>
-        Public Function TestConnection() As Boolean
+        Public Function TestConnection() As Boolean Implements IInternalDatabaseConnection.TestConnection
 
             ' Disposing the connection closes it. A failure to open propagates as an exception, so
             ' this method never returns False.

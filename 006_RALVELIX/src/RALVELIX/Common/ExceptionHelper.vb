@@ -677,6 +677,21 @@ Namespace RALVELIX.Common
         End Sub
 
         ''' <summary>
+        '''     Throws an <see cref="ArgumentNullException" /> when <paramref name="value" /> is
+        '''     Nothing.
+        ''' </summary>
+        <DebuggerNonUserCode()> _
+        Public Shared Sub ThrowIfObjectNull( _
+         ByVal value As Object, _
+         ByVal argumentName As String, _
+         ByVal type As System.Type)
+
+            If value Is Nothing Then
+                ThrowNullObjectArgumentNullException(argumentName, type)
+            End If
+        End Sub
+
+        ''' <summary>
         '''     Throws an exception for a null object.
         ''' </summary>
         ''' <typeparam name="E">The exception to be thrown.</typeparam>

@@ -32,6 +32,13 @@ Namespace RALVELIX.Common
 
             Dim list As New System.Collections.Generic.List(Of ProcessorInfo)()
 
+            ' Unix has no WMI (Mono's System.Management does not implement it); the kernel's
+            ' /proc/cpuinfo lists the processors there instead.
+            If System.Environment.OSVersion.Platform = System.PlatformID.Unix Then
+                _Instance = New System.Collections.ObjectModel.ReadOnlyCollection(Of ProcessorInfo)(ReadProcCpuInfo())
+                Return
+            End If
+
             Using moc As New System.Management.ManagementObjectSearcher()
 
                 moc.Query = New System.Management.WqlObjectQuery("SELECT maxclockspeed, name, ProcessorId FROM win32_processor")
@@ -79,6 +86,29 @@ Namespace RALVELIX.Common
             _Instance = New System.Collections.ObjectModel.ReadOnlyCollection(Of ProcessorInfo)(list)
 
         End Sub
+
+        ''' <summary>
+        ''' One entry for each "processor" block of /proc/cpuinfo, with its model name and speed in
+        ''' MHz.
+        ''' </summary>
+        Private Shared Function ReadProcCpuInfo() As System.Collections.Generic.List(Of ProcessorInfo)
+            Dim list As New System.Collections.Generic.List(Of ProcessorInfo)()
+            Dim speed As Integer
+            Dim type As String = String.Empty
+            For Each line As String In System.IO.File.ReadAllLines("/proc/cpuinfo")
+                Dim parts As String() = line.Split(New Char() {":"c}, 2)
+                If parts.Length < 2 Then
+                    If type.Length > 0 Then list.Add(New ProcessorInfo(String.Empty, speed, type))
+                    type = String.Empty
+                ElseIf parts(0).Trim() = "model name" Then
+                    type = parts(1).Trim()
+                ElseIf parts(0).Trim() = "cpu MHz" Then
+                    speed = CInt(Double.Parse(parts(1).Trim(), System.Globalization.CultureInfo.InvariantCulture))
+                End If
+            Next
+            If type.Length > 0 Then list.Add(New ProcessorInfo(String.Empty, speed, type))
+            Return list
+        End Function
 
         ''' <summary>
         ''' Gets the processor's speed in MHz

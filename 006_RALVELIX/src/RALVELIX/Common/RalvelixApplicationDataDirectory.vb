@@ -131,6 +131,10 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
                         Return Nothing
                     End If
                 End Try
+            Catch notSupported As PlatformNotSupportedException
+                ' Where the platform has no access control lists (Mono on Unix), the folder is
+                ' created without them.
+                directoryInfo.Create()
             End Try
         End If
         Try
@@ -370,7 +374,7 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
             Catch ex As ArgumentException
             Catch ex As InvalidOperationException
             Catch ex As Security.SecurityException
-            Catch ex As ComponentModel.Win32Exception
+            Catch ex As Win32Exception
             End Try
         Else
             Call TraceHelper.LogException(exception)

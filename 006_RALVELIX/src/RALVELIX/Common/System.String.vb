@@ -110,6 +110,16 @@ Namespace RALVELIX.Common
     End Function
 
     ''' <summary>
+    ''' Returns the whole <c>text</c>, or <see cref="String.Empty">String.Empty</see> when it is Nothing.
+    ''' </summary>
+    <System.Runtime.CompilerServices.Extension()> _
+    Public Function Truncate(ByVal text As String) As String
+
+      Return Truncate(text, -1)
+
+    End Function
+
+    ''' <summary>
     ''' Truncate the length of a string so that it won't exceed its <c>length</c> value.
     ''' This method is forgiving in that if the <c>text</c> argument is longer than the <c>length</c> argument, a truncated value is safely returned.
     ''' </summary>

@@ -1095,7 +1095,7 @@ Namespace RALVELIX.Data
 
         Public Sub ResetBindings(ByVal metadataChanged As Boolean)
             If metadataChanged Then
-                OnListChanged(New ListChangedEventArgs(ListChangedType.PropertyDescriptorChanged, Nothing))
+                OnListChanged(New ListChangedEventArgs(ListChangedType.PropertyDescriptorChanged, DirectCast(Nothing, PropertyDescriptor)))
             End If
 
             ' A Reset with index -1 tells bindings that the whole list changed.
@@ -1476,7 +1476,7 @@ Namespace RALVELIX.Data
         ''' <param name="index">The zero based index of the element to get or set.</param>
         ''' <value>A <typeparamref name="T">type T</typeparamref></value>
         ''' <returns>The element at the specified index.</returns>
-        Public Property Item(ByVal index As Integer) As T Implements IList(Of T).Item
+        Default Public Property Item(ByVal index As Integer) As T Implements IList(Of T).Item
 
             Get
                 Return ActiveList(index)

@@ -55,7 +55,8 @@ Namespace RALVELIX.Data
         Public Sub New(ByVal value As StateName)
             ' StateName and StateCode reparse this text after stripping whitespace, so whatever
             ' ExpandText returns must still match the enum member name once spaces are removed.
-            Me.New(DataUtilities.ExpandText(value.ToString))
+            ' Unknown (listed as Empty) holds no text, so it equals State.Empty.
+            Me.New(If(value = StateName.Unknown, String.Empty, DataUtilities.ExpandText(value.ToString)))
         End Sub
 
         ''' <summary>

@@ -8,7 +8,7 @@ Namespace RALVELIX.RmsInterop
     ''' Obsolete with the error flag set, so any code that references this class fails to compile;
     ''' the private constructor leaves only the shared members usable.
     ''' </summary>
-    <ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
+    <EditorBrowsable(EditorBrowsableState.Never)> _
     <Obsolete("This class is not 64-bit compatible.  Please use method found in the RALVELIX.RmsInterop.RmsMethods class, located " & _
       "in the RALVELIX.RmsInterop.dll assembly.", True)> _
     <SuppressMessage("Microsoft.Naming", "CA1704:IdentifiersShouldBeSpelledCorrectly", MessageId:="Rms", Justification:="Correct spelling.")> _
@@ -121,7 +121,7 @@ Namespace RALVELIX.RmsInterop
                 Return Nothing
             End If
 
-            With ConnectionManager.PrimaryConnection ' <-- Put this into a With, because the primary connection must remain open while the following line runs!
+            With DirectCast(ConnectionManager.PrimaryConnection, IInternalDatabaseConnection) ' <-- Put this into a With, because the primary connection must remain open while the following line runs!
                 ' The COM property takes the timeout as text, formatted here with the application
                 ' culture.
                 conInfo.ConnectTimeout() = .Timeout.ToString(My.Application.Culture)

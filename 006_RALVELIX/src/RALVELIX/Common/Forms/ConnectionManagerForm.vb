@@ -144,7 +144,7 @@ Partial Friend Class ConnectionManagerForm
   ''' These flags are set only here, and they decide which sections ValidateConnectionInformation
   ''' checks. A section whose flag stays False is skipped by that check.
   ''' </summary>
-  Private Sub tcMain_TabIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tcMain.TabIndexChanged
+  Private Sub tcMain_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tcMain.SelectedIndexChanged
     Dim TabControl As TabControl = DirectCast(sender, TabControl)
     If TabControl.SelectedTab Is Me.tabHeadquarters Then
       Me._HeadquartersTabLoaded = True
@@ -213,7 +213,7 @@ Partial Friend Class ConnectionManagerForm
   End Sub
 
   Private Function ValidateConnectionInformation() As Boolean
-    ' Only sections still shown and marked loaded by tcMain_TabIndexChanged are checked, in the
+    ' Only sections still shown and marked loaded by tcMain_SelectedIndexChanged are checked, in the
     ' order store operations, headquarters, offline. The first failure stops the check. Custom
     ' connections are not checked here.
     If Me.tcMain.Contains(Me.tabStoreOperations) Then

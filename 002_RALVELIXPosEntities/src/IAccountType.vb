@@ -1,0 +1,7 @@
+''' <summary>
+''' A customer account type.
+''' </summary>
+Public Interface IAccountType
+    Inherits IEntity
+    Property Description() As String
+End Interface

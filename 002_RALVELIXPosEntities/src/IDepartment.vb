@@ -1,0 +1,6 @@
+''' <summary>
+''' An item department.
+''' </summary>
+Public Interface IDepartment
+    Inherits IItemGroup
+End Interface

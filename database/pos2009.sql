@@ -1,0 +1,307 @@
+-- MariaDB schema of the POS 2009 database: the tables that 013 RALVELIX.Pos.Pos2009 maps.
+-- scripts/start-services loads it into database `pos2009`; the SQL Server stand-in (stubs/SqlServer)
+-- hands the suite's T-SQL to it. Plainest working form: SQL Server types mapped to MariaDB ones
+-- (Bit -> BOOLEAN, Money -> DECIMAL(19,4), NVarChar -> VARCHAR, NText -> LONGTEXT,
+-- UniqueIdentifier -> CHAR(36)), NOT NULL columns with a zero or empty default; a rowversion
+-- column is BINARY(8), set from one sequence by triggers on every insert and update, so that
+-- LINQ to SQL's concurrency check works.
+
+CREATE SEQUENCE rowversion_seq;
+CREATE FUNCTION NEXT_ROWVERSION() RETURNS BINARY(8) NOT DETERMINISTIC
+  RETURN UNHEX(LPAD(HEX(NEXTVAL(rowversion_seq)), 16, '0'));
+
+CREATE TABLE `ItemMessage` (
+  `HQID` INT NOT NULL DEFAULT 0,
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `Title` VARCHAR(30) NOT NULL DEFAULT '',
+  `AgeLimit` SMALLINT NOT NULL DEFAULT 0,
+  `Message` VARCHAR(255) NOT NULL DEFAULT '',
+  `DBTimeStamp` BINARY(8) NULL,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `ItemMessage_DBTimeStamp_insert` BEFORE INSERT ON `ItemMessage` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `ItemMessage_DBTimeStamp_update` BEFORE UPDATE ON `ItemMessage` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `SupplierList` (
+  `MinimumOrder` DOUBLE NOT NULL DEFAULT 0,
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `ItemID` INT NOT NULL DEFAULT 0,
+  `SupplierID` INT NOT NULL DEFAULT 0,
+  `Cost` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `ReorderNumber` VARCHAR(25) NOT NULL DEFAULT '',
+  `MasterPackQuantity` INT NOT NULL DEFAULT 0,
+  `DBTimeStamp` BINARY(8) NULL,
+  `TaxRate` DOUBLE NOT NULL DEFAULT 0,
+  `SupplierDescription` VARCHAR(128) NOT NULL DEFAULT '',
+  `ReceiveItemQuantity` DOUBLE NOT NULL DEFAULT 0,
+  `ReceiveItemCost` DECIMAL(19,4) NULL,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `SupplierList_DBTimeStamp_insert` BEFORE INSERT ON `SupplierList` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `SupplierList_DBTimeStamp_update` BEFORE UPDATE ON `SupplierList` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `Department` (
+  `HQID` INT NOT NULL DEFAULT 0,
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `Name` VARCHAR(30) NOT NULL DEFAULT '',
+  `code` VARCHAR(17) NOT NULL DEFAULT '',
+  `DBTimeStamp` BINARY(8) NULL,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `Active` BOOLEAN NOT NULL DEFAULT 0,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `Department_DBTimeStamp_insert` BEFORE INSERT ON `Department` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `Department_DBTimeStamp_update` BEFORE UPDATE ON `Department` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `Alias` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `ItemID` INT NOT NULL DEFAULT 0,
+  `Alias` VARCHAR(25) NOT NULL DEFAULT '',
+  `DBTimeStamp` BINARY(8) NULL,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `Alias_DBTimeStamp_insert` BEFORE INSERT ON `Alias` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `Alias_DBTimeStamp_update` BEFORE UPDATE ON `Alias` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `PosRole` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `Customized` BOOLEAN NOT NULL DEFAULT 0,
+  `Name` VARCHAR(50) NOT NULL DEFAULT '',
+  `Description` VARCHAR(128) NOT NULL DEFAULT '',
+  `Targets` LONGTEXT NOT NULL DEFAULT '',
+  `QuickpadId` INT NULL,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  `DBTimeStamp` BINARY(8) NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `PosRole_DBTimeStamp_insert` BEFORE INSERT ON `PosRole` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `PosRole_DBTimeStamp_update` BEFORE UPDATE ON `PosRole` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `PosUser` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `Customized` BOOLEAN NOT NULL DEFAULT 0,
+  `Targets` LONGTEXT NOT NULL DEFAULT '',
+  `QuickpadId` INT NULL,
+  `EmployeeId` INT NOT NULL DEFAULT 0,
+  `IsCommission` BOOLEAN NOT NULL DEFAULT 0,
+  `FixedAmount` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PercentOfSale` DOUBLE NOT NULL DEFAULT 0,
+  `PercentOfProfit` DOUBLE NOT NULL DEFAULT 0,
+  `FontSize` TINYINT UNSIGNED NOT NULL DEFAULT 0,
+  `ButtonSize` TINYINT UNSIGNED NOT NULL DEFAULT 0,
+  `TaskPaneAlignment` TINYINT UNSIGNED NOT NULL DEFAULT 0,
+  `ManagerDisplaySettings` LONGTEXT NOT NULL DEFAULT '',
+  `FirstName` VARCHAR(50) NOT NULL DEFAULT '',
+  `LastName` VARCHAR(50) NOT NULL DEFAULT '',
+  `FloorLimit` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `ReturnLimit` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `CashDrawerNumber` SMALLINT NOT NULL DEFAULT 0,
+  `EmailAddress` VARCHAR(255) NOT NULL DEFAULT '',
+  `MaxOverShortAmount` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `MaxOverShortPercent` DOUBLE NOT NULL DEFAULT 0,
+  `OverShortLimitType` INT NOT NULL DEFAULT 0,
+  `Telephone` VARCHAR(30) NOT NULL DEFAULT '',
+  `PasswordReset` BOOLEAN NOT NULL DEFAULT 0,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  `DBTimeStamp` BINARY(8) NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `PosUser_DBTimeStamp_insert` BEFORE INSERT ON `PosUser` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `PosUser_DBTimeStamp_update` BEFORE UPDATE ON `PosUser` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `PosRoleRoleMap` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `RoleId` INT NOT NULL DEFAULT 0,
+  `ChildRoleId` INT NOT NULL DEFAULT 0,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  `DBTimeStamp` BINARY(8) NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `PosRoleRoleMap_DBTimeStamp_insert` BEFORE INSERT ON `PosRoleRoleMap` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `PosRoleRoleMap_DBTimeStamp_update` BEFORE UPDATE ON `PosRoleRoleMap` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `PosUserRoleMap` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `UserId` INT NOT NULL DEFAULT 0,
+  `ChildRoleId` INT NOT NULL DEFAULT 0,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  `DBTimeStamp` BINARY(8) NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `PosUserRoleMap_DBTimeStamp_insert` BEFORE INSERT ON `PosUserRoleMap` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `PosUserRoleMap_DBTimeStamp_update` BEFORE UPDATE ON `PosUserRoleMap` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `Supplier` (
+  `Country` VARCHAR(128) NOT NULL DEFAULT '',
+  `HQID` INT NOT NULL DEFAULT 0,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `State` VARCHAR(64) NOT NULL DEFAULT '',
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `SupplierName` VARCHAR(128) NOT NULL DEFAULT '',
+  `ContactName` VARCHAR(128) NOT NULL DEFAULT '',
+  `Address1` VARCHAR(64) NOT NULL DEFAULT '',
+  `Address2` VARCHAR(64) NOT NULL DEFAULT '',
+  `City` VARCHAR(64) NOT NULL DEFAULT '',
+  `Zip` VARCHAR(16) NOT NULL DEFAULT '',
+  `EmailAddress` VARCHAR(128) NOT NULL DEFAULT '',
+  `WebPageAddress` VARCHAR(128) NOT NULL DEFAULT '',
+  `Code` VARCHAR(60) NOT NULL DEFAULT '',
+  `DBTimeStamp` BINARY(8) NULL,
+  `AccountNumber` VARCHAR(32) NOT NULL DEFAULT '',
+  `TaxNumber` VARCHAR(20) NOT NULL DEFAULT '',
+  `CurrencyID` INT NOT NULL DEFAULT 0,
+  `PhoneNumber` VARCHAR(32) NOT NULL DEFAULT '',
+  `FaxNumber` VARCHAR(32) NOT NULL DEFAULT '',
+  `CustomText1` VARCHAR(30) NOT NULL DEFAULT '',
+  `CustomText2` VARCHAR(30) NOT NULL DEFAULT '',
+  `CustomText3` VARCHAR(30) NOT NULL DEFAULT '',
+  `CustomText4` VARCHAR(30) NOT NULL DEFAULT '',
+  `CustomText5` VARCHAR(30) NOT NULL DEFAULT '',
+  `CustomNumber1` DOUBLE NOT NULL DEFAULT 0,
+  `CustomNumber2` DOUBLE NOT NULL DEFAULT 0,
+  `CustomNumber3` DOUBLE NOT NULL DEFAULT 0,
+  `CustomNumber4` DOUBLE NOT NULL DEFAULT 0,
+  `CustomNumber5` DOUBLE NOT NULL DEFAULT 0,
+  `CustomDate1` DATETIME(3) NULL,
+  `CustomDate2` DATETIME(3) NULL,
+  `CustomDate3` DATETIME(3) NULL,
+  `CustomDate4` DATETIME(3) NULL,
+  `CustomDate5` DATETIME(3) NULL,
+  `Notes` LONGTEXT NOT NULL DEFAULT '',
+  `Terms` VARCHAR(50) NOT NULL DEFAULT '',
+  `MinimumOrderAmount` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `Active` BOOLEAN NOT NULL DEFAULT 0,
+  `POTemplate` INT NOT NULL DEFAULT 0,
+  `ChangeSrc` INT NOT NULL DEFAULT 0,
+  `SyncGUID` CHAR(36) NULL,
+  `CreationDBTimeStamp` BIGINT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `Supplier_DBTimeStamp_insert` BEFORE INSERT ON `Supplier` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `Supplier_DBTimeStamp_update` BEFORE UPDATE ON `Supplier` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TABLE `Item` (
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `DBTimeStamp` BINARY(8) NULL,
+  `ItemLookupCode` VARCHAR(25) NOT NULL DEFAULT '',
+  `Description` VARCHAR(30) NOT NULL DEFAULT '',
+  `ExtendedDescription` LONGTEXT NOT NULL DEFAULT '',
+  `SubDescription1` VARCHAR(30) NOT NULL DEFAULT '',
+  `SubDescription2` VARCHAR(30) NOT NULL DEFAULT '',
+  `SubDescription3` VARCHAR(30) NOT NULL DEFAULT '',
+  `BarcodeFormat` SMALLINT NOT NULL DEFAULT 0,
+  `BinLocation` VARCHAR(20) NOT NULL DEFAULT '',
+  `BlockSalesAfterDate` DATETIME(3) NULL,
+  `BlockSalesBeforeDate` DATETIME(3) NULL,
+  `BlockSalesReason` VARCHAR(30) NOT NULL DEFAULT '',
+  `BlockSalesType` INT NOT NULL DEFAULT 0,
+  `BuydownPrice` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `BuydownQuantity` DOUBLE NOT NULL DEFAULT 0,
+  `ParentQuantity` DOUBLE NOT NULL DEFAULT 0,
+  `CommissionAmount` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `CommissionMaximum` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `CommissionMode` INT NOT NULL DEFAULT 0,
+  `CommissionPercentProfit` FLOAT NOT NULL DEFAULT 0,
+  `CommissionPercentSale` FLOAT NOT NULL DEFAULT 0,
+  `Consignment` BOOLEAN NOT NULL DEFAULT 0,
+  `Content` LONGTEXT NOT NULL DEFAULT '',
+  `Cost` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `DateCreated` DATETIME(3) NULL,
+  `DoNotOrder` BOOLEAN NOT NULL DEFAULT 0,
+  `FoodStampable` BOOLEAN NOT NULL DEFAULT 0,
+  `HQID` INT NOT NULL DEFAULT 0,
+  `Inactive` BOOLEAN NOT NULL DEFAULT 0,
+  `ItemNotDiscountable` BOOLEAN NOT NULL DEFAULT 0,
+  `ItemType` SMALLINT NOT NULL DEFAULT 0,
+  `LastCost` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `LastReceived` DATETIME(3) NULL,
+  `LastSold` DATETIME(3) NULL,
+  `LastUpdated` DATETIME(3) NOT NULL DEFAULT CURRENT_TIMESTAMP(3),
+  `MSRP` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `Notes` LONGTEXT NOT NULL DEFAULT '',
+  `PictureName` VARCHAR(50) NOT NULL DEFAULT '',
+  `Price` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PriceA` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PriceB` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PriceC` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PriceLowerBound` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `PriceMustBeEntered` BOOLEAN NOT NULL DEFAULT 0,
+  `PriceUpperBound` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `Quantity` DOUBLE NOT NULL DEFAULT 0,
+  `QuantityCommitted` DOUBLE NOT NULL DEFAULT 0,
+  `QuantityEntryNotAllowed` BOOLEAN NOT NULL DEFAULT 0,
+  `ReorderPoint` DOUBLE NOT NULL DEFAULT 0,
+  `ReplacementCost` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `RestockLevel` DOUBLE NOT NULL DEFAULT 0,
+  `SaleEndDate` DATETIME(3) NULL,
+  `SalePrice` DECIMAL(19,4) NOT NULL DEFAULT 0,
+  `SaleStartDate` DATETIME(3) NULL,
+  `SaleType` INT NOT NULL DEFAULT 0,
+  `SerialNumberCount` INT NOT NULL DEFAULT 0,
+  `SubCategoryID` INT NOT NULL DEFAULT 0,
+  `TagAlongQuantity` DOUBLE NOT NULL DEFAULT 0,
+  `TareWeight` DOUBLE NOT NULL DEFAULT 0,
+  `TareWeightPercent` DOUBLE NOT NULL DEFAULT 0,
+  `Taxable` BOOLEAN NOT NULL DEFAULT 0,
+  `UnitOfMeasure` VARCHAR(4) NOT NULL DEFAULT '',
+  `UsuallyShip` VARCHAR(255) NOT NULL DEFAULT '',
+  `WebItem` BOOLEAN NOT NULL DEFAULT 0,
+  `Weight` DOUBLE NOT NULL DEFAULT 0,
+  `CategoryID` INT NULL,
+  `DepartmentID` INT NULL,
+  `TaxID` INT NULL,
+  `MessageID` INT NULL,
+  `ParentItem` INT NULL,
+  `SupplierID` INT NULL,
+  `QuantityDiscountID` INT NULL,
+  `SaleScheduleID` INT NULL,
+  `BlockSalesScheduleID` INT NULL,
+  `TagAlongItem` INT NULL,
+  PRIMARY KEY (`ID`)
+);
+
+CREATE TRIGGER `Item_DBTimeStamp_insert` BEFORE INSERT ON `Item` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `Item_DBTimeStamp_update` BEFORE UPDATE ON `Item` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+

@@ -1,0 +1,117 @@
+Imports System.IO
+Imports RALVELIX.Common
+
+''' <summary>
+''' Connection Manager job: the saved connections of this machine. Each test puts the machine's
+''' saved file back afterwards.
+''' </summary>
+<Collection("Machine state")>
+Public Class ConnectionManagerTests
+    Implements IDisposable
+
+    Private ReadOnly _SavedFile As Byte()
+
+    Public Sub New()
+        If File.Exists(ConnectionManager.ConnectionsFilePath) Then _SavedFile = File.ReadAllBytes(ConnectionManager.ConnectionsFilePath)
+        ConnectionManager.Reload()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _SavedFile Is Nothing Then
+            File.Delete(ConnectionManager.ConnectionsFilePath)
+        Else
+            File.WriteAllBytes(ConnectionManager.ConnectionsFilePath, _SavedFile)
+        End If
+        ConnectionManager.Reload()
+    End Sub
+
+    <Fact>
+    Public Sub SavedConnectionIsEncryptedOnDiskAndReadBack()
+        Dim primary As IInternalDatabaseConnection = ConnectionManager.PrimaryConnection
+        primary.Server = "storeserver"
+        primary.PortNumber = 1500
+        primary.DatabaseName = "storedb"
+        primary.UserName = "clerk"
+        primary.Password = "S3cret-Pa55"
+
+        ConnectionManager.Save()
+
+        Dim onDisk As String = Text.Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(ConnectionManager.ConnectionsFilePath))
+        Assert.DoesNotContain("S3cret-Pa55", onDisk)
+        Assert.DoesNotContain("storeserver", onDisk)
+        ' Saving leaves the live connection usable.
+        Assert.Equal("S3cret-Pa55", primary.Password)
+
+        ConnectionManager.Reload()
+        Assert.NotSame(primary, ConnectionManager.PrimaryConnection)
+        Assert.Equal("Data Source=storeserver,1500;Initial Catalog=storedb;User ID=clerk;Password=S3cret-Pa55;Connect Timeout=15",
+                     ConnectionManager.PrimaryConnection.GenerateConnectionString())
+    End Sub
+
+    <Fact>
+    Public Sub UnsavedDefaultsPointAtTheSettingsServer()
+        File.Delete(ConnectionManager.ConnectionsFilePath)
+        ConnectionManager.Reload()
+
+        Assert.Contains("Initial Catalog=rmsstore", ConnectionManager.PrimaryConnection.GenerateConnectionString())
+        Assert.Contains("Initial Catalog=rmshq", ConnectionManager.HeadquartersConnection.GenerateConnectionString())
+        Assert.False(ConnectionManager.OfflineConnection.IsDefined)
+        Assert.Empty(ConnectionManager.CustomConnections)
+    End Sub
+
+    <Fact>
+    Public Sub BuiltInConnectionCannotBeRenamed()
+        Dim headquarters As IInternalDatabaseConnection = ConnectionManager.HeadquartersConnection
+        Assert.Throws(Of NotSupportedException)(Sub() headquarters.ConnectionName = "Other")
+        Assert.Equal("Headquarters", headquarters.ConnectionName)
+    End Sub
+
+    <Fact>
+    Public Sub IntegratedSecurityAndLocalServerFormTheConnectionString()
+        Dim offline As IInternalDatabaseConnection = ConnectionManager.OfflineConnection
+        offline.Server = "LOCAL"
+        offline.DatabaseName = "offlinedb"
+        offline.UseIntegratedSecurity = True
+        offline.UserName = "ignored"
+
+        Assert.Equal("Data Source=(local);Initial Catalog=offlinedb;Integrated Security=True;Connect Timeout=15",
+                     ConnectionManager.OfflineConnection.GenerateConnectionString())
+    End Sub
+
+    <Fact>
+    Public Sub TimeoutTextOutsideTheRangeIsRejected()
+        Assert.Equal(30, DatabaseConnection.ParseTimeout(" 30 "))
+        Assert.Equal(-1, DatabaseConnection.ParseTimeout("0"))
+        Assert.Equal(-1, DatabaseConnection.ParseTimeout("1000000000"))
+        Assert.Equal(-1, DatabaseConnection.ParseTimeout("abc"))
+    End Sub
+
+    <Fact>
+    Public Sub OkValidatesTheHeadquartersTabOnceItWasShown()
+        DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName = String.Empty
+        Dim messages As New List(Of String)
+
+        DialogDriver.WhenShown(
+            Function(f) f.Name = "ConnectionManagerForm",
+            Sub(form)
+                Dim tabs As TabControl = DialogDriver.Find(Of TabControl)(form, "tcMain")
+                tabs.SelectedTab = DialogDriver.Find(Of TabPage)(form, "tabHeadquarters")
+                DialogDriver.WhenShown(
+                    Function(f) f IsNot form AndAlso f.Text = "Missing Information",
+                    Sub(box)
+                        messages.Add(DialogDriver.Find(Of Label)(box, "lblMessageText").Text)
+                        DialogDriver.Find(Of Button)(box, "button1").PerformClick()
+                        form.BeginInvoke(New Action(Sub() DialogDriver.Find(Of Button)(form, "btnCancel").PerformClick()))
+                    End Sub)
+                DialogDriver.Find(Of Button)(form, "btnOK").PerformClick()
+            End Sub)
+
+        Dim result As DialogResult = ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.All)
+
+        Assert.Equal(DialogResult.Cancel, result)
+        Assert.Equal({"Please enter the name of the database."}, messages)
+        ' Cancel drops the unsaved change.
+        Assert.Equal("rmshq", DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName)
+    End Sub
+
+End Class

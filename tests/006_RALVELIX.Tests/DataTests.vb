@@ -1,0 +1,62 @@
+Imports System.ComponentModel
+Imports RALVELIX.Data
+
+''' <summary>
+''' Binding list view (string filter and sort) and State parsing jobs.
+''' </summary>
+Public Class DataTests
+
+    Public Class Widget
+        Public Property Name As String
+        Public Property Color As String
+    End Class
+
+    Private Shared Function Widgets() As RalvelixBindingListView(Of Widget)
+        Dim view As New RalvelixBindingListView(Of Widget)
+        view.AddRange({New Widget With {.Name = "bolt", .Color = "red"},
+                       New Widget With {.Name = "axle", .Color = "blue"},
+                       New Widget With {.Name = "cog", .Color = "green"},
+                       New Widget With {.Name = "nut", .Color = "red"}})
+        Return view
+    End Function
+
+    <Fact>
+    Public Sub StringFilterDropsMatchingItemsAndSortOrdersTheRest()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+
+        view.Filter = "([Color]<>'red') AND ([Name]<>'axle')"
+        view.ApplySort("Name", ListSortDirection.Descending)
+
+        Assert.Equal({"cog"}, view.Select(Function(w) w.Name).ToArray())
+        view.RemoveFilter()
+        Assert.Equal({"nut", "cog", "bolt", "axle"}, view.Select(Function(w) w.Name).ToArray())
+        Assert.Equal(4, view.OriginalList.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SortingByAnUnknownPropertyIsRefused()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        Assert.Throws(Of ArgumentException)(Sub() view.ApplySort("Weight", ListSortDirection.Ascending))
+    End Sub
+
+    <Fact>
+    Public Sub StatesParseFromNamesAndCodesAndFormat()
+        Dim newYork As State = State.Parse("New York")
+        Assert.Equal(StateCode.NY, newYork.StateCode)
+        Assert.Equal("New York", newYork.ToString("long"))
+        Assert.Equal("NY", newYork.ToString())
+        Assert.True(newYork = State.Parse("ny", True))
+        Assert.Equal("Prince Edward Island", New State(StateCode.PE).ToLongStateString())
+        Assert.Equal(StateName.Quebec, CType(State.Parse("QC"), StateName))
+    End Sub
+
+    <Fact>
+    Public Sub UnknownStatesAreEmptyOrRefused()
+        Assert.Throws(Of FormatException)(Function() State.Parse("Atlantis"))
+        Assert.Throws(Of FormatException)(Function() State.Parse("ny"))
+        Assert.True(New State(StateName.Unknown) = State.Empty)
+        Assert.Equal(StateCode.Unknown, New State("z2").StateCode)
+        Assert.Equal("z2", New State("z2").ToString())
+    End Sub
+
+End Class

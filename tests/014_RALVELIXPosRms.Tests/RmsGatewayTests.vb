@@ -1,0 +1,136 @@
+Imports System.Data.Linq
+Imports System.Data.SqlClient
+
+''' <summary>
+''' The "RMS" gateway through the SQL Server stand-in (127.0.0.1,14330, database rmsstore).
+''' </summary>
+Public Class RmsGatewayTests
+
+    Private Shared Function OpenStore() As SqlConnection
+        Return New SqlConnection(My.Settings.StoreConnectionString)
+    End Function
+
+    <Fact>
+    Public Sub CreatesEditsAndDeletesAnItemWithAliasAndSupplier()
+        Dim code As String = "T" & DateTime.Now.Ticks.ToString().Substring(8)
+        Dim itemId As Integer
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim supplier As ISupplier = data.CreateInstance(Of ISupplier)()
+            supplier.SupplierName = "Supplier " & code
+            supplier.Code = code
+            data.InsertEntity(supplier)
+
+            Dim item As IItem = data.CreateInstance(Of IItem)()
+            item.ItemLookupCode = code
+            item.Description = "Test item"
+            item.Price = 2.5D
+            Dim itemAlias As IItemAlias = data.CreateInstance(Of IItemAlias)()
+            itemAlias.Alias = code & "A"
+            item.Aliases.Add(itemAlias)
+            Dim entry As ISupplierListEntry = data.CreateInstance(Of ISupplierListEntry)()
+            entry.Supplier = supplier
+            entry.Cost = 1.25D
+            item.Suppliers.Add(entry)
+            data.InsertEntity(item)
+            data.CommitChanges()
+            Assert.False(item.IsNew)
+            itemId = item.Id
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim item As IItem = data.ListEntities(Of IItem)().Single(Function(i) i.Id = itemId)
+            Assert.Equal(code & "A", item.Aliases.Single().Alias)
+            Assert.Equal(1.25D, item.Suppliers.Single().Cost)
+            Assert.Equal(code, item.Suppliers.Single().Supplier.Code)
+            Assert.NotNull(data.ListEntities(Of ICustomer)().ToList())
+            item.Price = 3.75D
+            data.CommitChanges()
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim item As IItem = data.ListEntities(Of IItem)().Single(Function(i) i.Id = itemId)
+            Assert.Equal(3.75D, item.Price)
+            For Each a As IItemAlias In item.Aliases.ToList()
+                data.DeleteEntity(a)
+            Next
+            For Each s As ISupplierListEntry In item.Suppliers.ToList()
+                data.DeleteEntity(s)
+            Next
+            data.DeleteEntity(item)
+            data.CommitChanges()
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", True)
+            Assert.DoesNotContain(data.ListEntities(Of IItem)(), Function(i) i.Id = itemId)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConcurrentEditIsRefusedByTheRowVersion()
+        Dim code As String = "C" & DateTime.Now.Ticks.ToString().Substring(8)
+        Dim itemId As Integer
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim item As IItem = data.CreateInstance(Of IItem)()
+            item.ItemLookupCode = code
+            item.Description = "Concurrency"
+            data.InsertEntity(item)
+            data.CommitChanges()
+            itemId = item.Id
+        End Using
+
+        Using first As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False),
+              second As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim a As IItem = first.ListEntities(Of IItem)().Single(Function(i) i.Id = itemId)
+            Dim b As IItem = second.ListEntities(Of IItem)().Single(Function(i) i.Id = itemId)
+            a.Description = "First edit"
+            first.CommitChanges()
+            b.Description = "Second edit"
+            Assert.Throws(Of ChangeConflictException)(Sub() second.CommitChanges())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnknownProviderNameIsRefused()
+        Assert.Throws(Of ArgumentException)(Function() PosGateway.CreatePosDataLayer(OpenStore(), "NOSUCH", False))
+    End Sub
+End Class
+
+''' <summary>
+''' The save hooks of the RMS data context: each record is prepared before it is written, and an
+''' edit is written.
+''' </summary>
+Public Class RmsSaveHookTests
+
+    <Fact>
+    Public Sub CurrencyEditIsWritten()
+        Dim currencyId As Integer
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(New SqlConnection(My.Settings.StoreConnectionString), "RMS", False)
+            Dim currency As ICurrency = data.CreateInstance(Of ICurrency)()
+            currency.Code = "TST"
+            currency.Description = "Test currency"
+            data.InsertEntity(currency)
+            data.CommitChanges()
+            currencyId = currency.Id
+            currency.Description = "Edited currency"
+            data.CommitChanges()
+        End Using
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(New SqlConnection(My.Settings.StoreConnectionString), "RMS", True)
+            Assert.Equal("Edited currency", data.ListEntities(Of ICurrency)().Single(Function(c) c.Id = currencyId).Description)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PhysicalInventoryIsPreparedBeforeItIsSaved()
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(New SqlConnection(My.Settings.StoreConnectionString), "RMS", False)
+            Dim count As IPhysicalInventory = data.CreateInstance(Of IPhysicalInventory)()
+            count.Code = New String("C"c, 20)
+            count.Description = "Count"
+            data.InsertEntity(count)
+            data.CommitChanges()
+            Assert.Equal(17, count.Code.Length)
+            count.Code = New String("D"c, 20)
+            data.CommitChanges()
+            Assert.Equal(New String("D"c, 17), count.Code)
+        End Using
+    End Sub
+End Class
