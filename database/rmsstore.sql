@@ -49,7 +49,6 @@ CREATE TABLE `Cashier` (
   `MaxOverShortPercent` DOUBLE NOT NULL DEFAULT 0,
   `OverShortLimitType` INT NOT NULL DEFAULT 0,
   `Telephone` VARCHAR(30) NOT NULL DEFAULT '',
-  `FailedLogonAttemps` INT NOT NULL DEFAULT 0,
   PRIMARY KEY (`ID`)
 );
 
@@ -862,10 +861,15 @@ CREATE TABLE `ShippingCarrier` (
   `TrackingURL` VARCHAR(255) NOT NULL DEFAULT '',
   `ShippingURL` VARCHAR(255) NOT NULL DEFAULT '',
   `LastUpdated` DATETIME(3) NULL,
+  `DBTimeStamp` BINARY(8) NULL,
   `HQID` INT NOT NULL DEFAULT 0,
   `Code` VARCHAR(17) NOT NULL DEFAULT '',
   PRIMARY KEY (`ID`)
 );
+
+CREATE TRIGGER `ShippingCarrier_DBTimeStamp_insert` BEFORE INSERT ON `ShippingCarrier` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
+
+CREATE TRIGGER `ShippingCarrier_DBTimeStamp_update` BEFORE UPDATE ON `ShippingCarrier` FOR EACH ROW SET NEW.`DBTimeStamp` = NEXT_ROWVERSION();
 
 CREATE TABLE `ShippingService` (
   `ID` INT NOT NULL AUTO_INCREMENT,

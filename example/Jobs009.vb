@@ -25,9 +25,7 @@ Partial Public Class Jobs
     ''' </summary>
     Public Shared Sub Job_LicenseParser()
         Dim form As New Form With {.Text = "Scan a driver's license", .Width = 520, .Height = 420}
-#Disable Warning BC40000
         Dim box As New LicenseParserControl With {.Dock = DockStyle.Top}
-#Enable Warning BC40000
         Dim fields As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True}
         AddHandler box.LicenseParsed, Sub(sender, e)
                                           Dim license As IDriversLicense = e.DriversLicense

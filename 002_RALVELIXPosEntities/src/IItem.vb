@@ -29,6 +29,7 @@ Public Interface IItem
     Property DoNotOrder() As Boolean
     Property ExtendedDescription() As String
     Property FoodStampable() As Boolean
+    ReadOnly Property HQId() As Integer
     Property Inactive() As Boolean
     Property ItemLookupCode() As String
     Property ItemNotDiscountable() As Boolean

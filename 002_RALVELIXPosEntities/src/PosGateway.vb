@@ -3,11 +3,13 @@ Imports System.Data
 ''' <summary>
 ''' Creates the data gateway that serves a provider name: "RMS" the store database, "RMSHQ" the
 ''' headquarters database, "POS2009" the POS 2009 database.
+''' An empty name, as the RMS-style editors pass when none is given, serves the store database.
 ''' </summary>
 Public NotInheritable Class PosGateway
 
     Private Shared ReadOnly _Providers As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
         {"RMS", "RALVELIX.Pos.Rms.RmsDataGateway, RALVELIXPosRms"},
+        {"", "RALVELIX.Pos.Rms.RmsDataGateway, RALVELIXPosRms"},
         {"RMSHQ", "RALVELIX.Pos.RmsHeadquarters.RmsHqDataGateway, RALVELIXPos"},
         {"POS2009", "RALVELIX.Pos.Pos2009.Pos2009DataGateway, RALVELIXPosPos2009"}}
 

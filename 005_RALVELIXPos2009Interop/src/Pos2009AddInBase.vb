@@ -106,8 +106,9 @@ Public MustInherit Class Pos2009AddInBase
         Return CachedPosApplication.QueryInterface(Of ISqlConnectionProvider)()
     End Function
     Protected Overridable Function QueryInterfaceInternal(Of T As {Class, IHostToAddInView})() As T
-        ' Fields are tested rather than the lazy properties, so a query never creates a provider;
-        ' a kind the add-in never used gives Nothing.
+        ' Fields are tested rather than the lazy properties, so a query creates no menu or task
+        ' provider; a kind the add-in never used gives Nothing. The status bar's provider is handed
+        ' out, made if need be, whenever the add-in takes part in the status bar.
         If GetType(T).Equals(GetType(IExposedTasks)) AndAlso _ExposedTaskProvider IsNot Nothing Then
             Return CType(ExposedTaskProvider, T)
         ElseIf GetType(T).Equals(GetType(IFunctionMenuProvider)) AndAlso _PosViewFunctionMenuProvider IsNot Nothing Then
@@ -117,7 +118,7 @@ Public MustInherit Class Pos2009AddInBase
             ' generic type T.
             Return CType(CObj(_ManagerViewMenuProvider), T)
         ElseIf GetType(T).Equals(GetType(IStatusBarPanelProvider)) AndAlso StatusBarPanelEnabled Then
-            Return CType(CObj(_StatusBarPanelProvider), T)
+            Return CType(CObj(StatusBarPanelProvider), T)
         Else
             Return Nothing
         End If

@@ -487,19 +487,19 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
 
 #Region "Properties"
 
-    Protected ReadOnly Property Connection As System.Data.IDbConnection
+    Protected ReadOnly Property Connection As System.Data.IDbConnection Implements IEntityEditor.Connection
         Get
             Return Me._Connection
         End Get
     End Property
 
-    Protected ReadOnly Property DatabaseConnection As RALVELIX.Common.DatabaseConnection
+    Protected ReadOnly Property DatabaseConnection As RALVELIX.Common.DatabaseConnection Implements IEntityEditor.DatabaseConnection
         Get
             Return Me._DatabaseConnection
         End Get
     End Property
 
-    Protected ReadOnly Property DataContextProviderName As String
+    Protected ReadOnly Property DataContextProviderName As String Implements IEntityEditor.DataContextProviderName
         Get
             Return Me._ProviderName
         End Get
@@ -514,7 +514,7 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
         End Get
     End Property
 
-    Protected Overridable ReadOnly Property EditorDataContext As IPosDataContext
+    Protected Overridable ReadOnly Property EditorDataContext As IPosDataContext Implements IEntityEditor.EditorDataContext
         Get
             ' The lock makes concurrent first access create exactly one context. The created
             ' context is registered for disposal with this editor.

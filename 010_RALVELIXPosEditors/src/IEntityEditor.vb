@@ -37,6 +37,10 @@ Public Interface IEntityEditor(Of TEntity As {Class, IEntity}, TLookupSubset As 
     ''' Opens editor as a Search/Lookup window.
     ''' </summary>
     Function LookupEntities(ByVal options As LookupOptions, ByVal parent As System.Windows.Forms.IWin32Window, ByVal initialSelections As IEnumerable(Of TEntity)) As ReadOnlyCollection(Of TEntity)
+
+    Function LookupEntities(ByVal options As LookupOptions, ByVal defaultSortProperty As String) As ReadOnlyCollection(Of TEntity)
+    Function LookupEntities(ByVal options As LookupOptions, ByVal parent As System.Windows.Forms.IWin32Window, ByVal defaultSortProperty As String) As ReadOnlyCollection(Of TEntity)
+    Function LookupEntities(ByVal options As LookupOptions, ByVal parent As System.Windows.Forms.IWin32Window, ByVal initialSelections As IEnumerable(Of TEntity), ByVal defaultSortProperty As String) As ReadOnlyCollection(Of TEntity)
 End Interface
 
 <Flags()> _

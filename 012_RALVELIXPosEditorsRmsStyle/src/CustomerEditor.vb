@@ -390,7 +390,7 @@ Public Class CustomerEditor
         ' cashier and sales rep editors are parented to this editor. Each one is disposed when
         ' the lookup closes.
         Using editor As New AccountTypeEditor(Connection, DataContextProviderName)
-            e.Selection = editor.LookupEntities(LookupOptions.DisplayAsDialog, Nothing, editSet).FirstOrDefault
+            e.Selection = editor.LookupEntities(LookupOptions.AllowSelection, Nothing, editSet).FirstOrDefault
         End Using
     End Sub
 
@@ -399,7 +399,7 @@ Public Class CustomerEditor
         Dim editSet As IEnumerable(Of ICashier) = Nothing
         If e.Selection IsNot Nothing Then editSet = New ICashier() {e.Selection}
         Using editor As New CashierEditor(Me)
-            e.Selection = editor.LookupEntities(LookupOptions.DisplayAsDialog, Nothing, editSet).FirstOrDefault
+            e.Selection = editor.LookupEntities(LookupOptions.AllowSelection, Nothing, editSet).FirstOrDefault
         End Using
     End Sub
 
@@ -408,7 +408,7 @@ Public Class CustomerEditor
         Dim editSet As IEnumerable(Of ISalesRep) = Nothing
         If e.Selection IsNot Nothing Then editSet = New ISalesRep() {e.Selection}
         Using editor As New SalesRepEditor(Me)
-            e.Selection = editor.LookupEntities(LookupOptions.DisplayAsDialog, Nothing, editSet).FirstOrDefault
+            e.Selection = editor.LookupEntities(LookupOptions.AllowSelection, Nothing, editSet).FirstOrDefault
         End Using
     End Sub
 

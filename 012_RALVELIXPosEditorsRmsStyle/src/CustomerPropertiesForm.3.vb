@@ -260,69 +260,69 @@ Partial Public Class CustomerPropertiesForm
         ' Captions are requested for all fifteen custom fields. Only fields that get a
         ' non-empty caption have their label shown and their editor enabled; the others keep
         ' their designer state.
-        Dim lookupEventArgs As LookupListEventArgs(Of CustomCaptionStyle(), ICustomCaption) = New LookupListEventArgs(Of CustomCaptionStyle(), ICustomCaption)(New CustomCaptionStyle() {CustomCaptionStyle.CustomDate1, CustomCaptionStyle.CustomDate2, CustomCaptionStyle.CustomDate3, CustomCaptionStyle.CustomDate4, CustomCaptionStyle.CustomDate5, CustomCaptionStyle.CustomNumber1, CustomCaptionStyle.CustomNumber2, CustomCaptionStyle.CustomNumber3, CustomCaptionStyle.CustomNumber4, CustomCaptionStyle.CustomNumber5, CustomCaptionStyle.CustomText1, CustomCaptionStyle.CustomText2, CustomCaptionStyle.CustomText3, CustomCaptionStyle.CustomText4, CustomCaptionStyle.CustomText5})
+        Dim lookupEventArgs As LookupListEventArgs(Of CustomCaptionStyle(), ICustomCaption) = New LookupListEventArgs(Of CustomCaptionStyle(), ICustomCaption)(New CustomCaptionStyle() {CustomCaptionStyle.CustomerCustomDate1, CustomCaptionStyle.CustomerCustomDate2, CustomCaptionStyle.CustomerCustomDate3, CustomCaptionStyle.CustomerCustomDate4, CustomCaptionStyle.CustomerCustomDate5, CustomCaptionStyle.CustomerCustomNumber1, CustomCaptionStyle.CustomerCustomNumber2, CustomCaptionStyle.CustomerCustomNumber3, CustomCaptionStyle.CustomerCustomNumber4, CustomCaptionStyle.CustomerCustomNumber5, CustomCaptionStyle.CustomerCustomText1, CustomCaptionStyle.CustomerCustomText2, CustomCaptionStyle.CustomerCustomText3, CustomCaptionStyle.CustomerCustomText4, CustomCaptionStyle.CustomerCustomText5})
         Me.OnListingCustomCaptions(lookupEventArgs)
         Dim customCaption As ICustomCaption
         For Each customCaption In lookupEventArgs.Results
             If String.IsNullOrEmpty(customCaption.Caption) Then Continue For
             Select Case customCaption.Style
-                Case CustomCaptionStyle.CustomDate1
+                Case CustomCaptionStyle.CustomerCustomDate1
                     lblCustomDate1.Text = customCaption.Caption
                     lblCustomDate1.Visible = True
                     rdtpCustomDate1.Enabled = True
-                Case CustomCaptionStyle.CustomDate2
+                Case CustomCaptionStyle.CustomerCustomDate2
                     lblCustomDate2.Text = customCaption.Caption
                     lblCustomDate2.Visible = True
                     rdtpCustomDate2.Enabled = True
-                Case CustomCaptionStyle.CustomDate3
+                Case CustomCaptionStyle.CustomerCustomDate3
                     lblCustomDate3.Text = customCaption.Caption
                     lblCustomDate3.Visible = True
                     rdtpCustomDate3.Enabled = True
-                Case CustomCaptionStyle.CustomDate4
+                Case CustomCaptionStyle.CustomerCustomDate4
                     lblCustomDate4.Text = customCaption.Caption
                     lblCustomDate4.Visible = True
                     rdtpCustomDate4.Enabled = True
-                Case CustomCaptionStyle.CustomDate5
+                Case CustomCaptionStyle.CustomerCustomDate5
                     lblCustomDate5.Text = customCaption.Caption
                     lblCustomDate5.Visible = True
                     rdtpCustomDate5.Enabled = True
-                Case CustomCaptionStyle.CustomNumber1
+                Case CustomCaptionStyle.CustomerCustomNumber1
                     lblCustomNumber1.Text = customCaption.Caption
                     lblCustomNumber1.Visible = True
                     rtxtCustomNumber1.Enabled = True
-                Case CustomCaptionStyle.CustomNumber2
+                Case CustomCaptionStyle.CustomerCustomNumber2
                     lblCustomNumber2.Text = customCaption.Caption
                     lblCustomNumber2.Visible = True
                     rtxtCustomNumber2.Enabled = True
-                Case CustomCaptionStyle.CustomNumber3
+                Case CustomCaptionStyle.CustomerCustomNumber3
                     lblCustomNumber3.Text = customCaption.Caption
                     lblCustomNumber3.Visible = True
                     rtxtCustomNumber3.Enabled = True
-                Case CustomCaptionStyle.CustomNumber4
+                Case CustomCaptionStyle.CustomerCustomNumber4
                     lblCustomNumber4.Text = customCaption.Caption
                     lblCustomNumber4.Visible = True
                     rtxtCustomNumber4.Enabled = True
-                Case CustomCaptionStyle.CustomNumber5
+                Case CustomCaptionStyle.CustomerCustomNumber5
                     lblCustomNumber5.Text = customCaption.Caption
                     lblCustomNumber5.Visible = True
                     rtxtCustomNumber5.Enabled = True
-                Case CustomCaptionStyle.CustomText1
+                Case CustomCaptionStyle.CustomerCustomText1
                     lblCustomText1.Text = customCaption.Caption
                     lblCustomText1.Visible = True
                     txtCustomText1.Enabled = True
-                Case CustomCaptionStyle.CustomText2
+                Case CustomCaptionStyle.CustomerCustomText2
                     lblCustomText2.Text = customCaption.Caption
                     lblCustomText2.Visible = True
                     txtCustomText2.Enabled = True
-                Case CustomCaptionStyle.CustomText3
+                Case CustomCaptionStyle.CustomerCustomText3
                     lblCustomText3.Text = customCaption.Caption
                     lblCustomText3.Visible = True
                     txtCustomText3.Enabled = True
-                Case CustomCaptionStyle.CustomText4
+                Case CustomCaptionStyle.CustomerCustomText4
                     lblCustomText4.Text = customCaption.Caption
                     lblCustomText4.Visible = True
                     txtCustomText4.Enabled = True
-                Case CustomCaptionStyle.CustomText5
+                Case CustomCaptionStyle.CustomerCustomText5
                     lblCustomText5.Text = customCaption.Caption
                     lblCustomText5.Visible = True
                     txtCustomText5.Enabled = True

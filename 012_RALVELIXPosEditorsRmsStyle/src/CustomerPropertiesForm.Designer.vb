@@ -362,7 +362,7 @@ Partial Class CustomerPropertiesForm
         Me.scmbState.MaxLength = 20
         Me.scmbState.Name = "scmbState"
         Me.scmbState.Size = New System.Drawing.Size(100, 21)
-        Me.scmbState.StateFormat = RALVELIX.Common.Forms.StateDisplayMode.Full
+        Me.scmbState.StateFormat = RALVELIX.Common.Forms.StateDisplayMode.Long
         Me.scmbState.TabIndex = 8
         '
         'txtEmailAddress

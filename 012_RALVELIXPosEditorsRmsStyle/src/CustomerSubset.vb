@@ -11,7 +11,7 @@ Imports RALVELIX.Pos.Rms
 ''' Read-only snapshot of a customer row. The setters are Friend, so only code in this assembly
 ''' fills the fields. Identity is the Id alone.
 ''' </summary>
-<Table(Name:="Item")> _
+<Table(Name:="Customer")> _
 Public Class CustomerSubset
     Implements IEntity
 

@@ -295,12 +295,13 @@ Public Class ItemEditor
         ' First() throws when the configuration table has no rows, so at least one configuration
         ' row is required before any item can be edited. The Select is an identity projection.
         Dim useCustomerTax As Boolean = EditorDataContext.RetrieveDataLayer(Of IConfiguration) _
-        ().Select(Function(c) c).First().TaxBasis = TaxScheduleBasis.Customer
+        ().Select(Function(c) c).First().TaxBasis = TaxScheduleBasis.PerCustomer
 
         ' The same properties form instance is reused for every item. Item and UseCustomerTax are
         ' therefore set again before each ShowDialog.
         ItemPropertiesForm.Item = item
         ItemPropertiesForm.UseCustomerTax = useCustomerTax
+        ItemPropertiesForm.PictureDirectory = RmsRegistrySettings.RmsPicturesPath
 
         Dim result As DialogResult = ItemPropertiesForm.ShowDialog(parent)
 
@@ -309,6 +310,10 @@ Public Class ItemEditor
             Case DialogResult.OK
 
                 If item.IsNew Then EditorDataContext.InsertEntity(Of IItem)(item)
+                For Each entry As IItemAlias In ItemPropertiesForm._DeletedAliases : EditorDataContext.DeleteEntity(entry) : Next
+                For Each entry As ISerialEntry In ItemPropertiesForm._DeletedSerialEntries : EditorDataContext.DeleteEntity(entry) : Next
+                For Each entry As IItemSubstitution In ItemPropertiesForm._DeletedSubstitutes : EditorDataContext.DeleteEntity(entry) : Next
+                For Each entry As ISupplierListEntry In ItemPropertiesForm._DeletedSupplierEntries : EditorDataContext.DeleteEntity(entry) : Next
                 ' Inserting a new item has to be queued before the commit, or the commit never
                 ' writes it. With ConflictMode.ContinueOnConflict, LINQ to SQL tries every pending
                 ' change and reports all conflicts together at the end instead of stopping at the
@@ -495,7 +500,7 @@ Public Class ItemEditor
         Using editor As New ItemEditor(Connection)
 
             substitute = _
-                editor.LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm).FirstOrDefault()
+                editor.LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm).FirstOrDefault()
 
         End Using
         If substitute Is Nothing Then Exit Sub
@@ -526,7 +531,7 @@ Public Class ItemEditor
         Using editor As New SupplierEditor(Connection)
 
             Supplier =
-                editor.LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm).FirstOrDefault()
+                editor.LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm).FirstOrDefault()
 
         End Using
         If Supplier Is Nothing Then Exit Sub
@@ -854,7 +859,7 @@ Public Class ItemEditor
             With editor
 
                 e.Result = _
-                    .LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm,
+                    .LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm,
                                     {e.Key2}, e.Key1.Id).FirstOrDefault()
 
             End With
@@ -884,7 +889,7 @@ Public Class ItemEditor
             With editor
 
                 e.Result =
-                    .LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm,
+                    .LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm,
                                     {e.Key}).FirstOrDefault()
 
             End With
@@ -913,7 +918,7 @@ Public Class ItemEditor
             With editor
 
                 e.Result =
-                    .LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm,
+                    .LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm,
                                     {e.Key}).FirstOrDefault()
 
             End With
@@ -941,7 +946,7 @@ Public Class ItemEditor
             With editor
 
                 e.Result = _
-                    .LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm, {e.Key}).FirstOrDefault()
+                    .LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm, {e.Key}).FirstOrDefault()
 
             End With
 
@@ -968,7 +973,7 @@ Public Class ItemEditor
             With editor
 
                 e.Result =
-                    .LookupEntities(LookupOptions.AllowMultiselect, ItemPropertiesForm,
+                    .LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm,
                                     {e.Key}).FirstOrDefault()
 
             End With
@@ -1061,6 +1066,7 @@ Public Class ItemEditor
             AddHandler .SelectingItemMessage, AddressOf ItemPropertiesForm_SelectingItemMessage
             AddHandler .SelectingParentItem, AddressOf ItemPropertiesForm_SelectingParentItem
             AddHandler .SelectingTagAlongItem, AddressOf ItemPropertiesForm_SelectingTagAlongItem
+            AddHandler .ValidatingUniqueLookupCode, AddressOf ItemPropertiesForm_ValidatingUniqueLookupCode
 
         End With
 
@@ -1092,6 +1098,19 @@ Public Class ItemEditor
         End Get
     End Property
 
+
+    ''' <summary>Items are created, edited, copied and deleted through ItemPropertiesForm.</summary>
+    Protected Overrides ReadOnly Property SupportsCopying As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property SupportsEditing As Boolean
+        Get
+            Return True
+        End Get
+    End Property
 
     Protected Overridable ReadOnly Property ItemPropertiesForm As ItemPropertiesForm
         Get
@@ -1270,6 +1289,20 @@ Public Class ItemEditor
                                                 ByVal e As LookupEventArgs(Of IItem, IItem))
 
         OnSelectingTagAlongItem(e)
+    End Sub
+
+    ''' <summary>Occurs when the item lookup code is checked for uniqueness.</summary>
+    Private Sub ItemPropertiesForm_ValidatingUniqueLookupCode(ByVal sender As Object, ByVal e As ValidateEntityEventArgs(Of String))
+
+        OnValidatingUniqueLookupCode(e)
+
+    End Sub
+
+    ''' <summary>Refuses a lookup code that a stored item already has.</summary>
+    Protected Sub OnValidatingUniqueLookupCode(ByVal e As ValidateEntityEventArgs(Of String))
+
+        e.Cancel = EditorDataContext.RetrieveDataLayer(Of IItem)().Any(Function(items) items.ItemLookupCode = e.Entity)
+
     End Sub
 
     ''' <summary>Occurs when the alias is being validated.</summary>

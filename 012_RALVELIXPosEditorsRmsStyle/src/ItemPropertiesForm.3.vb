@@ -9,12 +9,12 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
 
     ''' <summary>
     ''' Removed entries that were not new are kept here, one list per kind, apart from the binding
-    ''' sources.
+    ''' sources; the editor deletes them when the item is saved.
     ''' </summary>
-    Private _DeletedAliases As New List(Of IItemAlias)
-    Private _DeletedSerialEntries As New List(Of ISerialEntry)
-    Private _DeletedSubstitutes As New List(Of IItemSubstitution)
-    Private _DeletedSupplierEntries As New List(Of ISupplierListEntry)
+    Friend _DeletedAliases As New List(Of IItemAlias)
+    Friend _DeletedSerialEntries As New List(Of ISerialEntry)
+    Friend _DeletedSubstitutes As New List(Of IItemSubstitution)
+    Friend _DeletedSupplierEntries As New List(Of ISupplierListEntry)
 
 #Region " ListingSchedules Event "
 
@@ -423,8 +423,9 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
         Me.Cursor = Cursors.WaitCursor
         Try
 
-            ' Form-level validation comes first. A failure leaves the dialog open without asking
-            ' about uniqueness.
+            ' The edits are written to the item first, so validation checks what was entered. Form-level
+            ' validation comes first. A failure leaves the dialog open without asking about uniqueness.
+            Me.UpdateItem()
             If Not Me.ValidateForm Then Return
             ' Validate Unique Item Lookup Code Here
             If (Me.Item.Id = 0) OrElse (Not String.Equals(Me._OriginalItemLookupCode, Me.Item.ItemLookupCode)) Then

@@ -887,7 +887,7 @@ Partial Public Class ItemPropertiesForm
 
     Dim QuantityDiscount As IQuantityDiscount = Nothing
     QuantityDiscount.DiscountOddItems = chkDiscountOddItems.Checked
-    QuantityDiscount.Type = QuantityDiscountType.Custom
+    QuantityDiscount.Type = QuantityDiscountType.ItemDefined
 
     Dim qentry As QuantityDiscountPriceTableEntry
 
@@ -961,7 +961,7 @@ Partial Public Class ItemPropertiesForm
     If Not Item.IsNew Then
       ' A new item starts with an empty list; existing aliases are listed in order of their
       ' alias text.
-      Aliases.AddRange(Item.Aliases.OrderBy(Function(ia) ia.ItemAlias))
+      Aliases.AddRange(Item.Aliases.OrderBy(Function(ia) ia.Alias))
     End If
 
     ' Assign the aliases to the data source.

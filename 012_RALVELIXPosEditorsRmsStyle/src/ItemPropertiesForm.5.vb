@@ -35,7 +35,7 @@ Partial Public Class ItemPropertiesForm
         ' Go to the database and get the custom captions for Item Properties form.
         Dim args As LookupListEventArgs(Of Entities.CustomCaptionStyle(), Entities.ICustomCaption) = _
             New LookupListEventArgs(Of Entities.CustomCaptionStyle(), Entities.ICustomCaption) _
-            (New Entities.CustomCaptionStyle() {Entities.CustomCaptionStyle.ItemPropertiesSubDescription1, Entities.CustomCaptionStyle.ItemPropertiesSubDescription2, Entities.CustomCaptionStyle.ItemPropertiesSubDescription3})
+            (New Entities.CustomCaptionStyle() {Entities.CustomCaptionStyle.ItemSubDescription1, Entities.CustomCaptionStyle.ItemSubDescription2, Entities.CustomCaptionStyle.ItemSubDescription3})
 
         ' The handler fills args.Results, and the loop below throws if it is left as Nothing.
         OnListingCustomCaptions(args)
@@ -45,13 +45,13 @@ Partial Public Class ItemPropertiesForm
         For Each custom_caption As Entities.ICustomCaption In args.Results
             ' A style the handler does not return leaves its label's designer text. If a style
             ' comes back twice, the later caption wins.
-            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemPropertiesSubDescription1) Then
+            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemSubDescription1) Then
                 lblSubDescription1.Text = custom_caption.Caption
             End If
-            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemPropertiesSubDescription2) Then
+            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemSubDescription2) Then
                 lblSubDescription2.Text = custom_caption.Caption
             End If
-            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemPropertiesSubDescription3) Then
+            If (custom_caption.Style = Entities.CustomCaptionStyle.ItemSubDescription3) Then
                 lblSubDescription3.Text = custom_caption.Caption
             End If
         Next
@@ -74,11 +74,11 @@ Partial Public Class ItemPropertiesForm
             ' Default Commission Type
             Select Case .CommissionMode
                 ' A mode other than these three leaves all three radio buttons as they were.
-                Case Entities.CommissionMode.ByRepairer
+                Case Entities.CommissionMode.BySaleRepresentative
                     Me.rdoCommissionByRep.Checked = True
                 Case Entities.CommissionMode.BySchedule
                     Me.rdoCommissionBySchedule.Checked = True
-                Case Entities.CommissionMode.None
+                Case Entities.CommissionMode.NoCommission
                     Me.rdoNoCommission.Checked = True
             End Select
 
@@ -113,7 +113,7 @@ Partial Public Class ItemPropertiesForm
             With _CachedQuantityDiscount
                 Select Case .Type
 
-                    Case Entities.QuantityDiscountType.BuyXGetY
+                    Case Entities.QuantityDiscountType.BuyXGetYUnitPrice
                         Me.rdoBuyXGetY.Checked = True
                         ' Go to the datasource of the Buy X Get Y discounts and select the Discount.
                         Dim index As Integer = Me.bsBuyXGetYDiscounts.IndexOf(_CachedQuantityDiscount)
@@ -124,7 +124,7 @@ Partial Public Class ItemPropertiesForm
                             Me.bsBuyXGetYDiscounts.Position = index
                         End If
 
-                    Case Entities.QuantityDiscountType.QuantityPricing
+                    Case Entities.QuantityDiscountType.ItemDefined
                         Me.rdoQuantityPricing.Checked = True
                         ' Rows 0 to 3 of bsCustomQuantityDiscount must already exist before this
                         ' tab loads, since they are fetched by index below and a missing row
@@ -174,13 +174,13 @@ Partial Public Class ItemPropertiesForm
 
                     ' GrabBag and ContinuityBreak set no radio button, even though both types
                     ' appear in the combo box lists.
-                    Case Entities.QuantityDiscountType.GrabBag
+                    Case Entities.QuantityDiscountType.BuyXGetYPercentOff
                         ' Do nothing, we will display no selection in the dialog.
 
-                    Case Entities.QuantityDiscountType.ContinuityBreak
+                    Case Entities.QuantityDiscountType.MixAndMatchPercentOff
                         ' Do nothing, we will display no selection in the dialog.
 
-                    Case Entities.QuantityDiscountType.MixAndMatch
+                    Case Entities.QuantityDiscountType.MixAndMatchUnitPrice
                         Me.rdoMixAndMatch.Checked = True
                         ' Go to the datasource of the Mix & Match discounts and select the Discount.
                         Dim index As Integer = Me.bsMixAndMatchDiscounts.IndexOf(_CachedQuantityDiscount)
@@ -372,8 +372,8 @@ Partial Public Class ItemPropertiesForm
         ' Set up the Mix & Match combobox.
         Dim arg_mixandmatch As LookupListEventArgs(Of Entities.QuantityDiscountType(), Entities.IQuantityDiscount) = _
                 New LookupListEventArgs(Of Entities.QuantityDiscountType(), Entities.IQuantityDiscount) _
-                (New Entities.QuantityDiscountType() {Entities.QuantityDiscountType.ContinuityBreak, _
-                                                      Entities.QuantityDiscountType.MixAndMatch})
+                (New Entities.QuantityDiscountType() {Entities.QuantityDiscountType.MixAndMatchPercentOff, _
+                                                      Entities.QuantityDiscountType.MixAndMatchUnitPrice})
         ' ContinuityBreak and MixAndMatch share one list, and GrabBag and BuyXGetY share the
         ' other. InitializeDiscountTab searches only the list that matches the item's discount
         ' type.
@@ -383,8 +383,8 @@ Partial Public Class ItemPropertiesForm
         ' Set up the Buy X Get Y combobox.
         Dim arg_buyxgety As LookupListEventArgs(Of Entities.QuantityDiscountType(), Entities.IQuantityDiscount) = _
                 New LookupListEventArgs(Of Entities.QuantityDiscountType(), Entities.IQuantityDiscount) _
-                (New Entities.QuantityDiscountType() {Entities.QuantityDiscountType.GrabBag, _
-                                                       Entities.QuantityDiscountType.BuyXGetY})
+                (New Entities.QuantityDiscountType() {Entities.QuantityDiscountType.BuyXGetYPercentOff, _
+                                                       Entities.QuantityDiscountType.BuyXGetYUnitPrice})
         OnListingQuantityDiscounts(arg_buyxgety)
         Me.bsBuyXGetYDiscounts.DataSource = arg_buyxgety.Results
     End Sub
@@ -441,10 +441,10 @@ Partial Public Class ItemPropertiesForm
                 ' None clears only the check box; the two radio buttons keep their state.
                 Case Entities.BlockSalesType.None
                     Me.chkBlockSales.Checked = False
-                Case Entities.BlockSalesType.ForPeriod
+                Case Entities.BlockSalesType.Period
                     Me.chkBlockSales.Checked = True
                     Me.rdoBlockSalesForPeriod.Checked = True
-                Case Entities.BlockSalesType.BySchedule
+                Case Entities.BlockSalesType.Schedule
                     Me.chkBlockSales.Checked = True
                     Me.rdoBlockBySchedule.Checked = True
             End Select
@@ -533,10 +533,10 @@ Partial Public Class ItemPropertiesForm
                 ' None clears only the check box; the radio buttons keep their state.
                 Case Entities.SaleType.None
                     Me.chkOnSale.Checked = False
-                Case Entities.SaleType.BySchedule
+                Case Entities.SaleType.Schedule
                     Me.chkOnSale.Checked = True
                     Me.rdoSaleSchedule.Checked = True
-                Case Entities.SaleType.ForPeriod
+                Case Entities.SaleType.SpecificPeriod
                     Me.chkOnSale.Checked = True
                     Me.rdoSpecificPeriod.Checked = True
             End Select

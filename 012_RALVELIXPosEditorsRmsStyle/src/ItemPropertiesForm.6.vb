@@ -582,7 +582,6 @@ Partial Public Class ItemPropertiesForm
         _KitTabInitialized = False
         _OptionsTabInitialized = False
         _PricingTabInitialized = False
-        _RmsPictureDirectory = String.Empty
         _SerialTabInitialized = False
         _SpecialTabInitialized = False
         _SubstitutionsTabInitialized = False
@@ -698,26 +697,26 @@ Partial Public Class ItemPropertiesForm
     End Sub
 
     ''' <summary>
-    ''' The indexes follow the combo's item order: 0 None, 1 InventoryA, 2 Service, 3 Kit, 4
-    ''' NonDiscountable, 5 Scale, 6 SerializedInventory. Reordering the combo items requires
+    ''' The indexes follow the combo's item order: 0 Standard, 1 Serialized, 2 Kit, 3 Gasoline, 4
+    ''' Weighed, 5 Voucher, 6 NonInventory. Reordering the combo items requires
     ''' changing these. An item type not listed here leaves the current selection unchanged.
     ''' </summary>
     Private Sub UpdateItemTypeComboBox()
         Select Case Item.ItemType
-            Case Entities.ItemType.Kit
-                cmbItemType.SelectedIndex = 3
-            Case Entities.ItemType.Service
-                cmbItemType.SelectedIndex = 2
-            Case Entities.ItemType.SerializedInventory
-                cmbItemType.SelectedIndex = 6
-            Case Entities.ItemType.InventoryA
-                cmbItemType.SelectedIndex = 1
-            Case Entities.ItemType.None
+            Case Entities.ItemType.Standard
                 cmbItemType.SelectedIndex = 0
-            Case Entities.ItemType.Scale
-                cmbItemType.SelectedIndex = 5
-            Case Entities.ItemType.NonDiscountable
+            Case Entities.ItemType.Serialized
+                cmbItemType.SelectedIndex = 1
+            Case Entities.ItemType.Kit
+                cmbItemType.SelectedIndex = 2
+            Case Entities.ItemType.Gasoline
+                cmbItemType.SelectedIndex = 3
+            Case Entities.ItemType.Weighed
                 cmbItemType.SelectedIndex = 4
+            Case Entities.ItemType.Voucher
+                cmbItemType.SelectedIndex = 5
+            Case Entities.ItemType.NonInventory
+                cmbItemType.SelectedIndex = 6
         End Select
     End Sub
 

@@ -72,6 +72,140 @@ Partial Public Class ItemPropertiesForm
         AddPriceChangeHandlers()
     End Sub
 
+    ''' <summary>
+    ''' Writes the controls back to Item: the general tab always, every other tab only once it has
+    ''' been shown, since only then do its controls hold the item's values.
+    ''' </summary>
+    Private Sub UpdateItem()
+        Dim culture As CultureInfo = My.Application.Culture
+        Dim itemTypes As ItemType() = {ItemType.Standard, ItemType.Serialized, ItemType.Kit, ItemType.Gasoline, ItemType.Weighed, ItemType.Voucher, ItemType.NonInventory}
+        Dim amount = Function(text As String) As Decimal
+                         Dim value As Decimal
+                         Decimal.TryParse(text, NumberStyles.Currency, culture, value)
+                         Return value
+                     End Function
+        Dim number = Function(text As String) As Double
+                         Dim value As Double
+                         Double.TryParse(text.Replace(culture.NumberFormat.PercentSymbol, String.Empty), NumberStyles.Any, culture, value)
+                         Return value
+                     End Function
+        Dim optionalDate = Function(picker As DateTimePicker) As Date?
+                               If picker.Checked Then Return picker.Value
+                               Return Nothing
+                           End Function
+
+        With Item
+            .ItemLookupCode = txtItemLookupCode.Text
+            .Description = txtDescription.Text
+            .ExtendedDescription = txtExtendedDescription.Text
+            .SubDescription1 = txtSubDescription1.Text
+            .SubDescription2 = txtSubDescription2.Text
+            .SubDescription3 = txtSubDescription3.Text
+            .BarcodeFormat = CShort(Math.Max(cmbBarcode.SelectedIndex, 0))
+            If cmbItemType.SelectedIndex >= 0 Then .ItemType = itemTypes(cmbItemType.SelectedIndex)
+            .Department = _CachedDepartment
+            .Category = _CachedCategory
+            If UseCustomerTax Then
+                .Taxable = chkTaxable.Checked
+            ElseIf TypeOf bsItemTaxes.Current Is ItemTaxStub Then
+                .ItemTax = Nothing
+            Else
+                .ItemTax = TryCast(bsItemTaxes.Current, IItemTax)
+            End If
+            .Price = amount(rtxtGeneralPrice.Text)
+            .Cost = amount(rtxtGeneralCost.Text)
+
+            If _InventoryTabIntialized Then
+                .UnitOfMeasure = txtUnitOfMeasure.Text
+                .ReplacementCost = amount(rtxtReplacementCost.Text)
+                .RestockLevel = number(rtxtRestockLevel.Text)
+                .ReorderPoint = number(rtxtReorderPoint.Text)
+            End If
+
+            If _PricingTabInitialized Then
+                .PriceA = amount(rtxtPriceLevelA.Text)
+                .PriceB = amount(rtxtPriceLevelB.Text)
+                .PriceC = amount(rtxtPriceLevelC.Text)
+                .Msrp = amount(rtxtMsrp.Text)
+                .PriceLowerBound = amount(rtxtLowerBound.Text)
+                .PriceUpperBound = amount(rtxtUpperBound.Text)
+                .SaleType = If(Not chkOnSale.Checked, SaleType.None, If(rdoSaleSchedule.Checked, SaleType.Schedule, SaleType.SpecificPeriod))
+                .SalePrice = amount(rtxtSalePrice.Text)
+                .SaleStartDate = optionalDate(dtpSaleStartDate)
+                .SaleEndDate = optionalDate(dtpSaleEndDate)
+                .SaleSchedule = If(TypeOf bsSaleSchedules.Current Is ScheduleStub, Nothing, TryCast(bsSaleSchedules.Current, ISchedule))
+                .BuydownPrice = amount(rtxtBuydownPrice.Text)
+                .BuydownQuantity = number(rtxtBuydownQuantity.Text)
+            End If
+
+            If _DiscountTabInitialized Then
+                If rdoNoDiscount.Checked Then .QuantityDiscount = Nothing
+                If rdoMixAndMatch.Checked Then .QuantityDiscount = TryCast(bsMixAndMatchDiscounts.Current, IQuantityDiscount)
+                If rdoBuyXGetY.Checked Then .QuantityDiscount = TryCast(bsBuyXGetYDiscounts.Current, IQuantityDiscount)
+            End If
+
+            If _CommissionTabInitialized Then
+                .CommissionMode = If(rdoCommissionByRep.Checked, CommissionMode.BySaleRepresentative, If(rdoCommissionBySchedule.Checked, CommissionMode.BySchedule, CommissionMode.NoCommission))
+                .CommissionAmount = amount(rtxtCommistionAmount.Text)
+                .CommissionPercentSale = CSng(number(rtxtCommissionPercentOfSale.Text) / 100)
+                .CommissionPercentProfit = CSng(number(rtxtCommissionPercentOfProfit.Text) / 100)
+                .CommissionMaximum = amount(rtxtCommissionMaximum.Text)
+            End If
+
+            If _AliasTabInitialized Then
+                For Each itemAlias As IItemAlias In bsAliases.Cast(Of IItemAlias)()
+                    If Not .Aliases.Contains(itemAlias) Then .Aliases.Add(itemAlias)
+                Next
+                For Each itemAlias As IItemAlias In _DeletedAliases
+                    .Aliases.Remove(itemAlias)
+                Next
+            End If
+
+            If _SuppliersTabInitialized Then
+                For Each entry As ISupplierListEntry In bsSupplierEntries.Cast(Of ISupplierListEntry)()
+                    If Not .Suppliers.Contains(entry) Then .Suppliers.Add(entry)
+                Next
+                For Each entry As ISupplierListEntry In _DeletedSupplierEntries
+                    .Suppliers.Remove(entry)
+                Next
+                .PrimarySupplier = _CachedPrimarySupplier
+            End If
+
+            If _SpecialTabInitialized Then
+                .TagalongItem = _CachedTagalongItem
+                .TagalongQuantity = number(rtxtTagAlongQuantity.Text)
+                .ParentItem = _CachedParentItem
+                .ChildQuantity = number(rtxtChildQuantity.Text)
+                .Message = _CachedItemMessage
+                .BinLocation = txtBinLocation.Text
+                .Weight = number(rtxtWeight.Text)
+                .TareWeight = number(rtxtTareWeight.Text)
+                .TareWeightPercent = number(rtxtTareWeightPercent.Text)
+                .PictureName = rsbPictureName.Text
+                .Notes = txtNotes.Text
+            End If
+
+            If _SerialTabInitialized Then
+                .SerialNumberCount = If(rdo3SerialNumbers.Checked, 3, If(rdo2SerialNumbers.Checked, 2, 1))
+            End If
+
+            If _OptionsTabInitialized Then
+                .PriceMustBeEntered = chkMustEnterPriceAtPos.Checked
+                .FoodStampable = chkAcceptFoodStamps.Checked
+                .QuantityEntryNotAllowed = chkQuantityEntryNotAllowed.Checked
+                .ItemNotDiscountable = chkItemNotDiscountable.Checked
+                .WebItem = chkWebItem.Checked
+                .Inactive = chkInactive.Checked
+                .DoNotOrder = chkDoNotOrder.Checked
+                .BlockSalesType = If(Not chkBlockSales.Checked, BlockSalesType.None, If(rdoBlockBySchedule.Checked, BlockSalesType.Schedule, BlockSalesType.Period))
+                .BlockSalesReason = txtBlockSalesReason.Text
+                .BlockSalesBeforeDate = optionalDate(rdtpBlockSalesBeforeDate)
+                .BlockSalesAfterDate = optionalDate(rdtpBlockSalesAfterDate)
+                .BlockSalesSchedule = If(TypeOf bsBlockSalesSchedule.Current Is ScheduleStub, Nothing, TryCast(bsBlockSalesSchedule.Current, ISchedule))
+            End If
+        End With
+    End Sub
+
     Private Sub UpdatePrimarySupplierCheckBox()
         ' Check the primary supplier entry if the cached primary supplier is specified and found in
         ' the supplier list. Otherwise, the primary supplier needs to be determined elsewhere (e.g.:

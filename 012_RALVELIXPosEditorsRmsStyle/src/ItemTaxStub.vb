@@ -6,7 +6,7 @@ Imports RALVELIX.Pos.Entities
 ''' its value and every getter returns a fixed value, so an instance never changes state.
 ''' </summary>
 Public Class ItemTaxStub
-    Implements IItemTax
+    Implements IItemTax, System.ComponentModel.INotifyPropertyChanged
     ''' <summary>
     ''' Shows the bracketed none label from resources as the code; assigning a code has no
     ''' effect.

@@ -38,6 +38,29 @@ Partial Public NotInheritable Class RmsLogonProcess
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Authenticates the cashier of a log-on request; a cashier not found by number and password,
+    ''' or without the rights asked for, is refused.
+    ''' </summary>
+    Private Shared Sub LogonForm_LogonRequested(ByVal sender As Object, ByVal e As LogOnEventArgs)
+        Dim user As RALVELIX.Pos.Rms.Cashier = PerformDatabaseAuthentication(e)
+        If user Is Nothing Then
+            e.Cancel = True
+            Return
+        End If
+
+        Dim isManager As Boolean = user.HasRights(CashierRights.ManagerRights)
+        Dim isAdministrator As Boolean = user.HasRights(CashierRights.AdministratorRights)
+        Select Case _LogonRights
+            Case LogonRights.Manager : e.Cancel = Not isManager
+            Case LogonRights.Administrator : e.Cancel = Not isAdministrator
+            Case LogonRights.ManagerOrAdministrator : e.Cancel = Not (isManager OrElse isAdministrator)
+        End Select
+        If e.Cancel Then Return
+
+        _AuthenticatedUser = user
+    End Sub
+
     Public Shared Function PerformLogon() As ICashier
         Return RmsLogonProcess.PerformLogon(String.Empty)
     End Function

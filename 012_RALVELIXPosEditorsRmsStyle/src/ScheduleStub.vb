@@ -9,7 +9,7 @@ Imports RALVELIX.Pos
 ''' discards its value.
 ''' </summary>
 Friend Class ScheduleStub
-    Implements ISchedule
+    Implements ISchedule, System.ComponentModel.INotifyPropertyChanged
 
     ''' <summary>
     ''' Nothing converts to 0 for Integer and False for Boolean, so the stub reports HQId, Id

@@ -158,7 +158,7 @@ Partial Class ShipToPropertiesForm
     Me.scmbState.MaxLength = 20
     Me.scmbState.Name = "scmbState"
     Me.scmbState.Size = New System.Drawing.Size(100, 21)
-    Me.scmbState.StateFormat = RALVELIX.Common.Forms.StateDisplayMode.TwoLetterAbbreviation
+    Me.scmbState.StateFormat = RALVELIX.Common.Forms.StateDisplayMode.Short
     Me.scmbState.TabIndex = 12
     '
     'lblZipCode

@@ -5,7 +5,7 @@ Imports RALVELIX.Data
 
 <Table(Name:="dbo.ItemMessage")> _
 Public Class ItemMessage
-    Implements INotifyPropertyChanging, INotifyPropertyChanged
+    Implements IItemMessage, INotifyPropertyChanging, INotifyPropertyChanged
 
     Private _HQId As Integer = 0
 
@@ -40,7 +40,7 @@ Public Class ItemMessage
     End Sub
 
     <Column(Name:="HQID", Storage:="_HQId", DbType:="Int NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public ReadOnly Property HQId() As Integer
+    Public ReadOnly Property HQId() As Integer Implements IItemMessage.HQId
         Get
             Return Me._HQId
         End Get
@@ -51,7 +51,7 @@ Public Class ItemMessage
     ''' this message through their MessageId.
     ''' </summary>
     <Column(Name:="ID", Storage:="_Id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, UpdateCheck:=UpdateCheck.Never)> _
-    Public ReadOnly Property Id() As Integer
+    Public ReadOnly Property Id() As Integer Implements IEntity.Id
         Get
             Return Me._Id
         End Get
@@ -62,7 +62,7 @@ Public Class ItemMessage
     ''' column is NOT NULL.
     ''' </summary>
     <Column(Storage:="_Title", DbType:="NVarChar(30) NOT NULL", CanBeNull:=False, UpdateCheck:=UpdateCheck.Never)> _
-    Public Property Title() As String
+    Public Property Title() As String Implements IItemMessage.Title
         Get
             Return Me._Title
         End Get
@@ -81,7 +81,7 @@ Public Class ItemMessage
     ''' SmallInt matches Short, which holds -32768 to 32767.
     ''' </summary>
     <Column(Storage:="_AgeLimit", DbType:="SmallInt NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public Property AgeLimit() As Short
+    Public Property AgeLimit() As Short Implements IItemMessage.AgeLimit
         Get
             Return Me._AgeLimit
         End Get
@@ -95,7 +95,7 @@ Public Class ItemMessage
     End Property
 
     <Column(Storage:="_Message", DbType:="NVarChar(255) NOT NULL", CanBeNull:=False, UpdateCheck:=UpdateCheck.Never)> _
-    Public Property Message() As String
+    Public Property Message() As String Implements IItemMessage.Message
         Get
             Return Me._Message
         End Get
@@ -174,6 +174,12 @@ Public Class ItemMessage
         End Set
     End Property
 
+    Private ReadOnly Property IsNew() As Boolean Implements IEntity.IsNew
+        Get
+            Return Me.Id = 0
+        End Get
+    End Property
+
     Public Event PropertyChanging As PropertyChangingEventHandler Implements INotifyPropertyChanging.PropertyChanging
 
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
@@ -215,7 +221,7 @@ End Class
 ''' </summary>
 <Table(Name:="dbo.SupplierList")> _
 Public Class SupplierList
-    Implements INotifyPropertyChanging, INotifyPropertyChanged
+    Implements ISupplierListEntry, INotifyPropertyChanging, INotifyPropertyChanged
 
     Private _MinimumOrder As Double
 
@@ -235,7 +241,7 @@ Public Class SupplierList
 
     Private _TaxRate As Double
 
-    Private _SupplierDescription As String
+    Private _SupplierDescription As String = String.Empty
 
     Private _ReceiveItemQuantity As Double
 
@@ -254,7 +260,7 @@ Public Class SupplierList
     Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
 
     <Column(Storage:="_MinimumOrder", DbType:="Float NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public Property MinimumOrder() As Double
+    Public Property MinimumOrder() As Double Implements ISupplierListEntry.MinimumOrder
         Get
             Return Me._MinimumOrder
         End Get
@@ -270,7 +276,7 @@ Public Class SupplierList
     End Property
 
     <Column(Name:="ID", Storage:="_Id", AutoSync:=AutoSync.OnInsert, DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, UpdateCheck:=UpdateCheck.Never)> _
-    Public ReadOnly Property Id() As Integer
+    Public ReadOnly Property Id() As Integer Implements IEntity.Id
         Get
             Return Me._Id
         End Get
@@ -311,7 +317,7 @@ Public Class SupplierList
     ''' 1.2346, and the next load returns that saved value.
     ''' </summary>
     <Column(Storage:="_Cost", DbType:="Money NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public Property Cost() As Decimal
+    Public Property Cost() As Decimal Implements ISupplierListEntry.Cost
         Get
             Return Me._Cost
         End Get
@@ -328,7 +334,7 @@ Public Class SupplierList
     ''' The 25-character limit is not checked here.
     ''' </summary>
     <Column(Storage:="_ReorderNumber", DbType:="NVarChar(25) NOT NULL", CanBeNull:=False, UpdateCheck:=UpdateCheck.Never)> _
-    Public Property ReorderNumber() As String
+    Public Property ReorderNumber() As String Implements ISupplierListEntry.ReorderNumber
         Get
             Return Me._ReorderNumber
         End Get
@@ -342,7 +348,7 @@ Public Class SupplierList
     End Property
 
     <Column(Storage:="_MasterPackQuantity", DbType:="Int NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public Property MasterPackQuantity() As Integer
+    Public Property MasterPackQuantity() As Integer Implements ISupplierListEntry.MasterPackQuantity
         Get
             Return Me._MasterPackQuantity
         End Get
@@ -363,7 +369,7 @@ Public Class SupplierList
     End Property
 
     <Column(Storage:="_TaxRate", DbType:="Float NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public Property TaxRate() As Double
+    Public Property TaxRate() As Double Implements ISupplierListEntry.TaxRate
         Get
             Return Me._TaxRate
         End Get
@@ -516,6 +522,30 @@ Public Class SupplierList
                 End If
                 Me.SendPropertyChanged("Supplier")
             End If
+        End Set
+    End Property
+
+    Private ReadOnly Property IsNew() As Boolean Implements IEntity.IsNew
+        Get
+            Return Me.Id = 0
+        End Get
+    End Property
+
+    Private Property ISupplierListEntry_Item() As IItem Implements ISupplierListEntry.Item
+        Get
+            Return Me.Item
+        End Get
+        Set(ByVal value As IItem)
+            Me.Item = TryCast(value, Item)
+        End Set
+    End Property
+
+    Private Property ISupplierListEntry_Supplier() As ISupplier Implements ISupplierListEntry.Supplier
+        Get
+            Return Me.Supplier
+        End Get
+        Set(ByVal value As ISupplier)
+            Me.Supplier = TryCast(value, Supplier)
         End Set
     End Property
 

@@ -43,7 +43,7 @@ Public Class Department
         End Get
     End Property
 
-    Private ReadOnly Property IEntity_Id() As Integer Implements RALVELIX.Common.IEntity.Id
+    Private ReadOnly Property IEntity_Id() As Integer Implements RALVELIX.Pos.Entities.IEntity.Id
         Get
             Return Id
         End Get
@@ -58,7 +58,7 @@ Public Class Department
         End Set
     End Property
 
-    Private ReadOnly Property IEntity_IsNew() As Boolean Implements RALVELIX.Common.IEntity.IsNew
+    Private ReadOnly Property IEntity_IsNew() As Boolean Implements RALVELIX.Pos.Entities.IEntity.IsNew
         Get
             ' Id is an identity column. It stays 0 until the insert syncs the generated value
             ' back.

@@ -663,7 +663,7 @@ Public Class Item
     End Property
 
     <Column(Name:="HQID", Storage:="_HQId", DbType:="Int NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
-    Public ReadOnly Property HQId() As Integer
+    Public ReadOnly Property HQId() As Integer Implements IItem.HQId
         Get
             Return Me._HQId
         End Get

@@ -15,9 +15,13 @@ Friend Class ActivationWizardForm
 #Region " Constants "
 
     ''' <summary>
-    ''' This is the hostname of the server we will use to either request and activate the current application.
+    ''' This is the hostname of the server we will use to either request and activate the current application: the host of the RasLocation setting.
     ''' </summary>
-    Const ActivationServiceAddress As String = "activation.vendor.example"
+    Private Shared ReadOnly Property ActivationServiceAddress() As String
+        Get
+            Return New Uri(My.Settings.RasLocation).Host
+        End Get
+    End Property
 
 #End Region
 #Region " Private Types "

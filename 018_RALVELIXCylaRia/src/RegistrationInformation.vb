@@ -388,7 +388,7 @@ Friend Class RegistrationInformation
 
         ' take the last 4 characters of the string.
         random.NextBytes(bytes)
-        text = Convert.ToBase64String(bytes)
+        text = System.Convert.ToBase64String(bytes)
         text = Regex.Replace(text, "[\W_]", "")
         m_RandomCharacters = GetLast4Characters(text).ToUpper(My.Application.Culture)
     End Sub

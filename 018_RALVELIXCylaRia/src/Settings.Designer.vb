@@ -15,7 +15,7 @@ Friend NotInheritable Class Settings
     <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-     Global.System.Configuration.DefaultSettingValueAttribute("https://licensing.example/ApplicationServices/Portal.asmx")>  _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:14380/ApplicationServices/Portal.asmx")>  _
     Public ReadOnly Property RasLocation() As String
         Get
             Return CType(Me("RasLocation"),String)

@@ -5,7 +5,6 @@
 // parameters, transaction manager requests, result sets, row counts, errors) and hands every
 // statement, rewritten from T-SQL where needed (SqlRewriter.cs), to MariaDB through MySqlConnector.
 // Every answer is computed by MariaDB.
-using System.Data.SqlTypes;
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
@@ -48,6 +47,7 @@ sealed class Session
     long txId;
     internal long? LastIdentity;
     internal long RowCount;
+    internal bool InTransaction => tx != null;
 
     public Session(TcpClient client) { this.client = client; net = client.GetStream(); }
 
@@ -85,7 +85,7 @@ sealed class Session
         {
             var h = ReadExact(8);
             type = h[0]; status = h[1];
-            if ((status & 0x18) != 0) reset = true;
+            if ((status & 0x08) != 0) reset = true;
             ms.Write(ReadExact(((h[2] << 8) | h[3]) - 8));
         } while ((status & 0x01) == 0);
         return (type, ms.ToArray(), reset);
@@ -234,6 +234,7 @@ sealed class Session
         switch (request)
         {
             case 5: // begin
+                if (Program.Trace) Console.WriteLine("[tm] begin transaction");
                 ResetConnection();
                 tx = db.BeginTransaction();
                 descriptor = BitConverter.GetBytes(++txId);
@@ -272,7 +273,7 @@ sealed class Session
                 error = true;
                 break;
             }
-            catch (Exception e) when (e is NotSupportedException || e is InvalidCastException || e is FormatException || e is OverflowException || e is InvalidOperationException)
+            catch (Exception e) when (e is not IOException)
             {
                 w.Error(50000, e.Message, 16);
                 error = true;
@@ -290,7 +291,7 @@ sealed class Session
     void ExecuteStatement(TdsWriter w, List<Token> statement, List<(string name, object value)> parameters, bool rpc)
     {
         byte done = rpc ? (byte)0xFF : (byte)0xFD;
-        var rewritten = SqlRewriter.Rewrite(statement, this);
+        var rewritten = SqlRewriter.Rewrite(statement, this, parameters.Where(p => p.value is string).Select(p => p.name).ToHashSet(StringComparer.OrdinalIgnoreCase));
         if (Program.Trace) Console.WriteLine($"[{(rpc ? "rpc" : "batch")}] {string.Concat(statement.Select(t => t.Text))}\n  => {rewritten.Kind} {rewritten.Text}\n  params: {string.Join(", ", parameters.Select(p => p.name + "=" + (p.value is byte[] b ? Convert.ToHexString(b) : p.value)))}");
         if (rewritten.Kind == StatementKind.Ignore) return;
         if (rewritten.Kind != StatementKind.Sql)

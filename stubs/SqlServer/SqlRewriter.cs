@@ -26,7 +26,7 @@ sealed class Rewritten
 
 static class SqlRewriter
 {
-    static readonly Regex IgnoredSet = new(@"^SET\s+(NOCOUNT|ANSI_\w+|QUOTED_IDENTIFIER|ARITHABORT|CONCAT_NULL_YIELDS_NULL|NUMERIC_ROUNDABORT|TEXTSIZE|NO_BROWSETABLE|FMTONLY|TRANSACTION\s+ISOLATION|IMPLICIT_TRANSACTIONS|DATEFORMAT|DATEFIRST|LANGUAGE|XACT_ABORT|LOCK_TIMEOUT|DEADLOCK_PRIORITY|CURSOR_CLOSE_ON_COMMIT)\b", RegexOptions.IgnoreCase);
+    static readonly Regex IgnoredSet = new(@"^SET\s+(NOCOUNT|ANSI_\w+|QUOTED_IDENTIFIER|ARITHABORT|CONCAT_NULL_YIELDS_NULL|NUMERIC_ROUNDABORT|TEXTSIZE|NO_BROWSETABLE|FMTONLY|TRANSACTION\s+ISOLATION|IMPLICIT_TRANSACTIONS|DATEFORMAT|DATEFIRST|LANGUAGE|XACT_ABORT|LOCK_TIMEOUT|DEADLOCK_PRIORITY|CURSOR_CLOSE_ON_COMMIT|IDENTITY_INSERT)\b", RegexOptions.IgnoreCase);
 
     public static List<Token> Lex(string sql)
     {
@@ -122,7 +122,7 @@ static class SqlRewriter
             if (t.IsPunct("(")) depth++;
             else if (t.IsPunct(")")) depth--;
             if (depth <= 0 && t.IsPunct(";")) { Flush(); continue; }
-            if (depth <= 0 && t.Type == TokenType.Space && t.Text.Count(ch => ch == '\n') >= 2 && StartsStatement(current)) { Flush(); continue; }
+            if (depth <= 0 && t.Type == TokenType.Space && t.Text.Count(ch => ch == '\n') >= 2 && IsComplete(current)) { Flush(); continue; }
             current.Add(t);
         }
         Flush();
@@ -130,7 +130,7 @@ static class SqlRewriter
     }
 
     // a blank line ends a statement unless the statement is still open (ends with an operator or keyword that needs more)
-    static bool StartsStatement(List<Token> current)
+    static bool IsComplete(List<Token> current)
     {
         var last = current.LastOrDefault(t => t.Type != TokenType.Space);
         if (last == null) return false;
@@ -138,7 +138,7 @@ static class SqlRewriter
         return !(last.Is("AND") || last.Is("OR") || last.Is("WHERE") || last.Is("FROM") || last.Is("SELECT") || last.Is("SET") || last.Is("ON") || last.Is("JOIN") || last.Is("BY") || last.Is("VALUES"));
     }
 
-    public static Rewritten Rewrite(List<Token> statement, Session session)
+    public static Rewritten Rewrite(List<Token> statement, Session session, ICollection<string> stringParameters)
     {
         var result = new Rewritten();
         var words = statement.Where(t => t.Type != TokenType.Space).ToList();
@@ -149,7 +149,16 @@ static class SqlRewriter
         if (Regex.IsMatch(head, @"^ROLLBACK\b")) { result.Kind = StatementKind.Rollback; return result; }
         result.IsSelect = words[0].Is("SELECT") || words[0].Is("WITH") || words[0].Is("(");
         result.CurCmd = words[0].Is("INSERT") ? (ushort)0xC3 : words[0].Is("DELETE") ? (ushort)0xC4 : words[0].Is("UPDATE") ? (ushort)0xC5 : (ushort)0xC1;
-        result.BigIntWanted = statement.Any(t => t.Is("BigInt") || t.Is("COUNT_BIG"));
+        // a computed integer column is sent as bigint only when the select list asks for one
+        int depth = 0;
+        foreach (var t in statement)
+        {
+            if (t.IsPunct("(")) depth++;
+            else if (t.IsPunct(")")) depth--;
+            else if (depth == 0 && t.Is("FROM")) break;
+            result.BigIntWanted |= t.Is("BigInt") || t.Is("COUNT_BIG");
+        }
+        statement = Concatenations(statement, stringParameters);
         var sb = new StringBuilder();
         Emit(sb, statement, 0, statement.Count, session);
         result.Text = sb.ToString();
@@ -227,7 +236,7 @@ static class SqlRewriter
                 case TokenType.Variable:
                     if (tok.Is("@@IDENTITY")) { sb.Append(session.LastIdentity?.ToString(CultureInfo.InvariantCulture) ?? "NULL"); continue; }
                     if (tok.Is("@@ROWCOUNT")) { sb.Append(session.RowCount.ToString(CultureInfo.InvariantCulture)); continue; }
-                    if (tok.Is("@@TRANCOUNT")) { sb.Append("0"); continue; }
+                    if (tok.Is("@@TRANCOUNT")) { sb.Append(session.InTransaction ? "1" : "0"); continue; }
                     break;
                 case TokenType.Word when call:
                 {
@@ -247,12 +256,15 @@ static class SqlRewriter
                             sb.Append(')'); i = close - 1; continue;
                         case "ISNULL": sb.Append("IFNULL"); continue;
                         case "DATEADD" when args.Count == 3:
+                        {
+                            string part = DatePart(t, args[0]);
                             sb.Append("DATE_ADD(");
                             Emit(sb, t, args[2].from, args[2].to, session);
-                            sb.Append(", INTERVAL ");
+                            sb.Append(", INTERVAL (");
                             Emit(sb, t, args[1].from, args[1].to, session);
-                            sb.Append(' ').Append(DatePart(t, args[0])).Append(')');
+                            sb.Append(part == "MILLISECOND" ? ") * 1000 MICROSECOND)" : ") " + part + ")");
                             i = close - 1; continue;
+                        }
                         case "DATEDIFF" when args.Count == 3:
                             sb.Append("TIMESTAMPDIFF(").Append(DatePart(t, args[0])).Append(", ");
                             Emit(sb, t, args[1].from, args[1].to, session);
@@ -266,6 +278,9 @@ static class SqlRewriter
                             sb.Append(')');
                             i = close - 1; continue;
                         case "LEN": sb.Append("CHAR_LENGTH"); continue;
+                        case "COUNT_BIG": sb.Append("COUNT"); continue;
+                        case "REPLICATE": sb.Append("REPEAT"); continue;
+                        case "IDENTITY": sb.Append("AUTO_INCREMENT"); i = close - 1; continue;
                         case "DATALENGTH": sb.Append("LENGTH"); continue;
                         case "CHARINDEX": sb.Append("LOCATE"); continue;
                         case "CONVERT" when args.Count >= 2:
@@ -300,6 +315,112 @@ static class SqlRewriter
         }
     }
 
+    static readonly HashSet<string> StringFunctions = new(StringComparer.OrdinalIgnoreCase)
+        { "UPPER", "LOWER", "LTRIM", "RTRIM", "SUBSTRING", "REPLACE", "LEFT", "RIGHT", "REVERSE", "STUFF", "SPACE", "REPLICATE", "CHAR", "NCHAR" };
+
+    static readonly HashSet<string> Keywords = new(StringComparer.OrdinalIgnoreCase)
+        { "SELECT", "WHERE", "AND", "OR", "NOT", "ON", "IN", "LIKE", "THEN", "ELSE", "WHEN", "CASE", "SET", "VALUES", "AS", "BY", "FROM", "IS", "EXISTS", "BETWEEN", "RETURN" };
+
+    // T-SQL's + joins strings too: a + chain with a string literal, string parameter or string
+    // function among its operands becomes CONCAT(...)
+    static List<Token> Concatenations(List<Token> t, ICollection<string> stringParameters)
+    {
+        for (int i = 0; i < t.Count; i++)
+        {
+            if (!t[i].IsPunct("+")) continue;
+            int start = OperandStart(t, Prev(t, i - 1));
+            var operands = new List<(int from, int to)> { (start, Prev(t, i - 1) + 1) };
+            int plus = i;
+            while (true)
+            {
+                int from = Next(t, plus + 1, t.Count);
+                if (from >= t.Count) break;
+                int to = OperandEnd(t, from);
+                operands.Add((from, to));
+                plus = Next(t, to, t.Count);
+                if (plus >= t.Count || !t[plus].IsPunct("+")) break;
+            }
+            if (start < 0 || operands.Count < 2 || !operands.Any(o => IsString(t, o, stringParameters))) continue;
+            var replaced = new List<Token> { new(TokenType.Word, "CONCAT"), new(TokenType.Punct, "(") };
+            for (int k = 0; k < operands.Count; k++)
+            {
+                if (k > 0) replaced.Add(new Token(TokenType.Punct, ","));
+                replaced.AddRange(t.GetRange(operands[k].from, operands[k].to - operands[k].from));
+            }
+            replaced.Add(new Token(TokenType.Punct, ")"));
+            int end = operands[^1].to;
+            t = t.Take(start).Concat(replaced).Concat(t.Skip(end)).ToList();
+            i = start + replaced.Count - 1;
+        }
+        return t;
+    }
+
+    static int Prev(List<Token> t, int i)
+    {
+        while (i >= 0 && t[i].Type == TokenType.Space) i--;
+        return i;
+    }
+
+    static int OperandStart(List<Token> t, int j)
+    {
+        if (j < 0) return -1;
+        if (t[j].IsPunct(")"))
+        {
+            int depth = 0;
+            for (; j >= 0; j--)
+            {
+                if (t[j].IsPunct(")")) depth++;
+                else if (t[j].IsPunct("(") && --depth == 0) break;
+            }
+            int name = Prev(t, j - 1);
+            return name >= 0 && t[name].Type == TokenType.Word && !Keywords.Contains(t[name].Text) ? name : j;
+        }
+        if (t[j].Type == TokenType.Word || t[j].Type == TokenType.Quoted)
+        {
+            while (true)
+            {
+                int dot = Prev(t, j - 1);
+                if (dot < 0 || !t[dot].IsPunct(".")) break;
+                int before = Prev(t, dot - 1);
+                if (before < 0 || (t[before].Type != TokenType.Word && t[before].Type != TokenType.Quoted)) break;
+                j = before;
+            }
+            return Keywords.Contains(t[j].Text) && t[j].Type == TokenType.Word ? -1 : j;
+        }
+        return t[j].Type == TokenType.Punct ? -1 : j;
+    }
+
+    static int OperandEnd(List<Token> t, int k)
+    {
+        if (t[k].IsPunct("(")) return Close(t, k, t.Count);
+        if (t[k].Type == TokenType.Word || t[k].Type == TokenType.Quoted)
+        {
+            int end = k + 1;
+            while (true)
+            {
+                int dot = Next(t, end, t.Count);
+                if (dot >= t.Count || !t[dot].IsPunct(".")) break;
+                int after = Next(t, dot + 1, t.Count);
+                if (after >= t.Count) break;
+                end = after + 1;
+            }
+            int open = Next(t, end, t.Count);
+            return open < t.Count && t[open].IsPunct("(") ? Close(t, open, t.Count) : end;
+        }
+        return k + 1;
+    }
+
+    static bool IsString(List<Token> t, (int from, int to) operand, ICollection<string> stringParameters)
+    {
+        var first = t[operand.from];
+        if (first.Type == TokenType.String) return operand.to - operand.from == 1;
+        if (first.Type == TokenType.Variable) return operand.to - operand.from == 1 && stringParameters.Contains(first.Text);
+        if (first.Type != TokenType.Word) return false;
+        if (StringFunctions.Contains(first.Text)) return true;
+        var rest = t.GetRange(operand.from, operand.to - operand.from);
+        return (first.Is("CONVERT") || first.Is("CAST")) && rest.Any(x => x.Is("NVarChar") || x.Is("VarChar") || x.Is("NChar") || x.Is("Char") || x.Is("NText"));
+    }
+
     static string DatePart(List<Token> t, (int from, int to) arg)
     {
         string part = string.Concat(t.Skip(arg.from).Take(arg.to - arg.from).Select(x => x.Text)).Trim().ToLowerInvariant();
@@ -313,6 +434,7 @@ static class SqlRewriter
             "hour" or "hh" => "HOUR",
             "minute" or "mi" or "n" => "MINUTE",
             "second" or "ss" or "s" => "SECOND",
+            "millisecond" or "ms" => "MILLISECOND",
             _ => throw new NotSupportedException($"date part {part} not supported")
         };
     }

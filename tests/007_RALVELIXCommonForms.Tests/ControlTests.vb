@@ -67,24 +67,29 @@ Public Class ControlTests
 
     <Fact>
     Public Sub TheStatePickersListAndSelectStates()
-        Using combo As New StateComboBox()
-            Assert.Equal(52, combo.Items.Count)
-            Assert.Equal(State.Empty, combo.SelectedState)
-            Dim texas As New State(StateName.Texas)
-            combo.SelectedState = texas
-            Assert.Equal(texas, combo.SelectedState)
-            Assert.Equal(combo.Items.IndexOf(texas), combo.SelectedIndex)
-        End Using
+        Using form As New Form()
+            Dim states As New StateComboBox()
+            Dim provinces As New RalvelixStateComboBox()
+            form.Controls.Add(states)
+            form.Controls.Add(provinces)
+            form.Show()
 
-        Using combo As New RalvelixStateComboBox()
-            Assert.Equal(51, combo.Items.Count)
-            Assert.Equal("Alabama", combo.Items(0))
-            combo.IncludeCanadianProvinces = True
-            combo.StateFormat = StateDisplayMode.Short
-            Assert.Equal(64, combo.Items.Count)
-            Assert.Equal("AB", combo.Items(0))
-            combo.SelectedItem = "TX"
-            Assert.Equal("TX", combo.Text)
+            Assert.Equal(52, states.Items.Count)
+            Assert.Equal(State.Empty, states.SelectedState)
+            Dim texas As New State(StateName.Texas)
+            states.SelectedState = texas
+            Assert.Equal(texas, states.SelectedState)
+            Assert.Equal(states.Items.IndexOf(texas), states.SelectedIndex)
+
+            Assert.Equal(51, provinces.Items.Count)
+            Assert.Equal("Alabama", provinces.Items(0))
+            provinces.IncludeCanadianProvinces = True
+            provinces.StateFormat = StateDisplayMode.Short
+            Assert.Equal(64, provinces.Items.Count)
+            Assert.Equal("AB", provinces.Items(0))
+            provinces.SelectedItem = "TX"
+            Assert.Equal("TX", provinces.Text)
+            form.Close()
         End Using
     End Sub
 

@@ -90,8 +90,11 @@ Public Class RmsGatewayTests
     End Sub
 
     <Fact>
-    Public Sub UnknownProviderNameIsRefused()
+    Public Sub UnknownProviderAndUnmappedEntityAreRefused()
         Assert.Throws(Of ArgumentException)(Function() PosGateway.CreatePosDataLayer(OpenStore(), "NOSUCH", False))
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", True)
+            Assert.Throws(Of NotSupportedException)(Function() data.CreateInstance(Of IHQEntity)())
+        End Using
     End Sub
 End Class
 

@@ -41,6 +41,10 @@ Friend NotInheritable Class UiDriver
         End If
         Dim deadline As DateTime = DateTime.Now.AddSeconds(60)
         Dim busy As Boolean
+        Dim lastTop As Form = Nothing
+        Dim idleTop As Form = Nothing
+        Dim onIdle As EventHandler = Sub() idleTop = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
+        AddHandler Application.Idle, onIdle
         Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler timer.Tick,
                 Sub()
@@ -51,22 +55,31 @@ Friend NotInheritable Class UiDriver
                         If top IsNot Nothing Then top.Close()
                         Return
                     End If
-                    If top Is Nothing OrElse m_Steps.Count = 0 OrElse Not m_Steps.Peek().Item1(top) Then Return
+                    ' A form is acted on once its own message loop has gone idle and it has stayed on top
+                    ' for a whole tick.
+                    Dim settled As Boolean = top IsNot Nothing AndAlso top Is lastTop AndAlso top Is idleTop
+                    lastTop = top
+                    If Not settled OrElse m_Steps.Count = 0 OrElse Not m_Steps.Peek().Item1(top) Then Return
+                    lastTop = Nothing
                     Dim [step] = m_Steps.Dequeue()
                     busy = True
                     top.BeginInvoke(New MethodInvoker(
                         Sub()
                             busy = False
                             Try
-                                [step].Item2(top)
+                                [step].Item2.Invoke(top)
                             Catch ex As Exception
                                 m_Error = ex
                             End Try
                         End Sub))
                 End Sub
             timer.Start()
-            job()
-            timer.Stop()
+            Try
+                job()
+            Finally
+                timer.Stop()
+                RemoveHandler Application.Idle, onIdle
+            End Try
         End Using
         If m_Error IsNot Nothing Then Throw New Exception("A step failed", m_Error)
         Assert.True(m_Steps.Count = 0, m_Steps.Count & " step(s) were never reached")
