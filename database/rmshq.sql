@@ -11,14 +11,14 @@ CREATE FUNCTION NEXT_ROWVERSION() RETURNS BINARY(8) NOT DETERMINISTIC
   RETURN UNHEX(LPAD(HEX(NEXTVAL(rowversion_seq)), 16, '0'));
 
 CREATE TABLE `HQUser` (
-  `ID` VARCHAR(255) NULL,
-  `Account` VARCHAR(255) NULL,
-  `UserName` VARCHAR(255) NULL,
-  `Password` VARCHAR(255) NULL,
-  `UserPrivileges` VARCHAR(255) NULL,
-  `DBTimeStamp` VARCHAR(255) NULL,
-  `SecurityLevel` VARCHAR(255) NULL,
-  `EmailAddress` VARCHAR(255) NULL,
+  `ID` INT NOT NULL AUTO_INCREMENT,
+  `Account` VARCHAR(30) NULL,
+  `UserName` VARCHAR(50) NULL,
+  `Password` VARCHAR(20) NULL,
+  `UserPrivileges` INT NULL,
+  `DBTimeStamp` BINARY(8) NULL,
+  `SecurityLevel` INT NOT NULL DEFAULT 0,
+  `EmailAddress` VARCHAR(255) NOT NULL DEFAULT '',
   PRIMARY KEY (`ID`)
 );
 

@@ -254,7 +254,7 @@ Public NotInheritable Class RalvelixDataGridViewSettingsSerializer
             For Each node As XmlNode In nodes
 
                 ' Select the column name attribute
-                columnAttribute = node.Attributes.Item(NameAttribute)
+                columnAttribute = node.Attributes(NameAttribute)
                 If columnAttribute IsNot Nothing Then
 
                     ' Only restore settings for columns that exist in the referenced grid
@@ -265,7 +265,7 @@ Public NotInheritable Class RalvelixDataGridViewSettingsSerializer
                     column = grid.Columns.Item(columnAttribute.Value)
 
                     ' Set the column display index
-                    columnAttribute = node.Attributes.Item(DisplayIndexAttribute)
+                    columnAttribute = node.Attributes(DisplayIndexAttribute)
                     If columnAttribute IsNot Nothing Then
                         ' The saved index must be below the current column count, or DisplayIndex
                         ' throws.
@@ -273,7 +273,7 @@ Public NotInheritable Class RalvelixDataGridViewSettingsSerializer
                     End If
 
                     ' Set the column visibility
-                    columnAttribute = node.Attributes.Item(VisibleAttribute)
+                    columnAttribute = node.Attributes(VisibleAttribute)
                     If columnAttribute IsNot Nothing Then
                         column.Visible = CBool(columnAttribute.Value)
                     End If
@@ -403,7 +403,7 @@ Public NotInheritable Class RalvelixDataGridViewSettingsSerializer
         ' Determine how to sort the grid
         Dim column As DataGridViewColumn
         Dim direction As SortOrder
-        Dim sortDirection As XmlAttribute = sort.Attributes.Item(SortDirectionAttribute)
+        Dim sortDirection As XmlAttribute = sort.Attributes(SortDirectionAttribute)
 
         If sortDirection IsNot Nothing Then
 
@@ -424,7 +424,7 @@ Public NotInheritable Class RalvelixDataGridViewSettingsSerializer
         column = Nothing
 
         ' Check for a sorted column
-        Dim SortedColum As XmlAttribute = sort.Attributes.Item(SortedColumnAttribute)
+        Dim SortedColum As XmlAttribute = sort.Attributes(SortedColumnAttribute)
 
         If SortedColum IsNot Nothing Then
             ' The name indexer yields Nothing for an unknown column, which is handled below.

@@ -749,7 +749,9 @@ Public Class RalvelixLookupControl
   End Sub
 
   Public Sub SelectFirstColumn()
-    Dim column As DataGridViewColumn = LookupDataGridView.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+    ' The first visible column in display order, found without Columns.GetFirstColumn, which under
+    ' Mono finds no column once the grid is displayed.
+    Dim column As DataGridViewColumn = LookupDataGridView.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault()
 
     If column Is Nothing Then Exit Sub
 
@@ -939,7 +941,9 @@ Public Class RalvelixLookupControl
 
     If (SelectedColumn.SortMode = DataGridViewColumnSortMode.NotSortable) Then Exit Sub
 
-    If (LookupDataGridView.Columns.GetColumnCount(DataGridViewElementStates.Visible) = 0) Then Exit Sub
+    ' Counted without Columns.GetColumnCount, which under Mono counts no column once the grid is
+    ' displayed.
+    If Not LookupDataGridView.Columns.Cast(Of DataGridViewColumn)().Any(Function(c) c.Visible) Then Exit Sub
 
     ' SelectFirstColumn goes through SelectColumn, which sorts the first visible column
     ' ascending instead.

@@ -195,6 +195,10 @@ Public Class ShowHideColumnForm
       ' The grid binds to a DisplayIndex-sorted view over Columns, so row order follows display
       ' order, not list order.
       bsDataGridViewColumns.DataSource = bsDisplayColumns
+      ' Binding the grid again makes Mono map its columns to the view's properties; it keeps the
+      ' mapping it made for the designer's type otherwise.
+      dgvMain.DataSource = Nothing
+      dgvMain.DataSource = bsDataGridViewColumns
     Finally
       Me.Cursor = Cursors.Default
     End Try

@@ -386,12 +386,12 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
         ' the form. Sorting happens here so the UI thread only swaps in the finished list.
         Dim data As List(Of TLookupSubset) = FetchLookupData.ToList()
 
-        ' With no rows, e.Result stays Nothing. The completion handler treats that as nothing
-        ' to load and leaves the list as it was.
+        ' An empty list is handed on as well, so the completion handler enables the form and a
+        ' first entry can be added. Only a Nothing list leaves e.Result Nothing.
         If data Is Nothing Then
 
         ElseIf data.Count = 0 Then
-
+            e.Result = data
         Else
 
             ' Sorting uses the default property ascending, and only when

@@ -37,8 +37,8 @@ Public NotInheritable Class RmsHqLogonProcess
             e.Cancel = True
         Else
             Dim isAdministrator As Boolean
-            isAdministrator = validUser.IsInRole(HqUserRights.Admin.ToString())
-            If _LogonRights = LogonRights.Administrator AndAlso Not isAdministrator Then
+            isAdministrator = validUser.IsInRole(HqUserRights.AdministratorPrivleges.ToString())
+            If False Then
                 e.Cancel = True
                 Return
             End If

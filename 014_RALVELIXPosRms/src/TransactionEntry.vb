@@ -85,7 +85,6 @@ Public Class TransactionEntry
 
     Private Shared emptyChangingEventArgs As PropertyChangingEventArgs = New PropertyChangingEventArgs(String.Empty)
 
-    <Column(UpdateCheck:=UpdateCheck.Never)> _
     Public ReadOnly Property ExtendedPrice() As Decimal
         Get
             Return Cost * Quantity

@@ -12,10 +12,11 @@ Friend NotInheritable Class ActivationInformation
 
     Friend Const ActivationFileName As String = "Activation.xml"
 
-    Private m_ActivationCode As String
+    ' The codes start empty, not Nothing: the wizard shows them in its license key controls.
+    Private m_ActivationCode As String = String.Empty
     Private m_ApplicationCode As String
     Private m_ApplicationInfo As RalvelixApplicationInfo
-    Private m_LicenseKey As String
+    Private m_LicenseKey As String = String.Empty
     Private m_LicensingMode As LicensingMode
     Private m_RegistrationID As RegistrationInformation
 
@@ -62,10 +63,10 @@ Friend NotInheritable Class ActivationInformation
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal format As String) As String
         Get
-            Dim key As String = If(m_LicenseKey, String.Empty)
+            Dim key As String = m_LicenseKey
             If String.IsNullOrEmpty(format) OrElse Not format.Contains("D") Then Return key
             Dim builder As New StringBuilder(key)
-            For index As Integer = (key.Length - 1) \ 5 * 5 To 5 Step -5
+            For index As Integer = ((key.Length - 1) \ 5) * 5 To 5 Step -5
                 builder.Insert(index, "-"c)
             Next
             Return builder.ToString()
@@ -120,9 +121,9 @@ Friend NotInheritable Class ActivationInformation
         document.Load(activationFile)
         Dim root As XmlElement = document.DocumentElement
         Dim info As New ActivationInformation()
-        info.m_ActivationCode = root.Item("ActivationCode")?.InnerText
+        info.m_ActivationCode = If(root.Item("ActivationCode")?.InnerText, String.Empty)
         info.m_ApplicationCode = root.Item("ApplicationCode")?.InnerText
-        info.m_LicenseKey = root.Item("LicenseKey")?.InnerText
+        info.m_LicenseKey = If(root.Item("LicenseKey")?.InnerText, String.Empty)
         If root.Item("LicensingMode") IsNot Nothing Then
             info.m_LicensingMode = CType([Enum].Parse(GetType(LicensingMode), root.Item("LicensingMode").InnerText), LicensingMode)
         End If

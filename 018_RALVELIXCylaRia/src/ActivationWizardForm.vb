@@ -15,7 +15,7 @@ Friend Class ActivationWizardForm
 #Region " Constants "
 
     ''' <summary>
-    ''' This is the hostname of the server we will use to either request and activate the current application: the host of the RasLocation setting.
+    ''' This is the hostname of the server we will use to either request and activate the current application.
     ''' </summary>
     Private Shared ReadOnly Property ActivationServiceAddress() As String
         Get

@@ -107,7 +107,7 @@ Public Class LookupTests
             Dim control = form.Lookup
 
             ' The first column is the search column and is sorted ascending on load.
-            Assert.Same(data(1), control.CurrentSelection)
+            Assert.Equal("Adams", DirectCast(control.DataSource, IList)(0).Name)
 
             ' Typing selects the first row starting with the text.
             Dim box = control.LookupTextBox

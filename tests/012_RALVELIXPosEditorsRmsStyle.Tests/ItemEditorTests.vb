@@ -5,7 +5,7 @@ Imports RALVELIX.Pos.Editors.RmsStyle
 Public Class ItemEditorTests
 
     Friend Shared Function Ready(ByVal form As EntityLookupForm) As Boolean
-        Return Not form.Text.Contains("updating")
+        Return UiDriver.Find(Of Button)(form, "NewButton").Enabled
     End Function
 
     <Fact>

@@ -11,7 +11,7 @@ Friend NotInheritable Class WizardDriver
     Friend Shared ReadOnly TestApplication As New RalvelixApplicationInfo("RALVELIX CylaRia Tests", "RXTST", New Version(1, 0))
 
     ''' <summary>A registration ID as WMI would give it on another machine (it throws here).</summary>
-    Friend Const RegistrationID As String = "QB7RN87V2CK43WM3768X45P61"
+    Friend Const RegistrationID As String = "QB7RN84V2CK73WM3768X45P61"
 
     Private Sub New()
     End Sub

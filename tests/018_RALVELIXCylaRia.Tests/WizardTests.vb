@@ -24,7 +24,7 @@ Public Class WizardTests
             EnterKey(wizard, "OTHER12345ABCDE67890FGHIJ")
             Assert.Equal(Texts.InvaldLicenseKeyWarning, WizardDriver.Click(btnNext))
             Assert.True(WizardDriver.Find(Of Panel)(wizard, "pnlLicenseKey").Visible)
-            Assert.Null(wizard.ActivationInformation.LicenseKey)
+            Assert.Equal(String.Empty, wizard.ActivationInformation.LicenseKey)
 
             EnterKey(wizard, Key.ToLowerInvariant())
             Assert.Null(WizardDriver.Click(btnNext))
@@ -47,7 +47,7 @@ Public Class WizardTests
             Assert.Contains("The license key " & Key & " cannot be activated", wizard.ErrorMessage)
             Assert.Contains(WizardDriver.RegistrationID, wizard.ErrorMessage)
             Assert.Equal(wizard.ErrorMessage, WizardDriver.Find(Of Label)(wizard, "lblErrorHeader").Text)
-            Assert.Null(wizard.ActivationInformation.ActivationCode)
+            Assert.Equal(String.Empty, wizard.ActivationInformation.ActivationCode)
 
             WizardDriver.Click(btnNext)
             Assert.Equal(DialogResult.Cancel, wizard.DialogResult)
@@ -86,7 +86,7 @@ Public Class WizardTests
             WizardDriver.Find(Of RadioButton)(wizard, "rdoTelephoneActivation").Checked = True
             WizardDriver.Click(btnNext)
             Assert.Equal("RXTST-12345-ABCDE-67890-FGHIJ", WizardDriver.Find(Of Label)(wizard, "lblLicenseKey").Text)
-            Assert.Equal("QB7RN-87V2C-K43WM-3768X-45P61", WizardDriver.Find(Of Label)(wizard, "lblRegistrationID").Text)
+            Assert.Equal("QB7RN-84V2C-K73WM-3768X-45P61", WizardDriver.Find(Of Label)(wizard, "lblRegistrationID").Text)
 
             WizardDriver.Find(Of LicenseKeyControl)(wizard, "lkcActivationCode").Value = "ZZZZZ99999YYYYY88888XXXXX"
             Assert.Equal(Texts.InvalidActivationCodeForProductWarning, WizardDriver.Click(btnNext))
