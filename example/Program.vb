@@ -5,6 +5,10 @@ Public Module Program
     <STAThread()>
     Public Sub Main(ByVal args As String())
         Application.EnableVisualStyles()
+        ' The host's setup part: its registry values (pictures and logo folders) that the editors read.
+        Dim pictures = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pictures")
+        IO.Directory.CreateDirectory(pictures)
+        StoreOperations.HostRegistry.Install(pictures, pictures)
         Dim jobs = GetType(Jobs).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).
             Where(Function(m) m.Name.StartsWith("Job_")).OrderBy(Function(m) m.Name).ToList()
         If args.Length > 0 Then

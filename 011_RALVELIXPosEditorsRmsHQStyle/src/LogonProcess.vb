@@ -38,7 +38,7 @@ Public NotInheritable Class RmsHqLogonProcess
         Else
             Dim isAdministrator As Boolean
             isAdministrator = validUser.IsInRole(HqUserRights.AdministratorPrivleges.ToString())
-            If False Then
+            If _LogonRights = LogonRights.Administrator AndAlso Not isAdministrator Then
                 e.Cancel = True
                 Return
             End If

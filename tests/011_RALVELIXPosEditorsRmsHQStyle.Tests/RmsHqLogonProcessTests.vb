@@ -11,10 +11,6 @@ Public Class RmsHqLogonProcessTests
 
     Private ReadOnly m_Prefix As String = "t011" & DateTime.Now.Ticks.ToString().Substring(8)
 
-    Public Sub New() 'TEMPCHECK
-        DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName = "rmshq_t011" 'TEMPCHECK
-    End Sub 'TEMPCHECK
-
     <Fact>
     Public Sub AUserWithTheRightAccountAndPasswordIsReturned()
         AddUser("clerk", "secret", HqUserRights.ApproveWorksheets)
@@ -41,16 +37,18 @@ Public Class RmsHqLogonProcessTests
 
     <Fact>
     Public Sub ADatabaseThatCannotBeReachedCancelsWithTheConnectionError()
-        AddUser("clerk", "secret", HqUserRights.None)
         Dim settings As IInternalDatabaseConnection = ConnectionManager.HeadquartersConnection
         Dim port As Integer = settings.PortNumber
+        Dim timeout As Integer = settings.Timeout
         settings.PortNumber = 1
+        settings.Timeout = 1
         Dim messages As New List(Of String)
         Dim user As IHQUser
         Try
             user = LogOn(LogonRights.Any, messages, m_Prefix & "clerk", "secret")
         Finally
             settings.PortNumber = port
+            settings.Timeout = timeout
         End Try
         Assert.Null(user)
         Assert.Equal({"An error occurred connecting to or querying the database."}, messages.ToArray())

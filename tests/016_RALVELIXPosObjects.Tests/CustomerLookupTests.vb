@@ -19,10 +19,10 @@ Public Class CustomerLookupTests
             Dim driver As New UiDriver()
             driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f) UiDriver.Click(f, "btnNew")) _
                 .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    UiDriver.SetText(f, "txtAccountNumber", "T016A")
                                                     UiDriver.SetText(f, "txtLastName", "Tester016")
                                                     UiDriver.Click(f, "btnOk")
                                                 End Sub) _
-                .Answer("Yes") _
                 .When(Of EditableObjectLookupForm)(Function(f) f.CurrentSelection IsNot Nothing, Sub(f) UiDriver.Click(f, "btnProperties")) _
                 .When(Of CustomerPropertiesForm)(Sub(f)
                                                     UiDriver.SetText(f, "txtFirstName", "Edited")

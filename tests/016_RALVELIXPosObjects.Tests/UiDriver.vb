@@ -52,7 +52,7 @@ Friend NotInheritable Class UiDriver
                     Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
                     If m_Error Is Nothing AndAlso DateTime.Now > deadline Then m_Error = New TimeoutException("Steps left: " & m_Steps.Count)
                     If m_Error IsNot Nothing Then
-                        If top IsNot Nothing Then top.Close()
+                        If top IsNot Nothing Then top.DialogResult = DialogResult.Cancel
                         Return
                     End If
                     ' A form is acted on once its own message loop has gone idle and it has stayed on top

@@ -67,9 +67,9 @@ Friend NotInheritable Class WizardDriver
             Return
         Catch ex As SocketException
         End Try
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim folder As String = IO.Path.GetDirectoryName(GetType(WizardDriver).Assembly.Location)
         Do Until IO.File.Exists(IO.Path.Combine(folder, "stubs", "Portal", "start"))
-            folder = IO.Path.GetDirectoryName(folder.TrimEnd(IO.Path.DirectorySeparatorChar))
+            folder = IO.Path.GetDirectoryName(folder)
         Loop
         Using start As Process = Process.Start(New ProcessStartInfo("bash", IO.Path.Combine(folder, "stubs", "Portal", "start")) With {.UseShellExecute = False})
             start.WaitForExit()
