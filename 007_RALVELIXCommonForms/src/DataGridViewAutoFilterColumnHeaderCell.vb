@@ -19,6 +19,7 @@ Public Class DataGridViewAutoFilterColumnHeaderCell
     Private _FilteringEnabled As Boolean = True
     Private _PreventSorting As Boolean
     Private _DropDown As ToolStripDropDown
+    Private _Grid As DataGridView
 
 #End Region
 
@@ -195,18 +196,13 @@ Public Class DataGridViewAutoFilterColumnHeaderCell
     End Sub
 
     ''' <summary>
-    ''' A left click on the drop-down button opens the filter list; other clicks go to the base cell.
+    ''' Follows the grid the cell belongs to, so that clicks on its header reach the cell.
     ''' </summary>
-    Protected Overrides Sub OnMouseDown(ByVal e As DataGridViewCellMouseEventArgs)
-        If e.Button = MouseButtons.Left AndAlso DataGridView IsNot Nothing AndAlso ColumnIndex >= 0 Then
-            Dim cellBounds As Rectangle = DataGridView.GetCellDisplayRectangle(ColumnIndex, -1, False)
-            If IsDropDownArrow(New Point(cellBounds.X + e.X, cellBounds.Y + e.Y)) Then
-                ShowDropDownList()
-                Return
-            End If
-        End If
-
-        MyBase.OnMouseDown(e)
+    Protected Overrides Sub OnDataGridViewChanged()
+        MyBase.OnDataGridViewChanged()
+        If _Grid IsNot Nothing Then RemoveHandler _Grid.ColumnHeaderMouseClick, AddressOf DataGridView_ColumnHeaderMouseClick
+        _Grid = DataGridView
+        If _Grid IsNot Nothing Then AddHandler _Grid.ColumnHeaderMouseClick, AddressOf DataGridView_ColumnHeaderMouseClick
     End Sub
 
     Protected Overrides Sub Paint(ByVal graphics As Graphics, ByVal clipBounds As Rectangle, ByVal cellBounds As Rectangle, ByVal rowIndex As Integer, ByVal dataGridViewElementState As DataGridViewElementStates, ByVal value As Object, ByVal formattedValue As Object, ByVal errorText As String, ByVal cellStyle As DataGridViewCellStyle, ByVal advancedBorderStyle As DataGridViewAdvancedBorderStyle, ByVal paintParts As DataGridViewPaintParts)
@@ -249,6 +245,15 @@ Public Class DataGridViewAutoFilterColumnHeaderCell
     Private Sub ClearFilter_Click(ByVal sender As Object, ByVal e As EventArgs)
         CloseDropDown()
         UpdateFilter(New StringFilter())
+    End Sub
+
+    ''' <summary>
+    ''' A left click on this header's drop-down button opens the filter list.
+    ''' </summary>
+    Private Sub DataGridView_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
+        If e.ColumnIndex <> ColumnIndex OrElse e.Button <> MouseButtons.Left Then Return
+        Dim cellBounds As Rectangle = DataGridView.GetCellDisplayRectangle(ColumnIndex, -1, False)
+        If IsDropDownArrow(New Point(cellBounds.X + e.X, cellBounds.Y + e.Y)) Then ShowDropDownList()
     End Sub
 
     Private Sub FilterControl_FilterApplied(ByVal sender As Object, ByVal e As EventArgs)

@@ -437,14 +437,13 @@ Public Class CustomerEditor
             End If
             DirectCast(e.Entity, ICustomer).AccountNumber = accountNumber
         End If
-        'NOW MAKE SURE WE ARE VALIDATING THE CORRECT FIELD.
-        If Not String.Equals(e.ValidationKey, accountNumber, StringComparison.OrdinalIgnoreCase) Then
-            'NOTHING TO DO FOR A DIFFERENT FIELD.
+        'AN ACCOUNT NUMBER THAT WAS NOT CHANGED NEEDS NO FURTHER CHECK.
+        If String.Equals(e.ValidationKey, accountNumber, StringComparison.OrdinalIgnoreCase) Then
             Exit Sub
         End If
         'IF RULE 1 PASSED THEN LOOKUP THE CUSTOMER TO MAKE SURE IT'S UNIQUE.
         Dim isRepeated As Boolean = EditorDataContext.RetrieveDataLayer(Of ICustomer).Any(Function(customers) customers.AccountNumber = e.Entity.AccountNumber)
-        If isRepeated Then Return
+        If Not isRepeated Then Return
         RalvelixMessageBox.Show(My.Resources.AccountNumberMustBeUniqueMessage, My.Resources.AccountNumberPromptTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         e.Cancel = True
     End Sub

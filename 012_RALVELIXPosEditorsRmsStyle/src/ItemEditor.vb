@@ -1298,10 +1298,11 @@ Public Class ItemEditor
 
     End Sub
 
-    ''' <summary>Refuses a lookup code that a stored item already has.</summary>
+    ''' <summary>Refuses a lookup code that another stored item already has.</summary>
     Protected Sub OnValidatingUniqueLookupCode(ByVal e As ValidateEntityEventArgs(Of String))
 
-        e.Cancel = EditorDataContext.RetrieveDataLayer(Of IItem)().Any(Function(items) items.ItemLookupCode = e.Entity)
+        Dim itemId As Integer = ItemPropertiesForm.Item.Id
+        e.Cancel = EditorDataContext.RetrieveDataLayer(Of IItem)().Any(Function(items) items.ItemLookupCode = e.Entity AndAlso items.Id <> itemId)
 
     End Sub
 

@@ -272,6 +272,16 @@ Public Class Cashier
         End Set
     End Property
 
+    Public Overridable Property Password() As String
+        Get
+            Return m_Password
+        End Get
+        Set(ByVal value As String)
+            If value Is Nothing Then value = String.Empty
+            SetProperty("Password", m_Password, value)
+        End Set
+    End Property
+
     ''' <summary>
     ''' The backing field is m_Telephone, but changes and rules use the name PhoneNumber.
     ''' </summary>

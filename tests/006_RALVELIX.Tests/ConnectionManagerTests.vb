@@ -27,12 +27,13 @@ Public Class ConnectionManagerTests
 
     <Fact>
     Public Sub SavedConnectionIsEncryptedOnDiskAndReadBack()
-        Dim primary As IInternalDatabaseConnection = ConnectionManager.PrimaryConnection
-        primary.Server = "storeserver"
-        primary.PortNumber = 1500
-        primary.DatabaseName = "storedb"
-        primary.UserName = "clerk"
-        primary.Password = "S3cret-Pa55"
+        ' The offline connection is the one no other program here uses.
+        Dim offline As IInternalDatabaseConnection = ConnectionManager.OfflineConnection
+        offline.Server = "storeserver"
+        offline.PortNumber = 1500
+        offline.DatabaseName = "storedb"
+        offline.UserName = "clerk"
+        offline.Password = "S3cret-Pa55"
 
         ConnectionManager.Save()
 
@@ -40,12 +41,12 @@ Public Class ConnectionManagerTests
         Assert.DoesNotContain("S3cret-Pa55", onDisk)
         Assert.DoesNotContain("storeserver", onDisk)
         ' Saving leaves the live connection usable.
-        Assert.Equal("S3cret-Pa55", primary.Password)
+        Assert.Equal("S3cret-Pa55", offline.Password)
 
         ConnectionManager.Reload()
-        Assert.NotSame(primary, ConnectionManager.PrimaryConnection)
+        Assert.NotSame(offline, ConnectionManager.OfflineConnection)
         Assert.Equal("Data Source=storeserver,1500;Initial Catalog=storedb;User ID=clerk;Password=S3cret-Pa55;Connect Timeout=15",
-                     ConnectionManager.PrimaryConnection.GenerateConnectionString())
+                     ConnectionManager.OfflineConnection.GenerateConnectionString())
     End Sub
 
     <Fact>

@@ -1,3 +1,6 @@
+' The tests show forms and dialogs, which must not run on several threads at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Drives a modal dialog from inside its own message loop: once a form of type T is shown, the
 ''' action runs on it; the form is closed afterwards if the action left it open.

@@ -35,7 +35,7 @@ Public Class ItemEditorTests
                                                  UiDriver.SetText(f, "txtDescription", "Duplicate")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
-                .Answer("OK", messages) _
+                .Answer("Ok", messages) _
                 .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnCancel")) _
                 .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "OkButton"))
             Dim result As IList(Of IItem) = Nothing

@@ -11,30 +11,60 @@ Public Class CustomerLookupTests
         Return UiDriver.Find(Of Button)(form, "btnNew").Enabled
     End Function
 
+    Private Shared Function Selected(ByVal form As EditableObjectLookupForm) As Boolean
+        Return form.CurrentSelection IsNot Nothing AndAlso UiDriver.Find(Of Button)(form, "btnProperties").Enabled
+    End Function
+
+    Private Shared Function Customers(ByVal lastName As String) As Integer
+        Return CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Customer] WHERE [LastName] = @p0", lastName))
+    End Function
+
+    ''' <summary>
+    ''' New with a blank account number gets a generated one, Properties edits it, a copy under a
+    ''' taken account number is refused until it gets its own, and Delete removes the original.
+    ''' </summary>
     <Fact>
-    Public Sub NewCustomerGetsAnAccountNumberAndIsEdited()
+    Public Sub CustomerIsAddedEditedCopiedAndDeleted()
         StoreDatabase.Execute("DELETE FROM [Customer] WHERE [LastName] = 'Tester016'")
-        Dim selected As Customer = Nothing
+        Dim original As String = Nothing
+        Dim messages As New List(Of String)
         Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
             driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f) UiDriver.Click(f, "btnNew")) _
                 .When(Of CustomerPropertiesForm)(Sub(f)
-                                                    UiDriver.SetText(f, "txtAccountNumber", "T016A")
                                                     UiDriver.SetText(f, "txtLastName", "Tester016")
                                                     UiDriver.Click(f, "btnOk")
                                                 End Sub) _
-                .When(Of EditableObjectLookupForm)(Function(f) f.CurrentSelection IsNot Nothing, Sub(f) UiDriver.Click(f, "btnProperties")) _
+                .Answer("Yes") _
+                .When(Of EditableObjectLookupForm)(AddressOf Selected, Sub(f)
+                                                                         original = DirectCast(f.CurrentSelection, Customer).AccountNumber
+                                                                         UiDriver.Click(f, "btnProperties")
+                                                                     End Sub) _
                 .When(Of CustomerPropertiesForm)(Sub(f)
                                                     UiDriver.SetText(f, "txtFirstName", "Edited")
                                                     UiDriver.Click(f, "btnOk")
                                                 End Sub) _
-                .When(Of EditableObjectLookupForm)(Sub(f) f.AcceptButton.PerformClick())
+                .When(Of EditableObjectLookupForm)(AddressOf Selected, Sub(f) UiDriver.Click(f, "btnCopy")) _
+                .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    UiDriver.SetText(f, "txtAccountNumber", original)
+                                                    UiDriver.Click(f, "btnOk")
+                                                End Sub) _
+                .Answer("OK", messages) _
+                .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    UiDriver.SetText(f, "txtAccountNumber", "T016COPY")
+                                                    UiDriver.Click(f, "btnOk")
+                                                End Sub) _
+                .When(Of EditableObjectLookupForm)(AddressOf Selected, Sub(f)
+                                                                         f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Customer)().Single(Function(c) c.AccountNumber = original))
+                                                                         UiDriver.Click(f, "btnDelete")
+                                                                     End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
             driver.Run(Sub() process.LookupObjects(Modes))
-            selected = process.SelectedObject
         End Using
-        Assert.Equal("Edited", selected.FirstName)
-        Assert.Equal("Edited", StoreDatabase.Execute("SELECT [FirstName] FROM [Customer] WHERE [AccountNumber] = @p0", selected.AccountNumber))
-        Assert.Matches("^\d{7}$", selected.AccountNumber)
+        Assert.Matches("^\d{7}$", original)
+        Assert.Equal(StoreDatabase.Text("AccountNumberMustBeUnique"), messages.Single())
+        Assert.Equal(DBNull.Value, If(StoreDatabase.Execute("SELECT [ID] FROM [Customer] WHERE [AccountNumber] = @p0", original), DBNull.Value))
+        Assert.Equal("Edited", StoreDatabase.Execute("SELECT [FirstName] FROM [Customer] WHERE [AccountNumber] = 'T016COPY'"))
     End Sub
 
 End Class

@@ -28,7 +28,7 @@ Friend NotInheritable Class UiDriver
             Sub(f)
                 If messages IsNot Nothing Then messages.Add(Find(Of Label)(f, "lblMessageText").Text)
                 Dim button As Button = f.Controls.Find("tlpButtons", True)(0).Controls.OfType(Of Button)().
-                    First(Function(b) b.Visible AndAlso b.Text.Replace("&", "") = buttonText)
+                    First(Function(b) b.Visible AndAlso String.Equals(b.Text.Replace("&", ""), buttonText, StringComparison.OrdinalIgnoreCase))
                 button.PerformClick()
             End Sub))
         Return Me

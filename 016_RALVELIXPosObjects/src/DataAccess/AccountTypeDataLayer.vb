@@ -53,7 +53,7 @@ Namespace DataAccess
             Results.Add("GracePeriod", "AccountType.GracePeriod", Data.FilterType.Decimal)
             Results.Add("HqId", "AccountType.HQID", Data.FilterType.Decimal, True)
             Results.Add("Id", "AccountType.ID", Data.FilterType.Decimal, True)
-            Results.Add("MinimumFinanceChange", "AccountType.MinimumFinanceChange", Data.FilterType.Decimal)
+            Results.Add("MinimumFinanceCharge", "[AccountType].[MinimumFinanceCharge]", Data.FilterType.Decimal)
             Results.Add("MinimumPayment", "AccountType.MinimumPayment", Data.FilterType.Decimal)
 
 

@@ -65,7 +65,7 @@ Namespace DataAccess
             Dim result As New DataMappingCollection("Id")
             result.Add("CashDrawerNumber", "[Cashier].[CashDrawerNumber]", FilterType.Decimal)
             result.Add("EmailAddress", "[Cashier].[EmailAddress]", FilterType.String)
-            result.Add("FailedLogonAttemps", "[Cashier].[FailedLogonAttemps]", FilterType.Decimal)
+            result.Add("FailedLogonAttempts", "[Cashier].[FailedLogonAttempts]", FilterType.Decimal)
             result.Add("FloorLimit", "[Cashier].[FloorLimit]", FilterType.Decimal)
             result.Add("HqId", "[Cashier].[HQID]", FilterType.Decimal, True)
             result.Add("Id", "[Cashier].[ID]", FilterType.Decimal, True)

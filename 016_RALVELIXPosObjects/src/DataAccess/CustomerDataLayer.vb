@@ -44,7 +44,7 @@ Public Class CustomerDataLayer
       mappingList.Add("AssessFinanceCharges", "[Customer].[AssessFinanceCharges]", FilterType.YesNo)
       mappingList.Add("PrimaryCashierId", "[Customer].[CashierID]", FilterType.Numeric)
       mappingList.Add("City", "[Customer].[City]", FilterType.String)
-      mappingList.Add("Company", "[Customer].[Company]", FilterType.String)
+      mappingList.Add("CompanyName", "[Customer].[Company]", FilterType.String)
       mappingList.Add("Country", "[Customer].[Country]", FilterType.String)
       mappingList.Add("CreditLimit", "[Customer].[CreditLimit]", FilterType.Numeric)
 			mappingList.Add("CurrentDiscount", "[Customer].[CurrentDiscount]", FilterType.Numeric)
@@ -399,7 +399,7 @@ Public Class CustomerDataLayer
       ' the column names.
       Return "INSERT INTO [Customer] ([AccountBalance], [AccountNumber], [AccountTypeID], [Address], [Address2], [AssessFinanceCharges], [CashierID], [City], [Company], [Country], [CreditLimit], [CurrentDiscount], [CustomDate1], [CustomDate2], [CustomDate3], [CustomDate4], [CustomDate5], [CustomNumber1], [CustomNumber2], " & _
        "[CustomNumber3], [CustomNumber4], [CustomNumber5], [CustomText1], [CustomText2], [CustomText3], [CustomText4], [CustomText5], [DefaultShippingServiceID], [EmailAddress], [Employee], [FaxNumber], [FirstName], [GlobalCustomer], [LastClosingBalance], [LastClosingDate], [LastName], [LastStartingDate], [LayawayCustomer], [LimitPurchase], [Notes], [PhoneNumber], [PictureName], [PriceLevel], [PrimaryShipToID], " & _
-       "[SalesRepID], [State], [StoreID], [TaxExempt], [TaxNumber], [Title], [TotalSales], [TotalSavings], [TotalVisits], [Zip]) VALUES (@AccountBalance, @AccountNumber, @AccountTypeID, @Address1, @Address2, @AssessFinanceCharges, @PrimaryCashierID, @City, @Company, @Country, @CreditLimit, @CurrentDiscount, @CustomDate1, @CustomDate2, @CustomDate3, " & _
+       "[SalesRepID], [State], [StoreID], [TaxExempt], [TaxNumber], [Title], [TotalSales], [TotalSavings], [TotalVisits], [Zip]) VALUES (@AccountBalance, @AccountNumber, @AccountTypeID, @Address1, @Address2, @AssessFinanceCharges, @PrimaryCashierID, @City, @CompanyName, @Country, @CreditLimit, @CurrentDiscount, @CustomDate1, @CustomDate2, @CustomDate3, " & _
        "@CustomDate4, @CustomDate5, @CustomNumber1, @CustomNumber2, @CustomNumber3, @CustomNumber4, @CustomNumber5, @CustomText1, @CustomText2, @CustomText3, @CustomText4, @CustomText5, @DefaultShippingServiceID, @EmailAddress, @Employee, @FaxNumber, @FirstName, @GlobalCustomer, @LastClosingBalance, @LastClosingDate, @LastName, @LastStartingDate, @LayawayCustomer, " & _
        "@LimitPurchase, @Notes, @PhoneNumber, @PictureName, @PriceLevel, @PrimaryShippingAddressID, @PrimarySalesRepID, @State, @StoreID, @TaxExempt, @TaxNumber, @Title, @TotalSales, @TotalSavings, @TotalVisits, @ZipCode)"
     End Get
@@ -428,7 +428,7 @@ Public Class CustomerDataLayer
   Protected Overrides ReadOnly Property UpdatedCommand() As String
     Get
       ' LastUpdated is always set by the server's GETDATE() and never taken from the object.
-      Return "UPDATE [Customer] SET [AccountBalance] = @AccountBalance, [AccountNumber] = @AccountNumber, [AccountTypeID] = @AccountTypeID, [Address] = @Address1, [Address2] = @Address2, [AssessFinanceCharges] = @AssessFinanceCharges, [CashierID] = @PrimaryCashierID, [City] = @City, [Company] = @Company, " & _
+      Return "UPDATE [Customer] SET [AccountBalance] = @AccountBalance, [AccountNumber] = @AccountNumber, [AccountTypeID] = @AccountTypeID, [Address] = @Address1, [Address2] = @Address2, [AssessFinanceCharges] = @AssessFinanceCharges, [CashierID] = @PrimaryCashierID, [City] = @City, [Company] = @CompanyName, " & _
        "[Country] = @Country, [CreditLimit] = @CreditLimit, [CurrentDiscount] = @CurrentDiscount, [CustomDate1] = @CustomDate1, [CustomDate2] = @CustomDate2, [CustomDate3] = @CustomDate3, [CustomDate4] = @CustomDate4, [CustomDate5] = @CustomDate5, [CustomNumber1] = @CustomNumber1, [CustomNumber2] = @CustomNumber2, [CustomNumber3] = @CustomNumber3, " & _
        "[CustomNumber4] = @CustomNumber4, [CustomNumber5] = @CustomNumber5, [CustomText1] = @CustomText1, [CustomText2] = @CustomText2, [CustomText3] = @CustomText3, [CustomText4] = @CustomText4, [CustomText5] = @CustomText5, [DefaultShippingServiceID] = @DefaultShippingServiceID, [EmailAddress] = @EmailAddress, [Employee] = @Employee, [FaxNumber] = @FaxNumber, " & _
        "[FirstName] = @FirstName, [GlobalCustomer] = @GlobalCustomer, [LastClosingBalance] = @LastClosingBalance, [LastClosingDate] = @LastClosingDate, [LastName] = @LastName, [LastStartingDate] = @LastStartingDate, [LastUpdated] = GETDATE(), [LastVisit] = @LastVisit, [LayawayCustomer] = @LayawayCustomer, [LimitPurchase] = @LimitPurchase, [Notes] = @Notes, " & _

@@ -48,7 +48,7 @@ Namespace DataAccess
                     End With
                     With .Add("City", "[ShipTo].[City]", FilterType.String)
                     End With
-                    With .Add("Company", "[ShipTo].[Company]", FilterType.String)
+                    With .Add("CompanyName", "[ShipTo].[Company]", FilterType.String)
                     End With
                     With .Add("Country", "[ShipTo].[Country]", FilterType.String)
                     End With
@@ -146,7 +146,7 @@ Namespace DataAccess
                 ' StoreID is always inserted as the literal 0, and only the update writes
                 ' @StoreID. Parameter names follow the field names (@Address1, @ZipCode), not the
                 ' column names.
-                Return "INSERT INTO [ShipTo] ([Address], [Address2], [City], [Company], [Country], [CustomerID], [EmailAddress], [FaxNumber], [Name], [PhoneNumber], [State], [StoreID], [Zip]) VALUES (@Address1, @Address2, @City, @Company, @Country, @CustomerID, @EmailAddress, @FaxNumber, @Name, @PhoneNumber, @State, 0, @ZipCode)"
+                Return "INSERT INTO [ShipTo] ([Address], [Address2], [City], [Company], [Country], [CustomerID], [EmailAddress], [FaxNumber], [Name], [PhoneNumber], [State], [StoreID], [Zip]) VALUES (@Address1, @Address2, @City, @CompanyName, @Country, @CustomerID, @EmailAddress, @FaxNumber, @Name, @PhoneNumber, @State, 0, @ZipCode)"
             End Get
         End Property
 
@@ -160,7 +160,7 @@ Namespace DataAccess
             Get
                 ' LastUpdated is stamped with the server clock on every update. The row is matched
                 ' by @ID.
-                Return "UPDATE [ShipTo] SET [Address] = @Address1, [Address2] = @Address2, [City] = @City, [Company] = @Company, [Country] = @Country, [CustomerID] = @CustomerID, [EmailAddress] = @EmailAddress, [FaxNumber] = @FaxNumber, [LastUpdated] = GETDATE(), [Name] = @Name, [PhoneNumber] = @PhoneNumber, [State] = @State, [StoreID] = @StoreID, [Zip] = @ZipCode WHERE [ID] = @ID"
+                Return "UPDATE [ShipTo] SET [Address] = @Address1, [Address2] = @Address2, [City] = @City, [Company] = @CompanyName, [Country] = @Country, [CustomerID] = @CustomerID, [EmailAddress] = @EmailAddress, [FaxNumber] = @FaxNumber, [LastUpdated] = GETDATE(), [Name] = @Name, [PhoneNumber] = @PhoneNumber, [State] = @State, [StoreID] = @StoreID, [Zip] = @ZipCode WHERE [ID] = @ID"
             End Get
         End Property
 

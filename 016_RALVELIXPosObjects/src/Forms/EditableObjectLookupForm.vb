@@ -123,6 +123,7 @@ Partial Public Class EditableObjectLookupForm
         MyBase.OnListChanged(e)
         RefreshCopyButton()
         RefreshDeleteButton()
+        RefreshPropertiesButton()
         ' Item count decides which button Enter triggers, so the accept button is recomputed
         ' whenever the list changes.
         RefreshOkButton()

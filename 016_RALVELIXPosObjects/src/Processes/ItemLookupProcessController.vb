@@ -536,6 +536,20 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     End Sub
 
     ''' <summary>
+    ''' The chosen row is read back as the full item, which SelectedItem hands to the caller; a
+    ''' cancelled lookup leaves no item selected.
+    ''' </summary>
+    Protected Overrides Sub OnObjectSelected(ByVal e As Data.SelectionMadeEventArgs)
+        MyBase.OnObjectSelected(e)
+        m_SelectedItem = If(SelectedObject Is Nothing, Nothing, ItemDataLayer.GetSingle(SelectedObject.Id))
+    End Sub
+
+    Protected Overrides Sub OnLookupCancelled(ByVal e As EventArgs)
+        MyBase.OnLookupCancelled(e)
+        m_SelectedItem = Nothing
+    End Sub
+
+    ''' <summary>
     ''' Appends one batch from OnDataThreadDoWork to DataSource. A UserState that is not an
     ''' IEnumerable(Of ReadOnlyItem) is ignored, so a progress report without rows adds nothing.
     ''' </summary>

@@ -98,7 +98,7 @@ ByVal connection As DatabaseConnection)
                 ' Assumes the select text starts with "SELECT " (7 characters). With
                 ' includeInactiveItems False, startIndex 10 and recordCount 5, the query ends
                 ' "WHERE [Item].[Inactive] = 0 AND [Item].[ID] NOT IN (SELECT TOP 10 [ID] FROM
-                ' [Item] ORDER BY [Item].[ID]) ORDER BY [Item].[ID]".
+                ' [Item] WHERE [Item].[Inactive] = 0 ORDER BY [Item].[ID]) ORDER BY [Item].[ID]".
                 query.Insert(7, "TOP " & recordCount.ToString() & " ")
                 If startIndex > 0 Then
                     If query.ToString().IndexOf("WHERE") > 0 Then
@@ -108,7 +108,10 @@ ByVal connection As DatabaseConnection)
                     End If
                     query.Append("[Item].[ID] NOT IN (SELECT TOP ")
                     query.Append(startIndex)
-                    query.Append(" [ID] FROM [Item] ORDER BY [Item].[ID])")
+                    ' The skipped rows are counted among the same rows as the page, so inactive
+                    ' items left out of the page are left out of the offset too.
+                    query.Append(If(includeInactiveItems, " [ID] FROM [Item]", " [ID] FROM [Item] WHERE [Item].[Inactive] = 0"))
+                    query.Append(" ORDER BY [Item].[ID])")
                 End If
                 query.Append(" ORDER BY [Item].[ID]")
             End If

@@ -1,7 +1,9 @@
+Imports System.ComponentModel
 Imports System.Data.SqlClient
 Imports System.Runtime.Serialization
 
 Namespace RALVELIX.Common
+    <TypeDescriptionProvider(GetType(DatabaseConnection.DescriptionProvider))> _
     Partial Public Class DatabaseConnection
 
         ''' <summary>
@@ -37,6 +39,52 @@ Namespace RALVELIX.Common
         Private Sub OnSerialized(ByVal context As StreamingContext)
             Me.OnDeserialized(context)
         End Sub
+
+        ''' <summary>
+        '''     Describes a connection with its <see cref="IInternalDatabaseConnection" /> properties
+        '''     first, so that the Connection Manager's bindings find them also where a binding reads
+        '''     the properties of the connection object itself (as Mono's Windows Forms does).
+        ''' </summary>
+        Friend NotInheritable Class DescriptionProvider
+            Inherits TypeDescriptionProvider
+
+            Public Sub New()
+                MyBase.New(TypeDescriptor.GetProvider(GetType(Object)))
+            End Sub
+
+            Public Overrides Function GetTypeDescriptor(ByVal objectType As Type, ByVal instance As Object) As ICustomTypeDescriptor
+                Return New InternalPropertiesDescriptor(MyBase.GetTypeDescriptor(objectType, instance))
+            End Function
+
+        End Class
+
+        Private NotInheritable Class InternalPropertiesDescriptor
+            Inherits CustomTypeDescriptor
+
+            Public Sub New(ByVal parent As ICustomTypeDescriptor)
+                MyBase.New(parent)
+            End Sub
+
+            Public Overrides Function GetProperties() As PropertyDescriptorCollection
+                Return Merge(MyBase.GetProperties())
+            End Function
+
+            Public Overrides Function GetProperties(ByVal attributes() As Attribute) As PropertyDescriptorCollection
+                Return Merge(MyBase.GetProperties(attributes))
+            End Function
+
+            Private Shared Function Merge(ByVal own As PropertyDescriptorCollection) As PropertyDescriptorCollection
+                Dim result As New PropertyDescriptorCollection(Nothing)
+                For Each descriptor As PropertyDescriptor In TypeDescriptor.GetProperties(GetType(IInternalDatabaseConnection))
+                    result.Add(descriptor)
+                Next
+                For Each descriptor As PropertyDescriptor In own
+                    If result.Find(descriptor.Name, False) Is Nothing Then result.Add(descriptor)
+                Next
+                Return result
+            End Function
+
+        End Class
 
     End Class
 End Namespace

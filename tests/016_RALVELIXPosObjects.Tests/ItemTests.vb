@@ -1,0 +1,273 @@
+Imports System.Collections
+Imports RALVELIX.Common
+Imports RALVELIX.Common.Forms
+Imports RALVELIX.PosObjects
+Imports RALVELIX.PosObjects.DataAccess
+Imports RALVELIX.PosObjects.Forms
+Imports RALVELIX.PosObjects.Processes
+Imports RALVELIX.PosObjects.ReadOnly
+
+''' <summary>
+''' The item lookup and ItemPropertiesForm, driven as an add-in drives them. Every row made here
+''' has a lookup code starting with this run's prefix and is removed afterwards.
+''' </summary>
+Public Class ItemTests
+    Implements IDisposable
+
+    Private Const Modes As LookupProcessModes = LookupProcessModes.Editable Or LookupProcessModes.EnableFind Or LookupProcessModes.EnableCopy
+    Private ReadOnly m_Prefix As String = "T016I" & (DateTime.Now.Ticks Mod 100000000).ToString()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each table As String In New String() {"Alias", "Substitute", "SupplierList", "Serial"}
+            StoreDatabase.Execute("DELETE FROM [" & table & "] WHERE [ItemID] IN (SELECT [ID] FROM [Item] WHERE [ItemLookupCode] LIKE @p0)", m_Prefix & "%")
+        Next
+        StoreDatabase.Execute("DELETE FROM [QuantityDiscount] WHERE [Description] LIKE @p0", m_Prefix & "%")
+        StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
+        StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] LIKE @p0", m_Prefix & "%")
+    End Sub
+
+    Private Function NewItem(ByVal suffix As String, Optional ByVal inactive As Boolean = False) As Item
+        Using items As New ItemDataLayer(ConnectionManager.PrimaryConnection)
+            Dim item As New Item With {.ItemLookupCode = m_Prefix & suffix, .Description = m_Prefix & suffix, .Inactive = inactive, .Price = 2.5D}
+            Return items.SaveBusinessObject(item)
+        End Using
+    End Function
+
+    Private Function Scalar(ByVal column As String, ByVal suffix As String) As Object
+        Return StoreDatabase.Execute("SELECT [" & column & "] FROM [Item] WHERE [ItemLookupCode] = @p0", m_Prefix & suffix)
+    End Function
+
+    Private Shared Function Rows(ByVal form As LookupForm) As IEnumerable(Of Object)
+        Return DirectCast(form.DataSource, IEnumerable).Cast(Of Object)()
+    End Function
+
+    Private Shared Function Codes(ByVal form As LookupForm) As List(Of String)
+        Return Rows(form).OfType(Of ReadOnlyItem)().Select(Function(i) i.ItemLookupCode).ToList()
+    End Function
+
+    ''' <summary>Picks the row whose text is the given value in a picker and accepts it.</summary>
+    Private Shared Function Pick(ByVal driver As UiDriver, ByVal text As String) As UiDriver
+        Return driver.When(Of LookupForm)(Function(f) Not TypeOf f Is EditableObjectLookupForm AndAlso Rows(f).Any(Function(r) RowText(r) = text),
+                                          Sub(f)
+                                              f.SelectSingleObject(Rows(f).First(Function(r) RowText(r) = text))
+                                              f.AcceptButton.PerformClick()
+                                          End Sub)
+    End Function
+
+    Private Shared Function RowText(ByVal row As Object) As String
+        Dim item As ReadOnlyItem = TryCast(row, ReadOnlyItem)
+        If item IsNot Nothing Then Return item.ItemLookupCode
+        Dim supplier As Supplier = TryCast(row, Supplier)
+        If supplier IsNot Nothing Then Return supplier.SupplierName
+        Return row.ToString()
+    End Function
+
+    <Fact>
+    Public Sub ItemLookupListsAddsEditsCopiesAndDeletesItems()
+        NewItem("X", inactive:=True)
+        Dim listed As List(Of String) = Nothing
+        Dim listedWithInactive As List(Of String) = Nothing
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "btnNew").Enabled,
+                                                     Sub(f)
+                                                         listed = Codes(f)
+                                                         UiDriver.Click(f, "btnNew")
+                                                     End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "A")
+                                                 UiDriver.SetText(f, "txtDescription", "Added")
+                                                 UiDriver.Click(f, "btnOk")
+                                             End Sub) _
+                .When(Of EditableObjectLookupForm)(Function(f) f.CurrentSelection IsNot Nothing, Sub(f) UiDriver.Click(f, "btnProperties")) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 UiDriver.SetText(f, "txtDescription", "Edited")
+                                                 UiDriver.Click(f, "btnOk")
+                                             End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "btnCopy")) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "C")
+                                                 UiDriver.Click(f, "btnOk")
+                                             End Sub) _
+                .When(Of EditableObjectLookupForm)(Function(f) Codes(f).Contains(m_Prefix & "C"), Sub(f) UiDriver.Click(f, "btnDelete")) _
+                .When(Of EditableObjectLookupForm)(Sub(f) DirectCast(f.CancelButton, Button).PerformClick())
+            driver.Run(Sub() process.LookupObjects(Modes))
+
+            process.ShowInactiveItems = True
+            Dim second As New UiDriver()
+            second.When(Of EditableObjectLookupForm)(Function(f) Codes(f).Contains(m_Prefix & "A"),
+                                                     Sub(f)
+                                                         listedWithInactive = Codes(f)
+                                                         DirectCast(f.CancelButton, Button).PerformClick()
+                                                     End Sub)
+            second.Run(Sub() process.LookupObjects(Modes))
+        End Using
+        Assert.DoesNotContain(m_Prefix & "X", listed)
+        Assert.Contains(m_Prefix & "X", listedWithInactive)
+        Assert.Equal("Edited", Scalar("Description", "A"))
+        Assert.Null(Scalar("ID", "C"))
+    End Sub
+
+    Private Shared Sub Check(ByVal form As Control, ByVal name As String)
+        Dim button As Control = UiDriver.Find(Of Control)(form, name)
+        If TypeOf button Is RadioButton Then DirectCast(button, RadioButton).Checked = True Else DirectCast(button, CheckBox).Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub ItemPropertiesFormSavesEveryTabOnOk()
+        Dim item As Item = NewItem("M")
+        NewItem("P")
+        NewItem("S")
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Supplies")
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of ItemPropertiesForm)(Sub(f)
+                                                   UiDriver.SetText(f, "txtSubDescription1", "Sub one")
+                                                   UiDriver.Find(Of ComboBox)(f, "cmbBarcode").SelectedIndex = 3
+                                                   UiDriver.Find(Of ComboBox)(f, "cmbItemType").SelectedIndex = 1
+                                                   UiDriver.SetText(f, "atbPriceLevelA", "3.25")
+                                                   Check(f, "chkOnSale")
+                                                   Check(f, "rdoSpecificPeriod")
+                                                   UiDriver.Find(Of DateTimePicker)(f, "dtpStartDate").Checked = True
+                                                   Check(f, "rdoCommissionBySchedule")
+                                                   UiDriver.SetText(f, "atbCommissionPercentOfSale", "5")
+                                                   Check(f, "rdo2SerialNumbers")
+                                                   Check(f, "chkBlockSales")
+                                                   UiDriver.SetText(f, "txtBlockSalesReason", "Recall")
+                                                   UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpDiscounts")
+                                                   Check(f, "rdoQuantityPricing")
+                                                   Dim table As DataGridView = UiDriver.Find(Of DataGridView)(f, "dgvPricingTable")
+                                                   table.Rows(0).Cells(0).Value = 2.0
+                                                   table.Rows(0).Cells(1).Value = 2.25D
+                                                   UiDriver.Click(f, "btnAddAlias")
+                                               End Sub) _
+                .When(Of AddAliasForm)(Sub(f)
+                                           UiDriver.SetText(f, "txtAlias", m_Prefix & "AL")
+                                           UiDriver.Click(f, "btnOk")
+                                       End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnLookupParentItem"))
+            Pick(driver, m_Prefix & "P") _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 UiDriver.SetText(f, "atbChildQuantity", "2")
+                                                 UiDriver.Click(f, "btnAddSupplier")
+                                             End Sub)
+            Pick(driver, m_Prefix & " Supplies") _
+                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnAddSubstitution"))
+            Dim dbg As New List(Of String)
+            Pick(driver, m_Prefix & "S") _
+                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnOk")).Answer("OK", dbg)
+            Try
+            driver.Run(Sub() process.EditItem(item))
+            Finally
+            Console.Error.WriteLine("DBG1 " & String.Join("|", dbg))
+            End Try
+        End Using
+        Dim id As Object = Scalar("ID", "M")
+        Assert.Equal("Sub one", Scalar("SubDescription1", "M"))
+        Assert.Equal(3, CInt(Scalar("BarcodeFormat", "M")))
+        Assert.Equal(CInt(ItemType.Serialized), CInt(Scalar("ItemType", "M")))
+        Assert.Equal(3.25D, CDec(Scalar("PriceA", "M")))
+        Assert.Equal(CInt(SaleType.SpecificPeriod), CInt(Scalar("SaleType", "M")))
+        Assert.NotNull(Scalar("SaleStartDate", "M"))
+        Assert.Equal(CInt(CommissionMode.BySchedule), CInt(Scalar("CommissionMode", "M")))
+        Assert.Equal(5.0, CDbl(Scalar("CommissionPercentSale", "M")))
+        Assert.Equal(2, CInt(Scalar("SerialNumberCount", "M")))
+        Assert.Equal(CInt(BlockSalesType.Period), CInt(Scalar("BlockSalesType", "M")))
+        Assert.Equal("Recall", Scalar("BlockSalesReason", "M"))
+        Assert.Equal(Scalar("ID", "P"), Scalar("ParentItem", "M"))
+        Assert.Equal(2.0, CDbl(Scalar("ParentQuantity", "M")))
+        Assert.Equal(id, StoreDatabase.Execute("SELECT [ItemID] FROM [Alias] WHERE [Alias] = @p0", m_Prefix & "AL"))
+        Assert.Equal(Scalar("ID", "S"), StoreDatabase.Execute("SELECT [SubstituteItemID] FROM [Substitute] WHERE [ItemID] = @p0", id))
+        Dim supplierId As Object = StoreDatabase.Execute("SELECT [ID] FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
+        Assert.Equal(supplierId, StoreDatabase.Execute("SELECT [SupplierID] FROM [SupplierList] WHERE [ItemID] = @p0", id))
+        Assert.Equal(supplierId, Scalar("SupplierID", "M"))
+        Dim discountId As Object = Scalar("QuantityDiscountID", "M")
+        Assert.Equal(2.0, CDbl(StoreDatabase.Execute("SELECT [Quantity1] FROM [QuantityDiscount] WHERE [ID] = @p0", discountId)))
+        Assert.Equal(2.25D, CDec(StoreDatabase.Execute("SELECT [Price1] FROM [QuantityDiscount] WHERE [ID] = @p0", discountId)))
+    End Sub
+
+    <Fact>
+    Public Sub CancelLeavesTheItemUnchanged()
+        Dim item As Item = NewItem("K")
+        Dim dbg2 As New List(Of String)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Console.Error.WriteLine("DBG2 " & String.Join("|", dbg2))
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of ItemPropertiesForm)(Sub(f)
+                                                   UiDriver.SetText(f, "txtDescription", "Changed")
+                                                   Check(f, "chkInactive")
+                                                   Check(f, "rdoCommissionBySchedule")
+                                                   UiDriver.Click(f, "btnAddAlias")
+                                               End Sub) _
+                .Answer("OK", dbg2).When(Of AddAliasForm)(Sub(f)
+                                           UiDriver.SetText(f, "txtAlias", m_Prefix & "KA")
+                                           UiDriver.Click(f, "btnOk")
+                                       End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnCancel"))
+            driver.Run(Sub() Assert.Equal(DialogResult.Cancel, process.EditItem(item)))
+        End Using
+        Assert.Equal(m_Prefix & "K", item.Description)
+        Assert.False(item.Inactive)
+        Assert.Equal(CommissionMode.NoCommission, item.CommissionMode)
+        Assert.Empty(item.Aliases)
+        Assert.Equal(m_Prefix & "K", Scalar("Description", "K"))
+        Assert.Null(StoreDatabase.Execute("SELECT [ID] FROM [Alias] WHERE [Alias] = @p0", m_Prefix & "KA"))
+    End Sub
+
+    ''' <summary>
+    ''' A lookup code that another item has, and a child quantity of zero under a parent item, are
+    ''' refused with their messages and nothing is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub DuplicateLookupCodeAndZeroChildQuantityAreRefused()
+        Dim parent As Item = NewItem("Q")
+        Dim item As Item = NewItem("R")
+        item.ParentItemId = parent.ID
+        Using items As New ItemDataLayer(ConnectionManager.PrimaryConnection)
+            item = items.SaveBusinessObject(item)
+        End Using
+        Dim messages As New List(Of String)
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of ItemPropertiesForm)(Sub(f)
+                                                   UiDriver.SetText(f, "atbChildQuantity", "1")
+                                                   UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "Q")
+                                                   UiDriver.Click(f, "btnOk")
+                                               End Sub) _
+                .Answer("OK", messages) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "R")
+                                                 UiDriver.SetText(f, "atbChildQuantity", "0")
+                                                 UiDriver.Click(f, "btnOk")
+                                             End Sub) _
+                .Answer("OK", messages) _
+                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnCancel"))
+            driver.Run(Sub() Assert.Equal(DialogResult.Cancel, process.EditItem(item)))
+        End Using
+        Dim texts As New Resources.ResourceManager("Resources", GetType(Item).Assembly)
+        Assert.Equal({texts.GetString("ItemLookupCodeNotUniqueMessage"), texts.GetString("ChildItemQuantityCannotBeZeroMessage")}, messages)
+        Assert.Equal(parent.ID, CInt(Scalar("ParentItem", "R")))
+        Assert.Equal(0.0, CDbl(Scalar("ParentQuantity", "R")))
+    End Sub
+
+    ''' <summary>
+    ''' Paging leaves inactive items out of the offset as out of the page, so a list read a page at
+    ''' a time holds each active item once, with an inactive item before the last active ones.
+    ''' </summary>
+    <Fact>
+    Public Sub PagedListingReadsEachActiveItemOnce()
+        NewItem("Y1", inactive:=True)
+        NewItem("Y2")
+        NewItem("Y3")
+        Using items As New ReadOnlyItemDataLayer(ConnectionManager.PrimaryConnection)
+            Dim paged As New List(Of Integer)
+            Do
+                Dim page As IList(Of ReadOnlyItem) = items.ListItems(False, paged.Count, 2)
+                paged.AddRange(page.Select(Function(i) i.Id))
+                If page.Count < 2 Then Exit Do
+            Loop
+            Assert.Equal(items.ListItems(False).Select(Function(i) i.Id), paged)
+        End Using
+    End Sub
+
+End Class
