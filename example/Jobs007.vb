@@ -99,12 +99,13 @@ Partial Public Class Jobs
     Public Shared Sub Job_StateComboBox()
         Using form As New Form With {.Text = "States", .Width = 320, .Height = 160}
             Dim states As New StateComboBox With {.Location = New Point(12, 12), .Width = 280}
-            states.SelectedState = New State(StateName.Texas)
             Dim provinces As New RalvelixStateComboBox With {.Location = New Point(12, 48), .Width = 280, .IncludeCanadianProvinces = True}
-            Dim chosen As New Label With {.Location = New Point(12, 84), .AutoSize = True, .Text = states.SelectedState.ToLongStateString()}
+            Dim chosen As New Label With {.Location = New Point(12, 84), .AutoSize = True}
             AddHandler states.SelectedStateChanged, Sub() chosen.Text = states.SelectedState.ToLongStateString()
             AddHandler provinces.SelectedIndexChanged, Sub() chosen.Text = provinces.Text
             form.Controls.AddRange({states, provinces, chosen})
+            ' The list is bound, so a state can be chosen once the form shows it.
+            AddHandler form.Shown, Sub() states.SelectedState = New State(StateName.Texas)
             form.ShowDialog()
         End Using
     End Sub

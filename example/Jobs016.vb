@@ -120,6 +120,10 @@ Partial Public Class Jobs
     Public Shared Sub Job_PosObjectsPurchaseOrderEdit()
         Dim order As New PurchaseOrder(0)
         order.PoNumber = "EX-" & DateTime.Now.ToString("HHmmss")
+        order.RequiredDate = DateTime.Today.AddDays(7)
+        Using currencies As New CurrencyDataLayer(ConnectionManager.PrimaryConnection)
+            order.Currency = currencies.GetDefaultCurrency()
+        End Using
         Using form As New PurchaseOrderEditForm()
             form.PurchaseOrder = order
             If form.ShowDialog() <> DialogResult.OK Then Return

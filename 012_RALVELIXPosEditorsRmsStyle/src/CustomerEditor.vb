@@ -386,10 +386,10 @@ Public Class CustomerEditor
         ' The current selection, if any, is passed to the lookup as the set to show.
         ' e.Selection becomes Nothing when the lookup returns no entity.
         If e.Selection IsNot Nothing Then editSet = New IAccountType() {e.Selection}
-        ' This editor is built on this editor's connection and provider name, while the
-        ' cashier and sales rep editors are parented to this editor. Each one is disposed when
+        ' Like the cashier and sales rep editors, this one is parented to this editor, so the
+        ' chosen account type belongs to the customer's data context. Each one is disposed when
         ' the lookup closes.
-        Using editor As New AccountTypeEditor(Connection, DataContextProviderName)
+        Using editor As New AccountTypeEditor(Me)
             e.Selection = editor.LookupEntities(LookupOptions.AllowSelection, Nothing, editSet).FirstOrDefault
         End Using
     End Sub

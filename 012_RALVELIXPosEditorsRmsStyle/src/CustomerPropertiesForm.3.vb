@@ -611,7 +611,14 @@ Partial Public Class CustomerPropertiesForm
         If eventArgs Is Nothing Then Return False
         ' A handler rejects the customer by setting Cancel. The message is optional, so a
         ' cancel with no message fails silently.
-        If Not eventArgs.Cancel Then Return True
+        ' A handler may have set values on the customer, such as a generated account number; the
+        ' bound controls are refreshed from it so that closing the form does not write them back.
+        If Not eventArgs.Cancel Then
+            For Each binding As Binding In Me.BindingContext(Me.bsCustomer).Bindings
+                binding.ReadValue()
+            Next
+            Return True
+        End If
         If Not String.IsNullOrEmpty(eventArgs.Message) Then _
             RalvelixMessageBox.Show(eventArgs.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 

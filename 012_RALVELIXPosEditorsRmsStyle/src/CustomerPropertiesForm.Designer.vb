@@ -921,7 +921,7 @@ Partial Class CustomerPropertiesForm
         'chkGlobalCustomer
         '
         Me.chkGlobalCustomer.AutoSize = True
-        Me.chkGlobalCustomer.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.bsCustomer, "GlobalCustomer", True))
+        Me.chkGlobalCustomer.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.bsCustomer, "GlobalCustomer", True))
         Me.chkGlobalCustomer.Location = New System.Drawing.Point(9, 91)
         Me.chkGlobalCustomer.Name = "chkGlobalCustomer"
         Me.chkGlobalCustomer.Size = New System.Drawing.Size(217, 17)
@@ -932,7 +932,7 @@ Partial Class CustomerPropertiesForm
         'chkPurchaseLimits
         '
         Me.chkPurchaseLimits.AutoSize = True
-        Me.chkPurchaseLimits.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.bsCustomer, "LimitPurchase", True))
+        Me.chkPurchaseLimits.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.bsCustomer, "LimitPurchase", True))
         Me.chkPurchaseLimits.Location = New System.Drawing.Point(9, 68)
         Me.chkPurchaseLimits.Name = "chkPurchaseLimits"
         Me.chkPurchaseLimits.Size = New System.Drawing.Size(215, 17)
@@ -943,7 +943,7 @@ Partial Class CustomerPropertiesForm
         'chkEmployee
         '
         Me.chkEmployee.AutoSize = True
-        Me.chkEmployee.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.bsCustomer, "Employee", True))
+        Me.chkEmployee.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.bsCustomer, "Employee", True))
         Me.chkEmployee.Location = New System.Drawing.Point(9, 45)
         Me.chkEmployee.Name = "chkEmployee"
         Me.chkEmployee.Size = New System.Drawing.Size(143, 17)
@@ -954,7 +954,7 @@ Partial Class CustomerPropertiesForm
         'chkTaxExempt
         '
         Me.chkTaxExempt.AutoSize = True
-        Me.chkTaxExempt.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.bsCustomer, "TaxExempt", True))
+        Me.chkTaxExempt.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.bsCustomer, "TaxExempt", True))
         Me.chkTaxExempt.Location = New System.Drawing.Point(9, 22)
         Me.chkTaxExempt.Name = "chkTaxExempt"
         Me.chkTaxExempt.Size = New System.Drawing.Size(168, 17)
@@ -1738,7 +1738,7 @@ Partial Class CustomerPropertiesForm
         Me.chkAssessFinanceCharges.Checked = True
         Me.chkAssessFinanceCharges.CheckState = System.Windows.Forms.CheckState.Checked
         Me.tlpAccountInformation.SetColumnSpan(Me.chkAssessFinanceCharges, 4)
-        Me.chkAssessFinanceCharges.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.bsCustomer, "AssessFinanceCharges", True))
+        Me.chkAssessFinanceCharges.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.bsCustomer, "AssessFinanceCharges", True))
         Me.chkAssessFinanceCharges.Location = New System.Drawing.Point(326, 81)
         Me.chkAssessFinanceCharges.Name = "chkAssessFinanceCharges"
         Me.tlpAccountInformation.SetRowSpan(Me.chkAssessFinanceCharges, 2)

@@ -939,13 +939,13 @@ Public NotInheritable Class EntityColumnManager
 
     ''' <summary>
     ''' Physical inventory columns. Weights 10 + 27 + 27 + 12 + 12 + 12 add up to 100. Status is
-    ''' an image column bound to the Status property.
+    ''' a text column bound to the Status property; no status images exist to show instead.
     ''' </summary>
     Public Shared Function GeneratePhysicalInventoryListColumns(ByVal enableAutoFiltering As Boolean) As DataGridViewColumn()
         Dim columns As New List(Of DataGridViewColumn)
         Dim column As DataGridViewColumn
 
-        column = New DataGridViewImageColumn
+        column = New DataGridViewTextBoxColumn
         With column
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             .DataPropertyName = "Status"
@@ -1028,7 +1028,7 @@ Public NotInheritable Class EntityColumnManager
         Dim columns As New List(Of DataGridViewColumn)
         Dim column As DataGridViewColumn
 
-        column = New DataGridViewImageColumn
+        column = New DataGridViewTextBoxColumn
         With column
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             .DataPropertyName = "Status"

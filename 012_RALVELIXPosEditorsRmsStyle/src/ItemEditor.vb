@@ -494,10 +494,10 @@ Public Class ItemEditor
 
         Dim substitute As IItem
 
-        ' A separate ItemEditor on the same connection shows the lookup and is disposed as soon as
-        ' it returns. Several items may be chosen, but only the first is used, and cancelling
-        ' yields Nothing.
-        Using editor As New ItemEditor(Connection)
+        ' A child ItemEditor sharing this editor's data context shows the lookup, so the chosen item
+        ' can be linked to the edited one, and is disposed as soon as it returns. Several items may
+        ' be chosen, but only the first is used, and cancelling yields Nothing.
+        Using editor As New ItemEditor(Me)
 
             substitute = _
                 editor.LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm).FirstOrDefault()
@@ -528,7 +528,7 @@ Public Class ItemEditor
         Dim Supplier As ISupplier
         ' As with substitutes, only the first chosen supplier is used. The new entry is linked
         ' explicitly to e.Key and to the supplier.
-        Using editor As New SupplierEditor(Connection)
+        Using editor As New SupplierEditor(Me)
 
             Supplier =
                 editor.LookupEntities(LookupOptions.MultiSelect, ItemPropertiesForm).FirstOrDefault()
@@ -851,9 +851,8 @@ Public Class ItemEditor
     Protected Sub OnSelectingCategory(
         ByVal e As LookupEventArgs(Of IDepartment, ICategory, ICategory))
 
-        ' CategoryEditor is built with this editor as its parent, unlike the item and message
-        ' lookups, which open on Connection. e.Key1 must not be Nothing, since its Id is passed to
-        ' the lookup.
+        ' CategoryEditor is built with this editor as its parent, like the item and message lookups.
+        ' e.Key1 must not be Nothing, since its Id is passed to the lookup.
         Using editor As New CategoryEditor(Me)
 
             With editor
@@ -911,9 +910,9 @@ Public Class ItemEditor
     Protected Sub OnSelectingItemMessage(
         ByVal e As LookupEventArgs(Of IItemMessage, IItemMessage))
 
-        ' A separate editor on Connection is used, and it is disposed after the first selected
-        ' message is taken.
-        Using editor As New ItemMessageEditor(Connection)
+        ' A child editor sharing this editor's data context is used, and it is disposed after the
+        ' first selected message is taken.
+        Using editor As New ItemMessageEditor(Me)
 
             With editor
 
@@ -941,7 +940,7 @@ Public Class ItemEditor
 
         ' A nested ItemEditor shows the item lookup with the properties form as owner. Nothing is
         ' returned when the user cancels.
-        Using editor As New ItemEditor(Connection)
+        Using editor As New ItemEditor(Me)
 
             With editor
 
@@ -968,7 +967,7 @@ Public Class ItemEditor
 
         ' Same pattern as the parent item lookup. Only the first selected item becomes the
         ' tagalong item.
-        Using editor As New ItemEditor(Connection)
+        Using editor As New ItemEditor(Me)
 
             With editor
 
@@ -1067,6 +1066,7 @@ Public Class ItemEditor
             AddHandler .SelectingParentItem, AddressOf ItemPropertiesForm_SelectingParentItem
             AddHandler .SelectingTagAlongItem, AddressOf ItemPropertiesForm_SelectingTagAlongItem
             AddHandler .ValidatingUniqueLookupCode, AddressOf ItemPropertiesForm_ValidatingUniqueLookupCode
+            AddHandler .AddingSerialEntry, AddressOf ItemPropertiesForm_AddingSerialEntry
 
         End With
 
@@ -1295,6 +1295,31 @@ Public Class ItemEditor
     Private Sub ItemPropertiesForm_ValidatingUniqueLookupCode(ByVal sender As Object, ByVal e As ValidateEntityEventArgs(Of String))
 
         OnValidatingUniqueLookupCode(e)
+
+    End Sub
+
+    Private Sub ItemPropertiesForm_AddingSerialEntry(ByVal sender As Object, ByVal e As SelectingEntityEventArgs(Of ISerialEntry))
+
+        OnAddingSerialEntry(e)
+
+    End Sub
+
+    ''' <summary>Asks for a serial number and supplies a new serial entry for it, created in this
+    ''' editor's data context. An empty answer adds nothing; a number already stored is refused.</summary>
+    Protected Sub OnAddingSerialEntry(ByVal e As SelectingEntityEventArgs(Of ISerialEntry))
+
+        Dim serialNumber As String = InputBox(My.Resources.ItemPropertiesFormSerial_SerialNumber1ColumnHeader, ItemPropertiesForm.Text).Trim()
+        If serialNumber.Length = 0 Then Exit Sub
+
+        Dim occurrences As Integer = EditorDataContext.RetrieveDataLayer(Of ISerialEntry)().AsEnumerable().Count(Function(entry) entry.SerialNumber1 = serialNumber)
+        If occurrences > 0 Then
+            RalvelixMessageBox.Show(String.Format(My.Application.Culture, My.Resources.DuplicateSerialNumbersMessage, serialNumber, occurrences),
+                                    My.Resources.DuplicateSerialNumbers, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        e.Selection = EditorDataContext.CreateInstance(Of ISerialEntry)()
+        e.Selection.SerialNumber1 = serialNumber
 
     End Sub
 

@@ -185,6 +185,13 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
         Me.Cursor = Cursors.WaitCursor
         Try
 
+            ' The handler supplies a new entry; its serial numbers are typed into the grid.
+            Dim ea As New SelectingEntityEventArgs(Of ISerialEntry)()
+            Me.OnAddingSerialEntry(ea)
+            If ea.Selection Is Nothing Then Return
+            Me.bsSerialNumbers.Add(ea.Selection)
+            Me.bsSerialNumbers.Position = Me.bsSerialNumbers.Count - 1
+
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -199,13 +206,13 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
             Dim ea As New SelectingEntityEventArgs(Of IItemSubstitution)
             Me.OnAddingSubstitution(ea)
             If ea.Selection Is Nothing Then Return
-            Dim si As IItemSubstitution
+            Dim si As SubstituteWrapper
             For i As Int32 = 0 To Me.bsSubstitutes.Count - 1
-                si = TryCast(Me.bsSubstitutes.Item(i), IItemSubstitution)
+                si = TryCast(Me.bsSubstitutes.Item(i), SubstituteWrapper)
                 If si Is Nothing Then Continue For
                 ' Duplicates are matched on the substitute item's Id. A match shows a message and
                 ' adds nothing.
-                If ea.Selection.Item.Id = si.Item.Id Then
+                If ea.Selection.SubstituteItem.Id = si.Substitute.SubstituteItem.Id Then
                     RalvelixMessageBox.Show(My.Resources.SubstituteExistsForItemMessage, My.Resources.AddSubstitutePrompTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 End If

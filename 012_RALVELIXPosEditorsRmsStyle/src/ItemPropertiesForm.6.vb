@@ -83,6 +83,15 @@ Partial Public Class ItemPropertiesForm
         RaiseEvent AddingAlias(Me, e)
     End Sub
 
+    Protected Overridable Sub OnAddingSerialEntry(ByVal e As SelectingEntityEventArgs(Of ISerialEntry))
+
+        If e Is Nothing Then
+            ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(SelectingEntityEventArgs(Of ISerialEntry)))
+        End If
+
+        RaiseEvent AddingSerialEntry(Me, e)
+    End Sub
+
     Protected Overridable Sub OnAddingSubstitution _
         (ByVal e As SelectingEntityEventArgs(Of IItemSubstitution))
 

@@ -189,6 +189,20 @@ Partial Public Class ItemPropertiesForm
                 .SerialNumberCount = If(rdo3SerialNumbers.Checked, 3, If(rdo2SerialNumbers.Checked, 2, 1))
             End If
 
+            ' The entity interfaces offer no owning item to set on a substitute or serial entry;
+            ' the store gateway's item takes new ones into its own collections.
+            Dim storeItem As RALVELIX.Pos.Rms.Item = TryCast(Item, RALVELIX.Pos.Rms.Item)
+            If storeItem IsNot Nothing AndAlso _SubstitutionsTabInitialized Then
+                For Each wrapper As SubstituteWrapper In bsSubstitutes.Cast(Of SubstituteWrapper)().Where(Function(w) w.IsNew)
+                    storeItem.Substitutes.Add(DirectCast(wrapper.Substitute, RALVELIX.Pos.Rms.Substitute))
+                Next
+            End If
+            If storeItem IsNot Nothing AndAlso _SerialTabInitialized Then
+                For Each entry As ISerialEntry In bsSerialNumbers.Cast(Of ISerialEntry)().Where(Function(s) s.IsNew)
+                    storeItem.SerialEntries.Add(DirectCast(entry, RALVELIX.Pos.Rms.SerialEntry))
+                Next
+            End If
+
             If _OptionsTabInitialized Then
                 .PriceMustBeEntered = chkMustEnterPriceAtPos.Checked
                 .FoodStampable = chkAcceptFoodStamps.Checked

@@ -107,6 +107,8 @@ Partial Public Class ItemPropertiesForm
 
     Public Event ValidatingUniqueLookupCode As EventHandler(Of ValidateEntityEventArgs(Of String))
 
+    Public Event AddingSerialEntry As EventHandler(Of SelectingEntityEventArgs(Of ISerialEntry))
+
 #End Region
 
 End Class

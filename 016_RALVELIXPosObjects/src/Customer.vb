@@ -27,9 +27,7 @@ Imports RALVELIX.PosObjects.ReadOnly
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Address1", 50))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Address2", 50))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("City", 50))
-        ' The rule name is "Company", the name the CompanyName setter passes to SetProperty,
-        ' not the property name.
-        ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Company", 50))
+        ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("CompanyName", 50))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Country", 20))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("CustomText1", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("CustomText2", 30))
@@ -371,9 +369,9 @@ End Sub
         End Get
         Set(ByVal value As String)
             If Not value Is Nothing Then
-                SetProperty(Of String)("Company", m_Company, value)
+                SetProperty(Of String)("CompanyName", m_Company, value)
             Else
-                SetProperty(Of String)("Company", m_Company, String.Empty)
+                SetProperty(Of String)("CompanyName", m_Company, String.Empty)
             End If
         End Set
     End Property

@@ -346,6 +346,11 @@ Public Class PurchaseOrder
     End Property
 
     ''' <summary>
+    ''' Gets or sets the currency shown with the order; whoever loads the order sets it.
+    ''' </summary>
+    Public Overridable Property Currency() As Currency
+
+    ''' <summary>
     ''' Gets the currency ID.
     ''' </summary>
     ''' <value>The ID of the currency.</value>

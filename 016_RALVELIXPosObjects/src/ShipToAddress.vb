@@ -60,14 +60,14 @@ End Sub
 #Region " Business Properties and Methods "
 
 ''' <summary>
-''' Rules are keyed by the names passed to SetProperty, so CompanyName is checked under "Company".
+''' Rules are keyed by the names passed to SetProperty.
 ''' These limits only mark the object invalid. Country is the one field whose setter also throws.
 ''' </summary>
 Protected Overrides Sub AddBusinessRules()
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Address1", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Address2", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("City", 50))
-  ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Company", 50))
+  ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("CompanyName", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Country", 20))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("EmailAddress", 255))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("FaxNumber", 30))
@@ -243,7 +243,7 @@ Public Overridable Property CompanyName() As String Implements IShippable.Compan
   End Get
   Set(ByVal value As String)
     If value Is Nothing Then value = String.Empty
-    SetProperty("Company", m_Company, value)
+    SetProperty("CompanyName", m_Company, value)
   End Set
 End Property
 

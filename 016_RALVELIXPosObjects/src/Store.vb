@@ -67,8 +67,8 @@ End Sub
 #Region " Business Properties and Methods "
 
 ''' <summary>
-''' Rules follow the names passed to SetProperty, so CompanyName is limited to 50 characters under
-''' "Name". RetryCount and RetryDelay must be zero or more. The schedule masks, ScheduleMinute and
+''' Rules follow the names passed to SetProperty; CompanyName is limited to 50 characters.
+''' RetryCount and RetryDelay must be zero or more. The schedule masks, ScheduleMinute and
 ''' ParentStoreId have no rules, and Country has no setter check here.
 ''' </summary>
 Protected Overrides Sub AddBusinessRules()
@@ -78,7 +78,7 @@ Protected Overrides Sub AddBusinessRules()
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("City", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Country", 20))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("FaxNumber", 30))
-  ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Name", 50))
+  ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("CompanyName", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Password", 50))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("PhoneNumber", 30))
   ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, New MaxLengthRuleArgs("Region", 50))
@@ -195,8 +195,7 @@ Public Overridable ReadOnly Property LastUpdated() As DateTime
 End Property
 
 ''' <summary>
-''' Backed by m_Name and reported as "Name", so change notifications and the 50-character rule use
-''' "Name", not "CompanyName".
+''' Backed by m_Name.
 ''' </summary>
 Public Overridable Property CompanyName() As String Implements IShippable.CompanyName
   Get
@@ -204,7 +203,7 @@ Public Overridable Property CompanyName() As String Implements IShippable.Compan
   End Get
   Set(ByVal value As String)
     If value Is Nothing Then value = String.Empty
-    SetProperty("Name", m_Name, value)
+    SetProperty("CompanyName", m_Name, value)
   End Set
 End Property
 

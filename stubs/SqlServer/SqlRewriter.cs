@@ -158,6 +158,7 @@ static class SqlRewriter
             else if (depth == 0 && t.Is("FROM")) break;
             result.BigIntWanted |= t.Is("BigInt") || t.Is("COUNT_BIG");
         }
+        statement = AliasAssignments(statement);
         statement = Concatenations(statement, stringParameters);
         var sb = new StringBuilder();
         Emit(sb, statement, 0, statement.Count, session);
@@ -175,6 +176,19 @@ static class SqlRewriter
             else if (t[i].IsPunct(")") && --depth == 0) return i + 1;
         }
         return end;
+    }
+
+    static int Previous(List<Token> t, int i)
+    {
+        while (i >= 0 && t[i].Type == TokenType.Space) i--;
+        return i;
+    }
+
+    // whether the SELECT that the TOP at i belongs to stands in IN ( ... )
+    static bool InSubquery(List<Token> t, int i)
+    {
+        int select = Previous(t, i - 1), open = Previous(t, select - 1), keyword = Previous(t, open - 1);
+        return select >= 0 && t[select].Is("SELECT") && open >= 0 && t[open].IsPunct("(") && keyword >= 0 && t[keyword].Is("IN");
     }
 
     static int Next(List<Token> t, int i, int end)
@@ -217,8 +231,13 @@ static class SqlRewriter
                     if (t[end].IsPunct("(")) depth++;
                     else if (t[end].IsPunct(")") && --depth < 0) break;
                 }
+                // MariaDB refuses LIMIT in an IN (...) subquery, so a nested SELECT TOP reads
+                // from a derived table: SELECT * FROM (SELECT ... LIMIT n) AS _top
+                bool nested = end < to && InSubquery(t, i);
+                if (nested) sb.Append(" * FROM (SELECT ");
                 Emit(sb, t, after, end, session);
                 sb.Append(" LIMIT ").Append(limit.ToString().Trim('(', ')', ' ')).Append(' ');
+                if (nested) sb.Append(") AS _top ");
                 i = end - 1;
                 continue;
             }
@@ -323,6 +342,39 @@ static class SqlRewriter
 
     // T-SQL's + joins strings too: a + chain with a string literal, string parameter or string
     // function among its operands becomes CONCAT(...)
+    // SELECT name = expr, ... (T-SQL column alias) -> SELECT expr AS name, ... in the select list
+    // of a statement that begins with SELECT (SqlDataLayerBase.FindNextId sends one).
+    static List<Token> AliasAssignments(List<Token> t)
+    {
+        int i = Next(t, 0, t.Count);
+        if (i >= t.Count || !t[i].Is("SELECT")) return t;
+        var result = new List<Token>(t.GetRange(0, i + 1));
+        int item = i + 1, depth = 0;
+        for (int k = i + 1; k <= t.Count; k++)
+        {
+            bool end = k == t.Count;
+            if (!end)
+            {
+                if (t[k].IsPunct("(")) depth++;
+                else if (t[k].IsPunct(")")) depth--;
+                if (depth != 0 || !(t[k].IsPunct(",") || t[k].Is("FROM"))) continue;
+            }
+            int name = Next(t, item, k);
+            int eq = name < k ? Next(t, name + 1, k) : k;
+            if (eq < k && (t[name].Type == TokenType.Word || t[name].Type == TokenType.Quoted) && t[eq].IsPunct("="))
+            {
+                result.Add(new Token(TokenType.Space, " "));
+                result.AddRange(t.GetRange(eq + 1, k - eq - 1));
+                result.AddRange(new[] { new Token(TokenType.Space, " "), new Token(TokenType.Word, "AS"), new Token(TokenType.Space, " "), t[name], new Token(TokenType.Space, " ") });
+            }
+            else result.AddRange(t.GetRange(item, k - item));
+            if (end || t[k].Is("FROM")) { result.AddRange(t.Skip(k)); return result; }
+            result.Add(t[k]);
+            item = k + 1;
+        }
+        return result;
+    }
+
     static List<Token> Concatenations(List<Token> t, ICollection<string> stringParameters)
     {
         for (int i = 0; i < t.Count; i++)

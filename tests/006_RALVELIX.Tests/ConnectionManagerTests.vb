@@ -115,4 +115,49 @@ Public Class ConnectionManagerTests
         Assert.Equal("rmshq", DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName)
     End Sub
 
+    <Fact>
+    Public Sub CustomConnectionAddedInTheDialogIsSaved()
+        DialogDriver.WhenShown(
+            Function(f) f.Name = "ConnectionManagerForm",
+            Sub(form)
+                DialogDriver.Find(Of TabControl)(form, "tcMain").SelectedTab = DialogDriver.Find(Of TabPage)(form, "tabCustom")
+                DialogDriver.WhenShown(
+                    Function(f) f.Name = "CustomDatabaseConnectionForm",
+                    Sub(editor)
+                        DialogDriver.Find(Of TextBox)(editor, "txtConnectionName").Text = "Reports"
+                        DialogDriver.Find(Of TextBox)(editor, "txtServerName").Text = "reportserver"
+                        DialogDriver.Find(Of TextBox)(editor, "txtDatabase").Text = "reports"
+                        editor.ValidateChildren()
+                        DialogDriver.Find(Of Button)(editor, "btnOk").PerformClick()
+                        form.BeginInvoke(New Action(Sub()
+                                                        form.ValidateChildren()
+                                                        DialogDriver.Find(Of Button)(form, "btnOK").PerformClick()
+                                                    End Sub))
+                    End Sub)
+                form.BeginInvoke(New Action(Sub() DialogDriver.Find(Of Button)(form, "btnCustomAdd").PerformClick()))
+            End Sub)
+
+        Dim result As DialogResult = ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.Custom)
+
+        Assert.Equal(DialogResult.OK, result)
+        ConnectionManager.Reload()
+        Dim saved As DatabaseConnection = ConnectionManager.CustomConnections.Single()
+        Assert.Equal("Reports", saved.ConnectionName)
+        Assert.StartsWith("Data Source=reportserver;Initial Catalog=reports;", saved.GenerateConnectionString())
+        ' A second connection of that name is refused.
+        Assert.Throws(Of ArgumentException)(Sub() ConnectionManager.CustomConnections.Add(CopyOf(saved)))
+    End Sub
+
+    ''' <summary>
+    ''' A second instance of a connection, read back from its saved form.
+    ''' </summary>
+    Private Shared Function CopyOf(ByVal connection As DatabaseConnection) As DatabaseConnection
+        Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+        Using stream As New MemoryStream()
+            formatter.Serialize(stream, connection)
+            stream.Position = 0
+            Return DirectCast(formatter.Deserialize(stream), DatabaseConnection)
+        End Using
+    End Function
+
 End Class

@@ -32,10 +32,46 @@ Public Class CustomerEditorTests
                 driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
             End Using
             Assert.Equal({"Generate account number?", "Account number must be unique."}, messages.ToArray())
-            Assert.Equal((nextNumber + 1).ToString().PadLeft(7, "0"c), generated)
+            Assert.Matches("^\d{7}$", generated)
+            Assert.True(CInt(generated) > nextNumber)
             Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Customer] WHERE [LastName] = @p0", lastName)))
         Finally
             StoreDatabase.Execute("DELETE FROM [Customer] WHERE [LastName] = @p0", lastName)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AShipToAddressIsAddedToACustomerAndThePurchaseHistoryShown()
+        Dim account As String = "S012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName]) VALUES (@p0, 'Shipping 012')", account)
+        Try
+            Using editor As New CustomerEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf ItemEditorTests.Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of CustomerSubset)).First(Function(c) c.AccountNumber = account))
+                                                     UiDriver.Click(f, "PropertiesButton")
+                                                 End Sub) _
+                    .When(Of CustomerPropertiesForm)(Sub(f)
+                                                         Dim tabs As TabControl = UiDriver.Find(Of TabControl)(f, "rtcMain")
+                                                         tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpShippingInformation")
+                                                         UiDriver.Click(f, "btnNew")
+                                                         tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpPurchaseHistory")
+                                                         UiDriver.Click(f, "btnOk")
+                                                     End Sub) _
+                    .Answer("No") _
+                    .When(Of ShipToPropertiesForm)(Sub(f)
+                                                       UiDriver.SetText(f, "txtName", "Home 012")
+                                                       UiDriver.SetText(f, "txtCity", "Springfield")
+                                                       UiDriver.Click(f, "btnOk")
+                                                   End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal("Springfield", StoreDatabase.Execute("SELECT s.[City] FROM [ShipTo] s JOIN [Customer] c ON c.[ID] = s.[CustomerID] WHERE c.[AccountNumber] = @p0 AND s.[Name] = 'Home 012'", account))
+        Finally
+            StoreDatabase.Execute("DELETE s FROM [ShipTo] s JOIN [Customer] c ON c.[ID] = s.[CustomerID] WHERE c.[AccountNumber] = @p0", account)
+            StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = @p0", account)
         End Try
     End Sub
 

@@ -9,7 +9,7 @@ Public Class ItemEditorTests
     End Function
 
     <Fact>
-    Public Sub NewItemIsSavedEditedAndADuplicateLookupCodeIsRefused()
+    Public Sub NewItemWithASerialNumberIsSavedEditedAndADuplicateLookupCodeIsRefused()
         Dim code As String = "T012" & DateTime.Now.ToString("HHmmssfff")
         Dim messages As New List(Of String)
         Dim selection As IItem
@@ -21,8 +21,17 @@ Public Class ItemEditorTests
                                                  UiDriver.SetText(f, "txtDescription", "Test item 012")
                                                  UiDriver.SetText(f, "rtxtGeneralPrice", "2.50")
                                                  UiDriver.SetText(f, "rtxtGeneralCost", "1.25")
+                                                 UiDriver.Find(Of ComboBox)(f, "cmbItemType").SelectedIndex = 1
+                                                 Dim tabs As TabControl = UiDriver.Find(Of TabControl)(f, "tcMain")
+                                                 tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSerial")
+                                                 UiDriver.Click(f, "btnAddSerialEntry")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
+                .When(Of Form)(Function(f) f.GetType() Is GetType(Form),
+                               Sub(f)
+                                   f.Controls.OfType(Of TextBox)().Single().Text = code
+                                   f.AcceptButton.PerformClick()
+                               End Sub) _
                 .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "PropertiesButton")) _
                 .When(Of ItemPropertiesForm)(Sub(f)
                                                  Assert.Equal(code, UiDriver.Find(Of TextBox)(f, "txtItemLookupCode").Text)
@@ -48,8 +57,103 @@ Public Class ItemEditorTests
             Assert.Equal("Edited 012", StoreDatabase.Execute("SELECT [Description] FROM [Item] WHERE [ItemLookupCode] = @p0", code))
             Assert.Equal(2.5D, CDec(StoreDatabase.Execute("SELECT [Price] FROM [Item] WHERE [ItemLookupCode] = @p0", code)))
             Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Item] WHERE [ItemLookupCode] = @p0", code)))
+            Assert.Equal(code, StoreDatabase.Execute("SELECT s.[SerialNumber] FROM [Serial] s JOIN [Item] i ON i.[ID] = s.[ItemID] WHERE i.[ItemLookupCode] = @p0", code))
         Finally
+            StoreDatabase.Execute("DELETE FROM [Serial] WHERE [SerialNumber] = @p0", code)
             StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] = @p0", code)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemPropertiesFormSavesPricesAliasDepartmentPictureAndSubstitute()
+        Dim code As String = "P012" & DateTime.Now.ToString("HHmmssfff")
+        Dim departmentName As String = "Dept " & code
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Item 012', 2, 1)", code)
+        StoreDatabase.Execute("INSERT INTO [Department] ([Name], [Code]) VALUES (@p0, @p1)", departmentName, code.Substring(0, 10))
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Substitute 012', 2, 1)", code & "S")
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                     UiDriver.Click(f, "PropertiesButton")
+                                                 End Sub) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     Dim tabs As TabControl = UiDriver.Find(Of TabControl)(f, "tcMain")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpPricing")
+                                                     UiDriver.SetText(f, "rtxtPriceLevelA", "3.25")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpAliases")
+                                                     UiDriver.Click(f, "btnAddAlias")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpGeneral")
+                                                     UiDriver.Click(UiDriver.Find(Of Control)(f, "rsbDepartment"), "btnLookupSelection")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSpecial")
+                                                     UiDriver.SetText(f, "rsbPictureName", "item012.png")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSubstitutes")
+                                                     UiDriver.Click(f, "btnAddSubstitution")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of AddItemAliasForm)(Sub(f)
+                                                   UiDriver.SetText(f, "txtAlias", code & "A")
+                                                   UiDriver.Click(f, "btnOk")
+                                               End Sub) _
+                    .When(Of ItemGroupLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "OkButton").Enabled,
+                                                  Sub(f)
+                                                      f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of IDepartment)).First(Function(d) d.Name = departmentName))
+                                                      UiDriver.Click(f, "OkButton")
+                                                  End Sub) _
+                    .When(Of EntityLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "OkButton").Enabled,
+                                               Sub(f)
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code & "S"))
+                                                   UiDriver.Click(f, "OkButton")
+                                               End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Dim itemId As Integer = CInt(StoreDatabase.Execute("SELECT [ID] FROM [Item] WHERE [ItemLookupCode] = @p0", code))
+            Assert.Equal(3.25D, CDec(StoreDatabase.Execute("SELECT [PriceA] FROM [Item] WHERE [ID] = @p0", itemId)))
+            Assert.Equal("item012.png", StoreDatabase.Execute("SELECT [PictureName] FROM [Item] WHERE [ID] = @p0", itemId))
+            Assert.Equal(departmentName, StoreDatabase.Execute("SELECT d.[Name] FROM [Item] i JOIN [Department] d ON d.[ID] = i.[DepartmentID] WHERE i.[ID] = @p0", itemId))
+            Assert.Equal(code & "A", StoreDatabase.Execute("SELECT [Alias] FROM [Alias] WHERE [ItemID] = @p0", itemId))
+            Assert.Equal(code & "S", StoreDatabase.Execute("SELECT i.[ItemLookupCode] FROM [Substitute] s JOIN [Item] i ON i.[ID] = s.[SubstituteItemID] WHERE s.[ItemID] = @p0", itemId))
+        Finally
+            StoreDatabase.Execute("DELETE FROM [Alias] WHERE [Alias] = @p0", code & "A")
+            StoreDatabase.Execute("DELETE s FROM [Substitute] s JOIN [Item] i ON i.[ID] = s.[ItemID] WHERE i.[ItemLookupCode] = @p0", code)
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] IN (@p0, @p1)", code, code & "S")
+            StoreDatabase.Execute("DELETE FROM [Department] WHERE [Name] = @p0", departmentName)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnItemIsCopiedUnderANewLookupCodeAndDeleted()
+        Dim code As String = "K012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Copied 012', 4, 2)", code)
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                     UiDriver.Click(f, "CopyButton")
+                                                 End Sub) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     Assert.Equal("Copied 012", UiDriver.Find(Of TextBox)(f, "txtDescription").Text)
+                                                     UiDriver.SetText(f, "txtItemLookupCode", code & "C")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f)
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                   UiDriver.Click(f, "DeleteButton")
+                                               End Sub) _
+                    .Answer("Yes") _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Item] WHERE [ItemLookupCode] = @p0", code)))
+            Assert.Equal("Copied 012", StoreDatabase.Execute("SELECT [Description] FROM [Item] WHERE [ItemLookupCode] = @p0", code & "C"))
+            Assert.Equal(4D, CDec(StoreDatabase.Execute("SELECT [Price] FROM [Item] WHERE [ItemLookupCode] = @p0", code & "C")))
+        Finally
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] IN (@p0, @p1)", code, code & "C")
         End Try
     End Sub
 

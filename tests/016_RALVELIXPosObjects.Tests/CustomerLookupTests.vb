@@ -67,4 +67,42 @@ Public Class CustomerLookupTests
         Assert.Equal("Edited", StoreDatabase.Execute("SELECT [FirstName] FROM [Customer] WHERE [AccountNumber] = 'T016COPY'"))
     End Sub
 
+    ''' <summary>
+    ''' Every tab of CustomerPropertiesForm loads; the first shipping address is made from the
+    ''' billing information and a second one through ShippingAddressPropertiesForm, and both save.
+    ''' </summary>
+    <Fact>
+    Public Sub ShippingAddressesAreAddedOnTheCustomerForm()
+        StoreDatabase.Execute("DELETE FROM [ShipTo] WHERE [CustomerID] IN (SELECT [ID] FROM [Customer] WHERE [AccountNumber] = 'T16SH')")
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16SH'")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [FirstName], [LastName], [Company], [City]) VALUES ('T16SH', 'Ann', 'Tester016', 'Acme016', 'Springfield')")
+        Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f)
+                                                                         f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Customer)().Single(Function(c) c.AccountNumber = "T16SH"))
+                                                                         UiDriver.Click(f, "btnProperties")
+                                                                     End Sub) _
+                .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    Dim tabs As TabControl = UiDriver.Find(Of TabControl)(f, "rtcMain")
+                                                    For index As Integer = 0 To tabs.TabCount - 1
+                                                        tabs.SelectedIndex = index
+                                                    Next
+                                                    tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpShippingInformation")
+                                                    UiDriver.Click(f, "btnNew")
+                                                End Sub) _
+                .Answer("Yes") _
+                .When(Of CustomerPropertiesForm)(Sub(f) UiDriver.Click(f, "btnNew")) _
+                .When(Of ShippingAddressPropertiesForm)(Sub(f)
+                                                           UiDriver.SetText(f, "txtName", "Ship016")
+                                                           UiDriver.Click(f, "btnOk")
+                                                       End Sub) _
+                .When(Of CustomerPropertiesForm)(Sub(f) UiDriver.Click(f, "btnOk")) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(Modes))
+        End Using
+        Dim customerId As Object = StoreDatabase.Execute("SELECT [ID] FROM [Customer] WHERE [AccountNumber] = 'T16SH'")
+        Assert.Equal("Acme016", StoreDatabase.Execute("SELECT [Company] FROM [ShipTo] WHERE [CustomerID] = @p0 AND [Name] <> 'Ship016'", customerId))
+        Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [ShipTo] WHERE [CustomerID] = @p0 AND [Name] = 'Ship016'", customerId)))
+    End Sub
+
 End Class

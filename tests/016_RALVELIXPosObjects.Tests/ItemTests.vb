@@ -23,6 +23,8 @@ Public Class ItemTests
         Next
         StoreDatabase.Execute("DELETE FROM [QuantityDiscount] WHERE [Description] LIKE @p0", m_Prefix & "%")
         StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
+        StoreDatabase.Execute("DELETE FROM [Department] WHERE [Code] = @p0", m_Prefix)
+        StoreDatabase.Execute("DELETE FROM [ItemMessage] WHERE [Title] = @p0", m_Prefix & "MSG")
         StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] LIKE @p0", m_Prefix & "%")
     End Sub
 
@@ -54,6 +56,10 @@ Public Class ItemTests
                                           End Sub)
     End Function
 
+    Private Shared Function Groups(ByVal form As ItemGroupLookupForm) As IEnumerable(Of IItemGroup)
+        Return DirectCast(form.DataSource, IEnumerable).OfType(Of IItemGroup)()
+    End Function
+
     Private Shared Function RowText(ByVal row As Object) As String
         Dim item As ReadOnlyItem = TryCast(row, ReadOnlyItem)
         If item IsNot Nothing Then Return item.ItemLookupCode
@@ -75,18 +81,18 @@ Public Class ItemTests
                                                          UiDriver.Click(f, "btnNew")
                                                      End Sub) _
                 .When(Of ItemPropertiesForm)(Sub(f)
-                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "A")
-                                                 UiDriver.SetText(f, "txtDescription", "Added")
+                                                 Type(f, "txtItemLookupCode", m_Prefix & "A")
+                                                 Type(f, "txtDescription", "Added")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
                 .When(Of EditableObjectLookupForm)(Function(f) f.CurrentSelection IsNot Nothing, Sub(f) UiDriver.Click(f, "btnProperties")) _
                 .When(Of ItemPropertiesForm)(Sub(f)
-                                                 UiDriver.SetText(f, "txtDescription", "Edited")
+                                                 Type(f, "txtDescription", "Edited")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
                 .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "btnCopy")) _
                 .When(Of ItemPropertiesForm)(Sub(f)
-                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "C")
+                                                 Type(f, "txtItemLookupCode", m_Prefix & "C")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
                 .When(Of EditableObjectLookupForm)(Function(f) Codes(f).Contains(m_Prefix & "C"), Sub(f) UiDriver.Click(f, "btnDelete")) _
@@ -108,8 +114,59 @@ Public Class ItemTests
         Assert.Null(Scalar("ID", "C"))
     End Sub
 
+    ''' <summary>Shows the tab of a control of the form, as a user does before using it.</summary>
+    Private Shared Function Show(Of TControl As Control)(ByVal form As Control, ByVal name As String) As TControl
+        Dim control As TControl = UiDriver.Find(Of TControl)(form, name)
+        Dim page As Control = control.Parent
+        Do Until page Is Nothing OrElse TypeOf page Is TabPage
+            page = page.Parent
+        Loop
+        If page IsNot Nothing Then DirectCast(page.Parent, TabControl).SelectedTab = DirectCast(page, TabPage)
+        Return control
+    End Function
+
+    Private Shared Sub Press(ByVal form As Control, ByVal name As String)
+        Show(Of Button)(form, name).PerformClick()
+    End Sub
+
+    Private Shared Sub Type(ByVal form As Control, ByVal name As String, ByVal text As String)
+        Show(Of Control)(form, name)
+        UiDriver.SetText(form, name, text)
+    End Sub
+
+    ''' <summary>
+    ''' Find lists the items whose chosen field holds the phrase; the one picked is selected in
+    ''' the lookup.
+    ''' </summary>
+    <Fact>
+    Public Sub FindListsMatchingItemsAndSelectsThePickedOne()
+        NewItem("F1")
+        NewItem("F2")
+        Dim found As List(Of String) = Nothing
+        Dim selected As ReadOnlyItem
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "btnNew").Enabled, Sub(f) UiDriver.Click(f, "FindButton")) _
+                .When(Of FindForm)(Sub(f)
+                                       UiDriver.Find(Of ComboBox)(f, "cmbSearch").Text = m_Prefix & "F"
+                                       Dim fields As CheckedListBox = UiDriver.Find(Of CheckedListBox)(f, "clbFields")
+                                       fields.SetItemChecked(0, True)
+                                       UiDriver.Click(f, "btnFindNow")
+                                       Dim grid As DataGridView = UiDriver.Find(Of DataGridView)(f, "rdgvResults")
+                                       found = DirectCast(grid.DataSource, BindingSource).Cast(Of ReadOnlyItem)().Select(Function(i) i.ItemLookupCode).ToList()
+                                       grid.CurrentCell = grid.Rows(found.IndexOf(m_Prefix & "F2")).Cells(0)
+                                       UiDriver.Click(f, "btnOk")
+                                   End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) f.AcceptButton.PerformClick())
+            driver.Run(Sub() process.LookupObjects(Modes))
+            selected = process.SelectedObject
+        End Using
+        Assert.Equal({m_Prefix & "F1", m_Prefix & "F2"}, found.OrderBy(Function(c) c))
+        Assert.Equal(m_Prefix & "F2", selected.ItemLookupCode)
+    End Sub
+
     Private Shared Sub Check(ByVal form As Control, ByVal name As String)
-        Dim button As Control = UiDriver.Find(Of Control)(form, name)
+        Dim button As Control = Show(Of Control)(form, name)
         If TypeOf button Is RadioButton Then DirectCast(button, RadioButton).Checked = True Else DirectCast(button, CheckBox).Checked = True
     End Sub
 
@@ -119,50 +176,67 @@ Public Class ItemTests
         NewItem("P")
         NewItem("S")
         StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Supplies")
+        StoreDatabase.Execute("INSERT INTO [Department] ([Code], [Name]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Dept")
+        StoreDatabase.Execute("INSERT INTO [ItemMessage] ([Title], [Message]) VALUES (@p0, @p1)", m_Prefix & "MSG", "Check the ID")
+        Dim serials As List(Of String) = Nothing
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
             driver.When(Of ItemPropertiesForm)(Sub(f)
-                                                   UiDriver.SetText(f, "txtSubDescription1", "Sub one")
+                                                   Type(f, "txtSubDescription1", "Sub one")
                                                    UiDriver.Find(Of ComboBox)(f, "cmbBarcode").SelectedIndex = 3
                                                    UiDriver.Find(Of ComboBox)(f, "cmbItemType").SelectedIndex = 1
-                                                   UiDriver.SetText(f, "atbPriceLevelA", "3.25")
+                                                   Type(f, "atbPriceLevelA", "3.25")
                                                    Check(f, "chkOnSale")
                                                    Check(f, "rdoSpecificPeriod")
-                                                   UiDriver.Find(Of DateTimePicker)(f, "dtpStartDate").Checked = True
+                                                   Show(Of DateTimePicker)(f, "dtpStartDate").Checked = True
                                                    Check(f, "rdoCommissionBySchedule")
-                                                   UiDriver.SetText(f, "atbCommissionPercentOfSale", "5")
+                                                   Type(f, "atbCommissionPercentOfSale", "5")
                                                    Check(f, "rdo2SerialNumbers")
                                                    Check(f, "chkBlockSales")
-                                                   UiDriver.SetText(f, "txtBlockSalesReason", "Recall")
-                                                   UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpDiscounts")
+                                                   Type(f, "txtBlockSalesReason", "Recall")
                                                    Check(f, "rdoQuantityPricing")
-                                                   Dim table As DataGridView = UiDriver.Find(Of DataGridView)(f, "dgvPricingTable")
+                                                   Dim table As DataGridView = Show(Of DataGridView)(f, "dgvPricingTable")
                                                    table.Rows(0).Cells(0).Value = 2.0
                                                    table.Rows(0).Cells(1).Value = 2.25D
-                                                   UiDriver.Click(f, "btnAddAlias")
+                                                   Press(f, "btnAddAlias")
                                                End Sub) _
                 .When(Of AddAliasForm)(Sub(f)
-                                           UiDriver.SetText(f, "txtAlias", m_Prefix & "AL")
+                                           Type(f, "txtAlias", m_Prefix & "AL")
                                            UiDriver.Click(f, "btnOk")
                                        End Sub) _
-                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnLookupParentItem"))
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnLookupParentItem"))
             Pick(driver, m_Prefix & "P") _
                 .When(Of ItemPropertiesForm)(Sub(f)
-                                                 UiDriver.SetText(f, "atbChildQuantity", "2")
-                                                 UiDriver.Click(f, "btnAddSupplier")
+                                                 Type(f, "atbChildQuantity", "2")
+                                                 Press(f, "btnAddSupplier")
                                              End Sub)
             Pick(driver, m_Prefix & " Supplies") _
-                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnAddSubstitution"))
-            Dim dbg As New List(Of String)
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnAddSubstitution"))
             Pick(driver, m_Prefix & "S") _
-                .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnOk")).Answer("OK", dbg)
-            Try
-            driver.Run(Sub() process.EditItem(item))
-            Finally
-            Console.Error.WriteLine("DBG1 " & String.Join("|", dbg))
-            End Try
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnLookupDepartment")) _
+                .When(Of ItemGroupLookupForm)(Function(f) Groups(f).Any(Function(g) g.Code = m_Prefix),
+                                              Sub(f)
+                                                  f.SelectGroup(Groups(f).First(Function(g) g.Code = m_Prefix))
+                                                  UiDriver.Click(f, "btnOk")
+                                              End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnLookupItemMessage"))
+            Pick(driver, m_Prefix & "MSG") _
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnSerialAdd")) _
+                .When(Of AddSerialNumberForm)(Sub(f)
+                                                  UiDriver.SetText(f, "txtSerialNumber1", "SN1")
+                                                  UiDriver.SetText(f, "txtSerialNumber2", "SN2")
+                                                  UiDriver.Click(f, "btnOk")
+                                              End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 serials = UiDriver.Find(Of DataGridView)(f, "dgvtbcSerialNumbers").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).ToList()
+                                                 UiDriver.Click(f, "btnOk")
+                                             End Sub)
+            Dim result As DialogResult
+            driver.Run(Sub() result = process.EditItem(item))
+            Assert.Equal(DialogResult.OK, result)
         End Using
         Dim id As Object = Scalar("ID", "M")
+        Assert.Equal({"SN2"}, serials)
         Assert.Equal("Sub one", Scalar("SubDescription1", "M"))
         Assert.Equal(3, CInt(Scalar("BarcodeFormat", "M")))
         Assert.Equal(CInt(ItemType.Serialized), CInt(Scalar("ItemType", "M")))
@@ -181,6 +255,8 @@ Public Class ItemTests
         Dim supplierId As Object = StoreDatabase.Execute("SELECT [ID] FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
         Assert.Equal(supplierId, StoreDatabase.Execute("SELECT [SupplierID] FROM [SupplierList] WHERE [ItemID] = @p0", id))
         Assert.Equal(supplierId, Scalar("SupplierID", "M"))
+        Assert.Equal(StoreDatabase.Execute("SELECT [ID] FROM [Department] WHERE [Code] = @p0", m_Prefix), Scalar("DepartmentID", "M"))
+        Assert.Equal(StoreDatabase.Execute("SELECT [ID] FROM [ItemMessage] WHERE [Title] = @p0", m_Prefix & "MSG"), Scalar("MessageID", "M"))
         Dim discountId As Object = Scalar("QuantityDiscountID", "M")
         Assert.Equal(2.0, CDbl(StoreDatabase.Execute("SELECT [Quantity1] FROM [QuantityDiscount] WHERE [ID] = @p0", discountId)))
         Assert.Equal(2.25D, CDec(StoreDatabase.Execute("SELECT [Price1] FROM [QuantityDiscount] WHERE [ID] = @p0", discountId)))
@@ -189,22 +265,22 @@ Public Class ItemTests
     <Fact>
     Public Sub CancelLeavesTheItemUnchanged()
         Dim item As Item = NewItem("K")
-        Dim dbg2 As New List(Of String)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Console.Error.WriteLine("DBG2 " & String.Join("|", dbg2))
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
             driver.When(Of ItemPropertiesForm)(Sub(f)
-                                                   UiDriver.SetText(f, "txtDescription", "Changed")
+                                                   Type(f, "txtDescription", "Changed")
                                                    Check(f, "chkInactive")
                                                    Check(f, "rdoCommissionBySchedule")
-                                                   UiDriver.Click(f, "btnAddAlias")
+                                                   Press(f, "btnAddAlias")
                                                End Sub) _
-                .Answer("OK", dbg2).When(Of AddAliasForm)(Sub(f)
-                                           UiDriver.SetText(f, "txtAlias", m_Prefix & "KA")
+                .When(Of AddAliasForm)(Sub(f)
+                                           Type(f, "txtAlias", m_Prefix & "KA")
                                            UiDriver.Click(f, "btnOk")
                                        End Sub) _
                 .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnCancel"))
-            driver.Run(Sub() Assert.Equal(DialogResult.Cancel, process.EditItem(item)))
+            Dim result As DialogResult
+            driver.Run(Sub() result = process.EditItem(item))
+            Assert.Equal(DialogResult.Cancel, result)
         End Using
         Assert.Equal(m_Prefix & "K", item.Description)
         Assert.False(item.Inactive)
@@ -230,19 +306,21 @@ Public Class ItemTests
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
             driver.When(Of ItemPropertiesForm)(Sub(f)
-                                                   UiDriver.SetText(f, "atbChildQuantity", "1")
-                                                   UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "Q")
+                                                   Type(f, "atbChildQuantity", "1")
+                                                   Type(f, "txtItemLookupCode", m_Prefix & "Q")
                                                    UiDriver.Click(f, "btnOk")
                                                End Sub) _
                 .Answer("OK", messages) _
                 .When(Of ItemPropertiesForm)(Sub(f)
-                                                 UiDriver.SetText(f, "txtItemLookupCode", m_Prefix & "R")
-                                                 UiDriver.SetText(f, "atbChildQuantity", "0")
+                                                 Type(f, "txtItemLookupCode", m_Prefix & "R")
+                                                 Type(f, "atbChildQuantity", "0")
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
                 .Answer("OK", messages) _
                 .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnCancel"))
-            driver.Run(Sub() Assert.Equal(DialogResult.Cancel, process.EditItem(item)))
+            Dim result As DialogResult
+            driver.Run(Sub() result = process.EditItem(item))
+            Assert.Equal(DialogResult.Cancel, result)
         End Using
         Dim texts As New Resources.ResourceManager("Resources", GetType(Item).Assembly)
         Assert.Equal({texts.GetString("ItemLookupCodeNotUniqueMessage"), texts.GetString("ChildItemQuantityCannotBeZeroMessage")}, messages)

@@ -23,6 +23,7 @@ Public Class StoreDataTests
         Using configuration As New ConfigurationDataLayer(ConnectionManager.PrimaryConnection)
             Dim options As RmsConfigurationOptions = configuration.RetrieveLocalStoreConfiguration()
             Dim oldName As String = options.StoreName
+            Dim oldCity As String = options.StoreCity
             options.StoreName = "Tester016 Store"
             options.StoreCity = "Springfield"
             configuration.UpdateLocalStoreConfiguration(options)
@@ -33,6 +34,7 @@ Public Class StoreDataTests
                 Assert.Equal(options.StoreId, configuration.RetrieveCurrentStoreId())
             Finally
                 options.StoreName = oldName
+                options.StoreCity = oldCity
                 configuration.UpdateLocalStoreConfiguration(options)
             End Try
         End Using

@@ -207,9 +207,13 @@ Public Class CustomerDataLayer
         command.CommandText = sql.ToString
         command.Transaction = Transaction
 
+        ' Rows read here are stored customers, so each is marked old as Query marks its rows.
+        Dim markOld As Reflection.MethodInfo = GetType(Customer).GetMethod("MarkOld", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Using reader As IDataReader = command.ExecuteReader
           While reader.Read
-            list.Add(Map(reader))
+            Dim customer As Customer = Map(reader)
+            markOld.Invoke(customer, Nothing)
+            list.Add(customer)
           End While
         End Using
       End Using

@@ -114,9 +114,7 @@ Namespace DataAccess
                 .FaxNumber = CStr(record.Item("FaxNumber"))
                 .Name = CStr(record.Item("Name"))
                 .PhoneNumber = CStr(record.Item("PhoneNumber"))
-                ' The State text is parsed into the State property. When it does not parse,
-                ' TryParse yields the enum's default value, which is then written back to State.
-                [Enum].TryParse(CStr(record.Item("State")), .State)
+                .State = CStr(record.Item("State"))
                 .ZipCode = CStr(record.Item("Zip"))
 
             End With

@@ -45,9 +45,9 @@ Namespace DataAccess
                     End With
                     With .Add("ItemId", "[Substitute].[ItemID]", FilterType.String)
                     End With
-                    ' Filters must use the field name exactly as spelled here,
-                    ' "SubstititueItemId".
-                    With .Add("SubstititueItemId", "[Substitute].[SubstituteItemID]", FilterType.DateTime)
+                    ' The name is the property's, so the saved value and @SubstituteItemID come from
+                    ' SubstituteItemId.
+                    With .Add("SubstituteItemId", "[Substitute].[SubstituteItemID]", FilterType.DateTime)
                     End With
 
                 End With

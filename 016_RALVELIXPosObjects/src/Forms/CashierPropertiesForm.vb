@@ -35,7 +35,7 @@ Public Class CashierPropertiesForm
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Me.Cursor = Cursors.WaitCursor
         Try
-            If Not Me.ValidateChildren() Then Return
+            Me.ValidateChildren()
             Me.UpdateUIBindings(True, False)
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()

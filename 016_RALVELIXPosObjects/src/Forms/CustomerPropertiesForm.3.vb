@@ -688,6 +688,9 @@ Namespace Forms
 
             Dim view As New RalvelixBindingListView(Of ShipToAddress)(Customer.ShippingAddresses)
             bsShippingAddresses.DataSource = view
+            ' The grid is bound again so its columns map onto the view's properties.
+            rdgvShippingAddresses.DataSource = Nothing
+            rdgvShippingAddresses.DataSource = bsShippingAddresses
 
             m_ShippingAddressesTabInitialized = True
 

@@ -472,7 +472,7 @@ Partial Class CustomerPropertiesForm
         '
         'txtCompany
         '
-        Me.txtCompany.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.bsCustomer, "Company", True))
+        Me.txtCompany.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.bsCustomer, "CompanyName", True))
         Me.txtCompany.Location = New System.Drawing.Point(102, 19)
         Me.txtCompany.MaxLength = 50
         Me.txtCompany.Name = "txtCompany"

@@ -947,17 +947,18 @@ Partial Public Class ItemPropertiesForm
     End Sub
 
     ''' <summary>
-    ''' With a parent item chosen, the child quantity must be greater than zero.
+    ''' With a parent item chosen, the child quantity (written to the item as it is typed) must be
+    ''' greater than zero; a cancelled edit is not held up by it.
     ''' </summary>
     Private Sub atbChildQuantity_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles atbChildQuantity.Validating
-        If Item Is Nothing OrElse Item.ParentItemId = 0 OrElse ParseNumber(atbChildQuantity.Text) > 0 Then Return
+        If Item Is Nothing OrElse DialogResult = DialogResult.Cancel OrElse Item.ParentItemId = 0 OrElse Item.ChildQuantity > 0 Then Return
         RalvelixMessageBox.Show(My.Resources.ChildItemQuantityCannotBeZeroMessage, My.Resources.ChildItemQuantity, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         tcMain.SelectedTab = tpSpecial
         e.Cancel = True
     End Sub
 
     Private Sub atbTagAlongQuantity_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles atbTagAlongQuantity.Validating
-        If Item Is Nothing OrElse Item.TagalongItemId = 0 OrElse ParseNumber(atbTagAlongQuantity.Text) > 0 Then Return
+        If Item Is Nothing OrElse DialogResult = DialogResult.Cancel OrElse Item.TagalongItemId = 0 OrElse Item.TagalongQuantity > 0 Then Return
         RalvelixMessageBox.Show(My.Resources.TagAlongQuantityCannotBeZeroMessage, My.Resources.TagAlongQuantity, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         tcMain.SelectedTab = tpSpecial
         e.Cancel = True

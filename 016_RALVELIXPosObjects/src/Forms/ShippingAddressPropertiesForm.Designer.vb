@@ -82,7 +82,7 @@ Partial Class ShippingAddressPropertiesForm
         '
         'txtCompany
         '
-        Me.txtCompany.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.bsShipToAddress, "Company", True))
+        Me.txtCompany.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.bsShipToAddress, "CompanyName", True))
         Me.txtCompany.Location = New System.Drawing.Point(99, 38)
         Me.txtCompany.MaxLength = 50
         Me.txtCompany.Name = "txtCompany"

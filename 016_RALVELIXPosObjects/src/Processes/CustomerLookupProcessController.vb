@@ -705,7 +705,7 @@ Namespace Processes
                     filters.Add(maps("LastName"), "Last Name")
                     filters.Add(maps("FirstName"), "First Name")
                     filters.Add(maps("Title"), "Title")
-                    filters.Add(maps("Company"), "Company")
+                    filters.Add(maps("CompanyName"), "Company")
                     filters.Add(maps("Address1"), "Address")
                     filters.Add(maps("Address2"), "Address 2")
                     filters.Add(maps("City"), "City")

@@ -1012,18 +1012,12 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
                     {CustomCaptionStyle.ItemSubDescription1, _
                      CustomCaptionStyle.ItemSubDescription2, _
                      CustomCaptionStyle.ItemSubDescription3})
-                ' When no captions are returned, fixed labels are used. Otherwise the collection
-                ' is indexed directly, so all three ItemSubDescription styles must be present in
-                ' it.
-                If captions Is Nothing Then
-                    filters.Add(itemFindMappings("SubDescription1"), "Sub Description 1")
-                    filters.Add(itemFindMappings("SubDescription2"), "Sub Description 2")
-                    filters.Add(itemFindMappings("SubDescription3"), "Sub Description 3")
-                Else
-                    filters.Add(itemFindMappings("SubDescription1"), captions.Item(CustomCaptionStyle.ItemSubDescription1).Caption)
-                    filters.Add(itemFindMappings("SubDescription2"), captions.Item(CustomCaptionStyle.ItemSubDescription2).Caption)
-                    filters.Add(itemFindMappings("SubDescription3"), captions.Item(CustomCaptionStyle.ItemSubDescription3).Caption)
-                End If
+                ' A style with no stored caption keeps its fixed label; the collection answers
+                ' Nothing for it.
+                Dim captionOf = Function(style As CustomCaptionStyle, label As String) If(captions.Item(style) Is Nothing, label, captions.Item(style).Caption)
+                filters.Add(itemFindMappings("SubDescription1"), captionOf(CustomCaptionStyle.ItemSubDescription1, "Sub Description 1"))
+                filters.Add(itemFindMappings("SubDescription2"), captionOf(CustomCaptionStyle.ItemSubDescription2, "Sub Description 2"))
+                filters.Add(itemFindMappings("SubDescription3"), captionOf(CustomCaptionStyle.ItemSubDescription3, "Sub Description 3"))
                 filters.Add(itemFindMappings("UnitOfMeasure"), "Unit of Measure")
                 filters.Add(itemFindMappings("BlockSalesReason"), "Block Sales Reason")
                 filters.Add(itemFindMappings("Notes"))

@@ -891,7 +891,7 @@ Namespace Processes
                     dfc.Add(mappings("LastName"), "Last Name")
                     dfc.Add(mappings("FirstName"), "First Name")
                     dfc.Add(mappings("Title"), "Title")
-                    dfc.Add(mappings("Company"), "Company")
+                    dfc.Add(mappings("CompanyName"), "Company")
                     dfc.Add(mappings("Address1"), "Address")
                     dfc.Add(mappings("Address2"), "Address 2")
                     dfc.Add(mappings("City"), "City")

@@ -70,6 +70,9 @@ Namespace RALVELIX.Common
                 form.HideHeadquartersConnection = (visibleConnections And DatabaseConnectionTypes.Headquarters) = 0
                 form.HideOfflineConnection = (visibleConnections And DatabaseConnectionTypes.Offline) = 0
                 form.HideCustomConnections = (visibleConnections And DatabaseConnectionTypes.Custom) = 0
+                ' Mono's tab control leaves the page that becomes selected when the form removes the
+                ' hidden tabs invisible; showing it again is harmless elsewhere.
+                AddHandler form.Shown, Sub() If form.tcMain.SelectedTab IsNot Nothing Then form.tcMain.SelectedTab.Show()
                 Dim result As DialogResult = form.ShowDialog(owner)
                 If result <> DialogResult.OK Then Reload()
                 Return result

@@ -1,0 +1,65 @@
+Imports RALVELIX.Common
+Imports RALVELIX.PosObjects
+Imports RALVELIX.PosObjects.DataAccess
+Imports RALVELIX.PosObjects.Forms
+Imports RALVELIX.PosObjects.Processes
+
+Public Class PropertiesFormTests
+
+    ''' <summary>The cashier lookup's Properties opens CashierPropertiesForm, and OK saves its edits.</summary>
+    <Fact>
+    Public Sub CashierPropertiesAreEditedFromTheLookup()
+        StoreDatabase.Execute("DELETE FROM [Cashier] WHERE [Number] = 'T16CP'")
+        StoreDatabase.Execute("INSERT INTO [Cashier] ([Number], [Name]) VALUES ('T16CP', 'Tester016')")
+        Using process As New CashierLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(Function(f) CType(f.DataSource, IEnumerable).Cast(Of Object)().Any(),
+                                                     Sub(f)
+                                                         f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Cashier)().Single(Function(c) c.Number = "T16CP"))
+                                                         UiDriver.Click(f, "btnProperties")
+                                                     End Sub) _
+                .When(Of CashierPropertiesForm)(Sub(f)
+                                                   UiDriver.SetText(f, "txtName", "Edited016")
+                                                   UiDriver.Find(Of ComboBox)(f, "cmbCashDrawer").SelectedIndex = 2
+                                                   UiDriver.Find(Of ComboBox)(f, "cmbSecuirtyLevel").SelectedIndex = 5
+                                                   UiDriver.Click(f, "btnOk")
+                                               End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(LookupProcessModes.Editable Or LookupProcessModes.DisableNew))
+        End Using
+        Using connection As IDbConnection = StoreDatabase.Connect(), command As IDbCommand = connection.CreateCommand()
+            command.CommandText = "SELECT [Name], [CashDrawerNumber], [SecurityLevel] FROM [Cashier] WHERE [Number] = 'T16CP'"
+            Using reader As IDataReader = command.ExecuteReader()
+                Assert.True(reader.Read())
+                Assert.Equal("Edited016", reader.GetString(0))
+                Assert.Equal(2, CInt(reader(1)))
+                Assert.Equal(5, CInt(reader(2)))
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>PurchaseOrderEditForm writes its edits into the order on OK, and the order saves.</summary>
+    <Fact>
+    Public Sub PurchaseOrderEditsAreKeptAndSaved()
+        StoreDatabase.Execute("DELETE FROM [PurchaseOrder] WHERE [PONumber] = 'T16PO'")
+        Dim order As New PurchaseOrder(0)
+        order.PoNumber = "T16PO"
+        order.RequiredDate = DateTime.Today.AddDays(7)
+        Using form As New PurchaseOrderEditForm()
+            form.PurchaseOrder = order
+            Dim driver As New UiDriver()
+            driver.When(Of PurchaseOrderEditForm)(Sub(f)
+                                                     UiDriver.SetText(f, "txtRequisitioner", "Tester016")
+                                                     UiDriver.SetText(f, "txtRemarks", "Edited016")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub)
+            driver.Run(Sub() Assert.Equal(DialogResult.OK, form.ShowDialog()))
+        End Using
+        Assert.Equal("Edited016", order.Remarks)
+        Using orders As New PurchaseOrderDataLayer(ConnectionManager.PrimaryConnection)
+            orders.SaveBusinessObject(order)
+        End Using
+        Assert.Equal("Tester016", StoreDatabase.Execute("SELECT [Requisitioner] FROM [PurchaseOrder] WHERE [PONumber] = 'T16PO'"))
+    End Sub
+
+End Class
