@@ -1311,7 +1311,7 @@ Public Class ItemEditor
         Dim serialNumber As String = InputBox(My.Resources.ItemPropertiesFormSerial_SerialNumber1ColumnHeader, ItemPropertiesForm.Text).Trim()
         If serialNumber.Length = 0 Then Exit Sub
 
-        Dim occurrences As Integer = EditorDataContext.RetrieveDataLayer(Of ISerialEntry)().AsEnumerable().Count(Function(entry) entry.SerialNumber1 = serialNumber)
+        Dim occurrences As Integer = EditorDataContext.RetrieveDataLayer(Of ISerialEntry)().Count(Function(entry) entry.SerialNumber1 = serialNumber)
         If occurrences > 0 Then
             RalvelixMessageBox.Show(String.Format(My.Application.Culture, My.Resources.DuplicateSerialNumbersMessage, serialNumber, occurrences),
                                     My.Resources.DuplicateSerialNumbers, MessageBoxButtons.OK, MessageBoxIcon.Warning)

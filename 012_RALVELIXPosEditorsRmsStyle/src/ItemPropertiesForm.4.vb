@@ -885,7 +885,8 @@ Partial Public Class ItemPropertiesForm
     ' Returns Nothing unless quantity pricing is selected.
     If Not (rdoQuantityPricing.Checked) Then Return Nothing
 
-    Dim QuantityDiscount As IQuantityDiscount = Nothing
+    ' The item's own quantity pricing is edited in place; otherwise a new discount is made for it.
+    Dim QuantityDiscount As IQuantityDiscount = If(_CachedQuantityDiscount IsNot Nothing AndAlso _CachedQuantityDiscount.Type = QuantityDiscountType.ItemDefined, _CachedQuantityDiscount, New RALVELIX.Pos.Rms.QuantityDiscount())
     QuantityDiscount.DiscountOddItems = chkDiscountOddItems.Checked
     QuantityDiscount.Type = QuantityDiscountType.ItemDefined
 

@@ -142,6 +142,7 @@ Partial Public Class ItemPropertiesForm
                 If rdoNoDiscount.Checked Then .QuantityDiscount = Nothing
                 If rdoMixAndMatch.Checked Then .QuantityDiscount = TryCast(bsMixAndMatchDiscounts.Current, IQuantityDiscount)
                 If rdoBuyXGetY.Checked Then .QuantityDiscount = TryCast(bsBuyXGetYDiscounts.Current, IQuantityDiscount)
+                If rdoQuantityPricing.Checked Then .QuantityDiscount = ExtractQuantityDiscountFromGrid()
             End If
 
             If _CommissionTabInitialized Then

@@ -280,12 +280,12 @@ Public Class Item
     End Property
 
     ''' <summary>
-    ''' The share of the price that is profit; Nothing while the price is 0.
+    ''' The share of the price that is profit, in percent (25 for a quarter); Nothing while the price is 0.
     ''' </summary>
     Public ReadOnly Property ProfitMargin() As Decimal? Implements IItem.ProfitMargin
         Get
             If Me.Price = 0D Then Return Nothing
-            Return (Me.Price - Me.Cost) / Me.Price
+            Return (Me.Price - Me.Cost) / Me.Price * 100D
         End Get
     End Property
 #End Region

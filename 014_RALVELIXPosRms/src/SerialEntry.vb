@@ -131,8 +131,8 @@ Public Class SerialEntry
 		End Set
 	End Property
 
-	<Column(Storage:="_SerialNumber", DbType:="NVarChar(20) NOT NULL", CanBeNull:=False, UpdateCheck:=UpdateCheck.Never)> _
-	Public Property SerialNumber() As String
+	<Column(Name:="SerialNumber", Storage:="_SerialNumber", DbType:="NVarChar(20) NOT NULL", CanBeNull:=False, UpdateCheck:=UpdateCheck.Never)> _
+	Public Property SerialNumber1() As String Implements Entities.ISerialEntry.SerialNumber1
 		Get
 			Return Me._SerialNumber
 		End Get
@@ -140,7 +140,7 @@ Public Class SerialEntry
 			If (String.Equals(Me._SerialNumber, value) = False) Then
 				Me.SendPropertyChanging()
 				Me._SerialNumber = value
-				Me.SendPropertyChanged("SerialNumber")
+				Me.SendPropertyChanged("SerialNumber1")
 			End If
 		End Set
 	End Property
@@ -245,7 +245,7 @@ Public Class SerialEntry
 
 		With instance
 			._LastUpdated = currentDateTime
-			.SerialNumber = .SerialNumber.Truncate(20)
+			.SerialNumber1 = .SerialNumber1.Truncate(20)
 			.SerialNumber2 = .SerialNumber2.Truncate(20)
 			.SerialNumber3 = .SerialNumber3.Truncate(20)
 		End With
@@ -283,17 +283,6 @@ Public Class SerialEntry
 		Get
 			Return Me.LastUpdated
 		End Get
-	End Property
-
-	Private Property SerialNumber1() As String Implements Entities.ISerialEntry.SerialNumber1
-		Get
-			Return Me.SerialNumber
-		End Get
-		Set(ByVal value As String)
-			' Unlike SerialNumber2 and SerialNumber3 below, this setter does not truncate.
-			' Only PrepareInstanceForUpdate limits its length.
-			Me.SerialNumber = value
-		End Set
 	End Property
 
 	Private Property ISerialEntry_SerialNumber2() As String Implements Entities.ISerialEntry.SerialNumber2

@@ -125,6 +125,55 @@ Public Class ItemEditorTests
     End Sub
 
     <Fact>
+    Public Sub AnExistingItemShowsItsMarginAndSerialNumbersAndSavesQuantityPricing()
+        Dim code As String = "Q012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost], [ItemType]) VALUES (@p0, 'Quantity 012', 4, 2, 1)", code)
+        Dim itemId As Integer = CInt(StoreDatabase.Execute("SELECT [ID] FROM [Item] WHERE [ItemLookupCode] = @p0", code))
+        StoreDatabase.Execute("INSERT INTO [Serial] ([ItemID], [SerialNumber]) VALUES (@p0, @p1)", itemId, code)
+        Dim margins As New List(Of String)
+        Dim serialNumbers As New List(Of Object)
+        Dim open As Action(Of EntityLookupForm) = Sub(f)
+                                                      f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                      UiDriver.Click(f, "PropertiesButton")
+                                                  End Sub
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready, open) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     margins.Add(UiDriver.Find(Of Control)(f, "rtxtGeneralProfitMargin").Text)
+                                                     Dim tabs As TabControl = UiDriver.Find(Of TabControl)(f, "tcMain")
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSerial")
+                                                     serialNumbers.AddRange(UiDriver.Find(Of DataGridView)(f, "dgvSerialNumbers").Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value))
+                                                     tabs.SelectedTab = UiDriver.Find(Of TabPage)(f, "tpDiscounts")
+                                                     UiDriver.Find(Of RadioButton)(f, "rdoQuantityPricing").Checked = True
+                                                     Dim table As DataGridView = UiDriver.Find(Of DataGridView)(f, "dgvPricingTable")
+                                                     table.Rows(0).Cells("Quantity").Value = 5.0R
+                                                     table.Rows(0).Cells("Price").Value = 3.5D
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(open) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpDiscounts")
+                                                     Assert.True(UiDriver.Find(Of RadioButton)(f, "rdoQuantityPricing").Checked)
+                                                     UiDriver.Find(Of DataGridView)(f, "dgvPricingTable").Rows(0).Cells("Price").Value = 3.25D
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal(50D.ToString("N3"), margins.Single().Replace(Globalization.CultureInfo.CurrentCulture.NumberFormat.PercentSymbol, "").Trim())
+            Assert.Equal({CObj(code)}, serialNumbers.ToArray())
+            Dim discountId As Object = StoreDatabase.Execute("SELECT [QuantityDiscountID] FROM [Item] WHERE [ID] = @p0", itemId)
+            Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [QuantityDiscount] WHERE [ID] = @p0 AND [Type] = 0 AND [Quantity1] = 5 AND [Price1] = 3.25", discountId)))
+        Finally
+            StoreDatabase.Execute("DELETE FROM [QuantityDiscount] WHERE [ID] = (SELECT [QuantityDiscountID] FROM [Item] WHERE [ID] = @p0)", itemId)
+            StoreDatabase.Execute("DELETE FROM [Serial] WHERE [ItemID] = @p0", itemId)
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ID] = @p0", itemId)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnItemIsCopiedUnderANewLookupCodeAndDeleted()
         Dim code As String = "K012" & DateTime.Now.ToString("HHmmssfff")
         StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Copied 012', 4, 2)", code)

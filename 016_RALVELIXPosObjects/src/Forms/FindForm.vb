@@ -138,6 +138,10 @@ Namespace Forms
         ' Assigning the data source runs bsResults_DataSourceChanged, which updates the count
         ' label, OK button and accept button.
         Me.bsResults.DataSource = findEventArgs.Result
+        ' The grid was bound while the source held no results, so it is bound again to map its
+        ' columns onto the properties of the results.
+        Me.rdgvResults.DataSource = Nothing
+        Me.rdgvResults.DataSource = Me.bsResults
 
         Me.btnNewSearch.Enabled = True
         ' Get rid of the message...
