@@ -36,14 +36,14 @@ Partial Public Class Jobs
     Public Shared Sub Job_PosObjectsReasonCodes()
         Using process As New ReasonCodeLookupProcessController(ConnectionManager.PrimaryConnection)
             process.ReasonCodeStyles = ReasonCodeStyles.All
-            process.LookupObjects(PosObjectsEditModes)
+            process.LookupObjects(LookupProcessModes.Editable Or LookupProcessModes.EnableCopy)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub
 
     Public Shared Sub Job_PosObjectsAccountTypeLookup()
         Using process As New AccountTypeLookupProcessController(ConnectionManager.PrimaryConnection)
-            process.LookupObjects(LookupProcessModes.EnableFind)
+            process.LookupObjects(LookupProcessModes.Default)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub
@@ -51,28 +51,28 @@ Partial Public Class Jobs
     ''' <summary>Cashiers listed; Properties opens a cashier in CashierPropertiesForm and saves it.</summary>
     Public Shared Sub Job_PosObjectsCashierLookup()
         Using process As New CashierLookupProcessController(ConnectionManager.PrimaryConnection)
-            process.LookupObjects(LookupProcessModes.Editable Or LookupProcessModes.EnableFind Or LookupProcessModes.DisableNew Or LookupProcessModes.DisableDelete)
+            process.LookupObjects(LookupProcessModes.Editable Or LookupProcessModes.DisableNew Or LookupProcessModes.DisableDelete)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub
 
     Public Shared Sub Job_PosObjectsSalesRepLookup()
         Using process As New SalesRepLookupProcessController(ConnectionManager.PrimaryConnection)
-            process.LookupObjects(LookupProcessModes.EnableFind)
+            process.LookupObjects(LookupProcessModes.Default)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub
 
     Public Shared Sub Job_PosObjectsSupplierLookup()
         Using process As New SupplierLookupProcessController(ConnectionManager.PrimaryConnection)
-            process.LookupObjects(LookupProcessModes.EnableFind)
+            process.LookupObjects(LookupProcessModes.Default)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub
 
     Public Shared Sub Job_PosObjectsItemMessageLookup()
         Using process As New ItemMessageLookupProcessController(ConnectionManager.PrimaryConnection)
-            process.LookupObjects(LookupProcessModes.EnableFind)
+            process.LookupObjects(LookupProcessModes.Default)
             PosObjectsShowSelection(process.SelectedObject)
         End Using
     End Sub

@@ -12,6 +12,8 @@ Public Module Program
         Dim jobs = GetType(Jobs).GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).
             Where(Function(m) m.Name.StartsWith("Job_")).OrderBy(Function(m) m.Name).ToList()
         If args.Length > 0 Then
+            ' A job run before any message loop still completes its background loads on this thread.
+            Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
             Dim job = jobs.FirstOrDefault(Function(m) String.Equals(m.Name, "Job_" & args(0), StringComparison.OrdinalIgnoreCase))
             If job Is Nothing Then
                 Console.Error.WriteLine("Unknown job: " & args(0))

@@ -174,6 +174,32 @@ Public Class ItemEditorTests
     End Sub
 
     <Fact>
+    Public Sub AnItemWithoutCostKeepsItsPriceWhenItsMarginIsLeft()
+        Dim code As String = "Z012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'No cost 012', 4, 0)", code)
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                     UiDriver.Click(f, "PropertiesButton")
+                                                 End Sub) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     f.ActiveControl = UiDriver.Find(Of Control)(f, "rtxtGeneralProfitMargin")
+                                                     f.ActiveControl = UiDriver.Find(Of Control)(f, "txtDescription")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal(4D, CDec(StoreDatabase.Execute("SELECT [Price] FROM [Item] WHERE [ItemLookupCode] = @p0", code)))
+        Finally
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] = @p0", code)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnItemIsCopiedUnderANewLookupCodeAndDeleted()
         Dim code As String = "K012" & DateTime.Now.ToString("HHmmssfff")
         StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Copied 012', 4, 2)", code)

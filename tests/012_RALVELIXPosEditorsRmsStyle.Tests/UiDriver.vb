@@ -48,6 +48,7 @@ Friend NotInheritable Class UiDriver
         Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler timer.Tick,
                 Sub()
+                    IO.File.AppendAllText("/tmp/uid.log", DateTime.Now.ToString("HH:mm:ss.fff") & " tick busy=" & busy & " err=" & (m_Error IsNot Nothing) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.GetType().Name & If(x.Visible, "+", "-"))) & vbLf)
                     If busy Then Return
                     Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
                     If m_Error Is Nothing AndAlso DateTime.Now > deadline Then m_Error = New TimeoutException("Steps left: " & m_Steps.Count & ", on top: " & If(top Is Nothing, "nothing", top.GetType().Name & " " & String.Join(" | ", top.Controls.Find("lblMessageText", True).Select(Function(c) c.Text))))

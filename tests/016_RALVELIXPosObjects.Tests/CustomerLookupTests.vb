@@ -105,4 +105,30 @@ Public Class CustomerLookupTests
         Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [ShipTo] WHERE [CustomerID] = @p0 AND [Name] = 'Ship016'", customerId)))
     End Sub
 
+    ''' <summary>A listed customer opens on CustomerPropertiesForm with its stored shipping addresses.</summary>
+    <Fact>
+    Public Sub EditedCustomerShowsItsStoredShippingAddresses()
+        StoreDatabase.Execute("DELETE FROM [ShipTo] WHERE [CustomerID] IN (SELECT [ID] FROM [Customer] WHERE [AccountNumber] = 'T16ST')")
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16ST'")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName]) VALUES ('T16ST', 'Tester016')")
+        StoreDatabase.Execute("INSERT INTO [ShipTo] ([CustomerID], [Name]) SELECT [ID], 'Stored016' FROM [Customer] WHERE [AccountNumber] = 'T16ST'")
+        Dim shown As Integer = -1
+        Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f)
+                                                                         f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Customer)().Single(Function(c) c.AccountNumber = "T16ST"))
+                                                                         UiDriver.Click(f, "btnProperties")
+                                                                     End Sub) _
+                .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    UiDriver.Find(Of TabControl)(f, "rtcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpShippingInformation")
+                                                    shown = UiDriver.Find(Of DataGridView)(f, "rdgvShippingAddresses").Rows.Count
+                                                    UiDriver.Click(f, "btnCancel")
+                                                End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(Modes))
+        End Using
+        StoreDatabase.Execute("DELETE FROM [ShipTo] WHERE [Name] = 'Stored016'")
+        Assert.Equal(1, shown)
+    End Sub
+
 End Class

@@ -26,6 +26,7 @@ Public Class ItemTests
         StoreDatabase.Execute("DELETE FROM [Department] WHERE [Code] = @p0", m_Prefix)
         StoreDatabase.Execute("DELETE FROM [ItemMessage] WHERE [Title] = @p0", m_Prefix & "MSG")
         StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] LIKE @p0", m_Prefix & "%")
+        StoreDatabase.Execute("DELETE FROM [CustomCaption] WHERE [Caption] LIKE @p0", m_Prefix & "%")
     End Sub
 
     Private Function NewItem(ByVal suffix As String, Optional ByVal inactive As Boolean = False) As Item
@@ -135,14 +136,17 @@ Public Class ItemTests
     End Sub
 
     ''' <summary>
-    ''' Find lists the items whose chosen field holds the phrase; the one picked is selected in
-    ''' the lookup.
+    ''' Find lists the items whose chosen field holds the phrase in the results grid; the one
+    ''' picked is selected in the lookup. The sub-description fields carry the store's captions.
     ''' </summary>
     <Fact>
     Public Sub FindListsMatchingItemsAndSelectsThePickedOne()
         NewItem("F1")
         NewItem("F2")
+        StoreDatabase.Execute("DELETE FROM [CustomCaption] WHERE [Style] IN (16, 17)")
+        StoreDatabase.Execute("INSERT INTO [CustomCaption] ([Style], [Caption]) VALUES (16, @p0), (17, @p1)", m_Prefix & "Colour", m_Prefix & "Size")
         Dim found As List(Of String) = Nothing
+        Dim titles As List(Of String) = Nothing
         Dim selected As ReadOnlyItem
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
@@ -150,10 +154,11 @@ Public Class ItemTests
                 .When(Of FindForm)(Sub(f)
                                        UiDriver.Find(Of ComboBox)(f, "cmbSearch").Text = m_Prefix & "F"
                                        Dim fields As CheckedListBox = UiDriver.Find(Of CheckedListBox)(f, "clbFields")
+                                       titles = fields.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
                                        fields.SetItemChecked(0, True)
                                        UiDriver.Click(f, "btnFindNow")
                                        Dim grid As DataGridView = UiDriver.Find(Of DataGridView)(f, "rdgvResults")
-                                       found = DirectCast(grid.DataSource, BindingSource).Cast(Of ReadOnlyItem)().Select(Function(i) i.ItemLookupCode).ToList()
+                                       found = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).FormattedValue)).ToList()
                                        grid.CurrentCell = grid.Rows(found.IndexOf(m_Prefix & "F2")).Cells(0)
                                        UiDriver.Click(f, "btnOk")
                                    End Sub) _
@@ -163,6 +168,7 @@ Public Class ItemTests
         End Using
         Assert.Equal({m_Prefix & "F1", m_Prefix & "F2"}, found.OrderBy(Function(c) c))
         Assert.Equal(m_Prefix & "F2", selected.ItemLookupCode)
+        Assert.Subset(titles.ToHashSet(), {m_Prefix & "Colour", m_Prefix & "Size", "Sub Description 3"}.ToHashSet())
     End Sub
 
     Private Shared Sub Check(ByVal form As Control, ByVal name As String)

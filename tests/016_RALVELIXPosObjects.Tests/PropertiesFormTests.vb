@@ -38,10 +38,15 @@ Public Class PropertiesFormTests
         End Using
     End Sub
 
-    ''' <summary>PurchaseOrderEditForm writes its edits into the order on OK, and the order saves.</summary>
+    ''' <summary>
+    ''' PurchaseOrderEditForm writes its edits and the supplier picked for To into the order on OK,
+    ''' and the order saves.
+    ''' </summary>
     <Fact>
     Public Sub PurchaseOrderEditsAreKeptAndSaved()
         StoreDatabase.Execute("DELETE FROM [PurchaseOrder] WHERE [PONumber] = 'T16PO'")
+        StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = 'T16PO'")
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES ('T16PO', 'Supplier016')")
         Dim order As New PurchaseOrder(0)
         order.PoNumber = "T16PO"
         order.RequiredDate = DateTime.Today.AddDays(7)
@@ -51,11 +56,18 @@ Public Class PropertiesFormTests
             driver.When(Of PurchaseOrderEditForm)(Sub(f)
                                                      UiDriver.SetText(f, "txtRequisitioner", "Tester016")
                                                      UiDriver.SetText(f, "txtRemarks", "Edited016")
-                                                     UiDriver.Click(f, "btnOk")
-                                                 End Sub)
+                                                     UiDriver.Click(f, "btnLookupTo")
+                                                 End Sub) _
+                .When(Of RALVELIX.Common.Forms.LookupForm)(Function(f) CType(f.DataSource, IEnumerable).Cast(Of Supplier)().Any(Function(r) r.Code = "T16PO"),
+                                                           Sub(f)
+                                                               f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Supplier)().Single(Function(r) r.Code = "T16PO"))
+                                                               UiDriver.Click(f, "OkButton")
+                                                           End Sub) _
+                .When(Of PurchaseOrderEditForm)(Sub(f) UiDriver.Click(f, "btnOk"))
             driver.Run(Sub() Assert.Equal(DialogResult.OK, form.ShowDialog()))
         End Using
         Assert.Equal("Edited016", order.Remarks)
+        Assert.StartsWith("Supplier016", order.To)
         Using orders As New PurchaseOrderDataLayer(ConnectionManager.PrimaryConnection)
             orders.SaveBusinessObject(order)
         End Using

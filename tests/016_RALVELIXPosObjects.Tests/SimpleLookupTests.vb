@@ -6,7 +6,8 @@ Imports RALVELIX.PosObjects.Processes
 Public Class SimpleLookupTests
 
     ''' <summary>
-    ''' Each lookup lists its table's rows and returns the row picked with OK.
+    ''' Each lookup lists its table's rows, its first column showing the picked row, and returns
+    ''' the row picked with OK.
     ''' </summary>
     <Theory>
     <InlineData("AccountType", "INSERT INTO [AccountType] ([Code], [Description]) VALUES ('T16L', 'Tester016')", "Code")>
@@ -54,6 +55,7 @@ Public Class SimpleLookupTests
                                  Dim row As Object = rows.First(Function(r) CStr(CallByName(r, key, CallType.Get)) = "T16L")
                                  If TypeOf f Is LookupForm Then
                                      DirectCast(f, LookupForm).SelectSingleObject(row)
+                                     Assert.NotEmpty(CStr(UiDriver.Find(Of DataGridView)(f, "LookupDataGridView").CurrentRow.Cells(0).FormattedValue))
                                      UiDriver.Click(f, "OkButton")
                                  Else
                                      DirectCast(f, RALVELIX.PosObjects.Forms.ItemGroupLookupForm).SelectGroup(DirectCast(row, IItemGroup))

@@ -64,12 +64,12 @@ Namespace DataAccess
                 ExceptionHelper.ThrowNullObjectArgumentNullException("styles", GetType(IEnumerable(Of CustomCaptionStyle)))
             End If
 
-            ' One filter is added per requested style. The "d" format passes the numeric value of
-            ' the enum. For example, a style whose value is 2 becomes the filter text "2".
+            ' One filter is added per requested style, joined with OR. The "d" format passes the
+            ' numeric value of the enum. For example, a style whose value is 2 becomes the filter text "2".
             Dim filters As New List(Of DataFilter)()
 
             For Each style As CustomButtonStyle In styles
-                filters.Add(New DataFilter(DataMappings("Style"), style.ToString("d")))
+                filters.Add(New DataFilter(DataMappings("Style"), style.ToString("d"), OperatorType.Equal, JoinType.Or))
             Next
 
             Dim captions As Collection(Of CustomCaption) = Query(New DataQuery(filters.ToArray()))

@@ -297,19 +297,24 @@ Public Class PurchaseOrderEditForm
     End Sub
 
     ''' <summary>
-    ''' This returns Nothing here, so the lookup buttons change nothing unless a derived form
-    ''' overrides it. Nothing means no selection.
+    ''' The customer picked in the customer lookup over this form; Nothing means no selection.
     ''' </summary>
     Protected Overridable Function LookupCustomer() As Customer
-        Return Nothing
+        Using process As New Processes.CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
+            process.LookupObjects(Processes.LookupProcessModes.Default, Me)
+            Return process.SelectedObject
+        End Using
     End Function
 
     ''' <summary>
-    ''' This returns Nothing here, and callers treat Nothing as no selection and leave the order
-    ''' unchanged.
+    ''' The supplier picked in the supplier lookup over this form. Callers treat Nothing as no
+    ''' selection and leave the order unchanged.
     ''' </summary>
     Protected Overridable Function LookupSupplier() As Supplier
-        Return Nothing
+        Using process As New Processes.SupplierLookupProcessController(ConnectionManager.PrimaryConnection)
+            process.LookupObjects(Processes.LookupProcessModes.Default, Me)
+            Return process.SelectedObject
+        End Using
     End Function
 
     Private Sub MakeFormReadOnly()

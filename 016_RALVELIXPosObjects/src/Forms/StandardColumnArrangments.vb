@@ -37,7 +37,7 @@ Namespace Forms
             Dim dgvtxtIdColumn As New DataGridViewTextBoxColumn
             dgvtxtIdColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             dgvtxtIdColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            dgvtxtIdColumn.DataPropertyName = "ID"
+            dgvtxtIdColumn.DataPropertyName = "Id"
             dgvtxtIdColumn.FillWeight = 15
             dgvtxtIdColumn.HeaderText = "ID"
             dgvtxtIdColumn.Name = "dgvtbcID"
@@ -55,7 +55,7 @@ Namespace Forms
 
             Dim dgvtxtInterestRateColumn As New DataGridViewTextBoxColumn
             dgvtxtInterestRateColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            dgvtxtInterestRateColumn.DataPropertyName = "InterestRate"
+            dgvtxtInterestRateColumn.DataPropertyName = "AnnualInterestRate"
             dgvtxtInterestRateColumn.FillWeight = 25
             dgvtxtInterestRateColumn.HeaderText = "Interest Rate %"
             dgvtxtInterestRateColumn.Name = "dtvtbcInterestRate"

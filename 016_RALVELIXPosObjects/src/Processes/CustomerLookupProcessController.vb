@@ -302,6 +302,9 @@ Namespace Processes
                 item = TryCast(e.Selections(0), Customer)
             End If
             If item Is Nothing Then item = Me.CreateNewObject()
+            ' Listed customers are read without their shipping addresses, so a stored one is
+            ' loaded again with them.
+            If Not item.IsNew Then item = Me.CustomerDataLayer.GetSingle(item.Id)
 
             ' Saving happens inside the dialog through the SavingCustomer event, so nothing is
             ' saved here after it closes.
