@@ -55,9 +55,9 @@ Partial Public Class ItemPropertiesForm
         ' Update price and general price based on cost and profit margin.
         Dim profitMargin As Double? = CurrentProfitMargin
         ' A margin that cannot be parsed, including the not applicable text, leaves both price
-        ' boxes as they are.
+        ' boxes as they are; so does 100 % over a zero cost, which every price gives.
         If _
-            Not profitMargin.HasValue Then
+            Not profitMargin.HasValue OrElse (profitMargin.Value = 100.0R AndAlso CurrentCost = Decimal.Zero) Then
             Return
         End If
 

@@ -245,7 +245,7 @@ Public Class Item
     Public ReadOnly Property ProfitMargin() As Decimal? Implements IItem.ProfitMargin
         Get
             If Me.Price = 0D Then Return Nothing
-            Return (Me.Price - Me.Cost) / Me.Price
+            Return (Me.Price - Me.Cost) / Me.Price * 100D
         End Get
     End Property
 #End Region

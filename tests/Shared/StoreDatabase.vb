@@ -1,7 +1,7 @@
 Imports RALVELIX.Common
 
 ''' <summary>Plain SQL against the store database, for setting up and checking a test's rows.</summary>
-Friend NotInheritable Class StoreDatabase
+Partial Friend NotInheritable Class StoreDatabase
 
     Public Shared Function Connect() As IDbConnection
         Dim connection As IDbConnection = ConnectionManager.PrimaryConnection.CreateDbConnection()

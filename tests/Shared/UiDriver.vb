@@ -43,16 +43,27 @@ Friend NotInheritable Class UiDriver
         Dim busy As Boolean
         Dim lastTop As Form = Nothing
         Dim idleTop As Form = Nothing
+        Dim closing As Form = Nothing
         Dim onIdle As EventHandler = Sub() idleTop = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
         AddHandler Application.Idle, onIdle
+        ' An exception the job lets out of an event handler fails the test; left to the runtime, it
+        ' would end the message loops the job waits in.
+        Dim onException As Threading.ThreadExceptionEventHandler = Sub(sender, e) If m_Error Is Nothing Then m_Error = e.Exception
+        AddHandler Application.ThreadException, onException
         Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler timer.Tick,
                 Sub()
                     If busy Then Return
                     Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
-                    If m_Error Is Nothing AndAlso DateTime.Now > deadline Then m_Error = New TimeoutException("Steps left: " & m_Steps.Count)
+                    If m_Error Is Nothing AndAlso DateTime.Now > deadline Then m_Error = New TimeoutException("Steps left: " & m_Steps.Count & ", on top: " & If(top Is Nothing, "nothing", top.GetType().Name & " " & String.Join(" | ", top.Controls.Find("lblMessageText", True).Select(Function(c) c.Text))))
                     If m_Error IsNot Nothing Then
-                        If top IsNot Nothing Then top.DialogResult = DialogResult.Cancel
+                        ' A form that would not close on the last tick (its handlers fail again) is disposed.
+                        If top IsNot Nothing AndAlso top Is closing Then
+                            top.Dispose()
+                        ElseIf top IsNot Nothing Then
+                            closing = top
+                            top.Close()
+                        End If
                         Return
                     End If
                     ' A form is acted on once its own message loop has gone idle and it has stayed on top
@@ -79,6 +90,7 @@ Friend NotInheritable Class UiDriver
             Finally
                 timer.Stop()
                 RemoveHandler Application.Idle, onIdle
+                RemoveHandler Application.ThreadException, onException
             End Try
         End Using
         If m_Error IsNot Nothing Then Throw New Exception("A step failed", m_Error)
