@@ -19,7 +19,7 @@ Public Module Program
                 Console.Error.WriteLine("Unknown job: " & args(0))
                 Environment.Exit(2)
             End If
-            job.Invoke(Nothing, Nothing)
+            Run(job)
             Return
         End If
         Dim form As New Form With {.Text = "RALVELIX example", .Width = 420, .Height = 640}
