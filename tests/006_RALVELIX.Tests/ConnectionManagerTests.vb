@@ -116,6 +116,45 @@ Public Class ConnectionManagerTests
     End Sub
 
     <Fact>
+    Public Sub HeadquartersAloneIsShownAndCancelledWithoutAMessage()
+        Dim pageVisible As Boolean
+        Dim timeoutText As String = Nothing
+        Dim messages As New List(Of String)
+
+        ' Every message box is noted and closed, so the dialog can always be cancelled.
+        Dim boxes As New Timer With {.Interval = 100}
+        AddHandler boxes.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Name = "InternalRalvelixMessageBox").ToList()
+                                       messages.Add(DialogDriver.Find(Of Label)(box, "lblMessageText").Text)
+                                       DialogDriver.Find(Of Button)(box, "button1").PerformClick()
+                                   Next
+                               End Sub
+        boxes.Start()
+        DialogDriver.WhenShown(
+            Function(f) f.Name = "ConnectionManagerForm",
+            Sub(form)
+                Try
+                    pageVisible = DialogDriver.Find(Of TabPage)(form, "tabHeadquarters").Visible
+                    timeoutText = DialogDriver.Find(Of TextBox)(form, "txtTimeout").Text
+                Finally
+                    form.BeginInvoke(New Action(Sub() DialogDriver.Find(Of Button)(form, "btnCancel").PerformClick()))
+                End Try
+            End Sub)
+
+        Dim result As DialogResult
+        Try
+            result = ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.Headquarters)
+        Finally
+            boxes.Dispose()
+        End Try
+
+        Assert.Equal(DialogResult.Cancel, result)
+        Assert.True(pageVisible)
+        Assert.Equal("15", timeoutText)
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
     Public Sub CustomConnectionAddedInTheDialogIsSaved()
         DialogDriver.WhenShown(
             Function(f) f.Name = "ConnectionManagerForm",

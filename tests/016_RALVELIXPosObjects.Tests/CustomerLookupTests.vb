@@ -21,11 +21,13 @@ Public Class CustomerLookupTests
 
     ''' <summary>
     ''' New with a blank account number gets a generated one, Properties edits it, a copy under a
-    ''' taken account number is refused until it gets its own, and Delete removes the original.
+    ''' taken account number is refused until it gets its own, and Delete removes the original
+    ''' with its stored shipping address.
     ''' </summary>
     <Fact>
     Public Sub CustomerIsAddedEditedCopiedAndDeleted()
         StoreDatabase.Execute("DELETE FROM [Customer] WHERE [LastName] = 'Tester016'")
+        StoreDatabase.Execute("DELETE FROM [ShipTo] WHERE [Name] = 'Deleted016'")
         Dim original As String = Nothing
         Dim messages As New List(Of String)
         Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
@@ -56,6 +58,7 @@ Public Class CustomerLookupTests
                                                 End Sub) _
                 .When(Of EditableObjectLookupForm)(AddressOf Selected, Sub(f)
                                                                          f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Customer)().Single(Function(c) c.AccountNumber = original))
+                                                                         StoreDatabase.Execute("INSERT INTO [ShipTo] ([CustomerID], [Name]) SELECT [ID], 'Deleted016' FROM [Customer] WHERE [AccountNumber] = @p0", original)
                                                                          UiDriver.Click(f, "btnDelete")
                                                                      End Sub) _
                 .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
@@ -65,6 +68,30 @@ Public Class CustomerLookupTests
         Assert.Equal(StoreDatabase.Text("AccountNumberMustBeUnique"), messages.Single())
         Assert.Equal(DBNull.Value, If(StoreDatabase.Execute("SELECT [ID] FROM [Customer] WHERE [AccountNumber] = @p0", original), DBNull.Value))
         Assert.Equal("Edited", StoreDatabase.Execute("SELECT [FirstName] FROM [Customer] WHERE [AccountNumber] = 'T016COPY'"))
+        Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [ShipTo] WHERE [Name] = 'Deleted016'")))
+    End Sub
+
+    ''' <summary>The find form lists a found customer's email address.</summary>
+    <Fact>
+    Public Sub FoundCustomerShowsItsEmailAddress()
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16EM'")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [EmailAddress]) VALUES ('T16EM', 'Tester016EM', 'em016@example.com')")
+        Dim shown As Object = Nothing
+        Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f) UiDriver.Click(f, "FindButton")) _
+                .When(Of FindForm)(Sub(f)
+                                      UiDriver.Find(Of CheckedListBox)(f, "clbFields").SetItemChecked(1, True)
+                                      UiDriver.Find(Of ComboBox)(f, "cmbSearch").Text = "Tester016EM"
+                                      UiDriver.Click(f, "btnFindNow")
+                                      shown = UiDriver.Find(Of DataGridView)(f, "rdgvResults").Rows(0).Cells("dtvtbcEmail").Value
+                                      UiDriver.Click(f, "btnCancel")
+                                  End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(Modes))
+        End Using
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16EM'")
+        Assert.Equal("em016@example.com", shown)
     End Sub
 
     ''' <summary>

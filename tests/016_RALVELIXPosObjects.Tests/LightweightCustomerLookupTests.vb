@@ -8,12 +8,15 @@ Public Class LightweightCustomerLookupTests
 
     ''' <summary>
     ''' A customer found through the find form by last name is edited as a full customer and then
-    ''' deleted.
+    ''' deleted with its stored shipping address.
     ''' </summary>
     <Fact>
     Public Sub CustomerIsFoundEditedAndDeleted()
         StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16LW'")
+        StoreDatabase.Execute("DELETE FROM [ShipTo] WHERE [Name] = 'Stored016LW'")
         StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [Company]) VALUES ('T16LW', 'Tester016LW', 'Acme016')")
+        Dim customerId As Object = StoreDatabase.Execute("SELECT [ID] FROM [Customer] WHERE [AccountNumber] = 'T16LW'")
+        StoreDatabase.Execute("INSERT INTO [ShipTo] ([CustomerID], [Name]) VALUES (@p0, 'Stored016LW')", customerId)
         Dim found As ReadOnlyCustomer = Nothing
         Using process As New LightweightCustomerLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
@@ -43,6 +46,7 @@ Public Class LightweightCustomerLookupTests
         End Using
         Assert.Equal("T16LW", found.AccountNumber)
         Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Customer] WHERE [AccountNumber] = 'T16LW'")))
+        Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [ShipTo] WHERE [CustomerID] = @p0", customerId)))
     End Sub
 
 End Class

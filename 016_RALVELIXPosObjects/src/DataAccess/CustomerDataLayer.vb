@@ -316,9 +316,12 @@ Public Class CustomerDataLayer
 
   'Delete the associated shipping addresses along with the customer object
   Protected Overrides Function OnDeleteBusinessObject(ByVal item As Customer) As Customer
-    ' Every shipping address goes through the ship-to layer before the customer row itself is
-    ' deleted.
-    ShipToDataLayer.SaveBusinessObject(item.ShippingAddresses.ReturnAllBusinessObjects)
+    ' Every stored shipping address of the customer is deleted through the ship-to layer before
+    ' the customer row itself is deleted.
+    For Each address As ShipToAddress In ShipToDataLayer.ListShippingAddressesForCustomer(item.Id)
+      address.Delete()
+      ShipToDataLayer.SaveBusinessObject(address)
+    Next
     Return MyBase.OnDeleteBusinessObject(item)
   End Function
 

@@ -158,7 +158,7 @@ Namespace Forms
             returnList.Add(dgvtxtPhoneNumberColumn)
 
             Dim dgvtxtEmailColumn As New DataGridViewTextBoxColumn
-            dgvtxtEmailColumn.DataPropertyName = "Email"
+            dgvtxtEmailColumn.DataPropertyName = "EmailAddress"
             dgvtxtEmailColumn.HeaderText = "Email"
             dgvtxtEmailColumn.Name = "dtvtbcEmail"
             dgvtxtEmailColumn.ReadOnly = True
