@@ -14,10 +14,4 @@ Public NotInheritable Class CurrencyDescriptorAdapter
     End Get
   End Property
 
-  Public ReadOnly Property ExchangeRate() As Double
-    Get
-      Return RawObject.ExchangeRate
-    End Get
-  End Property
-
 End Class

@@ -20,10 +20,4 @@ Public NotInheritable Class ItemTaxAdapter
     End Get
   End Property
 
-  Public ReadOnly Property Percentage() As Double
-    Get
-      Return RawObject.Percentage
-    End Get
-  End Property
-
 End Class

@@ -26,10 +26,4 @@ Public NotInheritable Class ReasonCodeAdapter
     End Get
   End Property
 
-  Public ReadOnly Property ReasonCodeType() As ReasonCodeType
-    Get
-      Return RawObject.Type
-    End Get
-  End Property
-
 End Class

@@ -25,11 +25,6 @@ Public NotInheritable Class SalesTaxAdapter
     MyBase.New(rawSalesTaxObject, rawSessionObject)
   End Sub
 
-  Public ReadOnly Property Amount() As Decimal
-    Get
-      Return RawObject.Amount
-    End Get
-  End Property
 
   Public ReadOnly Property Description() As String
     Get
