@@ -25,7 +25,6 @@ Public NotInheritable Class SalesTaxAdapter
     MyBase.New(rawSalesTaxObject, rawSessionObject)
   End Sub
 
-
   Public ReadOnly Property Description() As String
     Get
       Return RawObject.Description
