@@ -513,11 +513,12 @@ Public NotInheritable Class AssemblyBindingManager
         Dim namespaceAttr As Xml.XmlAttribute = _
             parent.CreateAttribute(NamespaceAttribute)
 
-        ' Set as an attribute so the saved element declares asm.v1 as its default namespace.
+        ' Created in asm.v1, so the msc queries find it in this document; the attribute declares
+        ' asm.v1 as its default namespace in the saved XML.
         namespaceAttr.Value = AssemblyBindingNamespace
         Dim assemblyBindingElement As Xml.XmlElement = _
             parent _
-            .CreateElement(AssemblyBindingNode)
+            .CreateElement(AssemblyBindingNode, AssemblyBindingNamespace)
         assemblyBindingElement.Attributes.Append(namespaceAttr)
         ' FirstChild is the runtime element, because the document was loaded from the
         ' section's own XML.

@@ -5,9 +5,57 @@ Imports RALVELIX.AssemblyBindingRedirection
 Imports Xunit
 
 ''' <summary>
-''' Every case here is refused before the machine configuration is opened, so no test touches it.
+''' Every case here but the first is refused before the machine configuration is opened; the first
+''' runs the installer on a copy of Mono's configuration folder made by stubs/MonoConfiguration, so
+''' no test touches the machine's own.
 ''' </summary>
 Public Class InstallerTests
+
+    <Fact>
+    Public Sub InstallAddsAndUpdatesRedirectsAndUninstallRemovesThemInACopyOfTheMachineConfiguration()
+        Dim root As String = IO.Path.GetDirectoryName(TestAssembly)
+        Do Until IO.File.Exists(IO.Path.Combine(root, "stubs", "MonoConfiguration", "make-copy"))
+            root = IO.Path.GetDirectoryName(root)
+        Loop
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "ralvelix-004-" & Guid.NewGuid().ToString("N"))
+        Try
+            Using makeCopy As Process = Process.Start(New ProcessStartInfo("bash", """" & IO.Path.Combine(root, "stubs", "MonoConfiguration", "make-copy") & """ " & folder) With {.UseShellExecute = False})
+                makeCopy.WaitForExit()
+                Assert.Equal(0, makeCopy.ExitCode)
+            End Using
+            Assert.Equal({"RALVELIX 0.9.0.0-1.0.0.0 1.0.0.0", "RALVELIX.Data 0.9.0.0-1.0.0.0 1.0.0.0"},
+                         RunSetup(folder, "Install", "Version=1.0.0.0", "MinimumVersion=0.9.0.0", "Assemblies=RALVELIX,RALVELIX.Data"))
+            Assert.Equal({"RALVELIX 0.9.0.0-1.1.0.0 1.1.0.0", "RALVELIX.Data 0.9.0.0-1.1.0.0 1.1.0.0"},
+                         RunSetup(folder, "Install", "Version=1.1.0.0", "MinimumVersion=0.9.0.0", "Assemblies=RALVELIX,RALVELIX.Data"))
+            Assert.Empty(RunSetup(folder, "Uninstall", "MinimumVersion=0.9.0.0", "Assemblies=RALVELIX,RALVELIX.Data"))
+        Finally
+            If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>Where the runner found this assembly (it may run a shadow copy).</summary>
+    Private Shared ReadOnly TestAssembly As String = New Uri(GetType(InstallerTests).Assembly.CodeBase).LocalPath
+
+    ''' <summary>
+    ''' Runs Program in a process whose machine configuration is the copy in folder, and returns the
+    ''' copy's redirects as "name oldVersion newVersion".
+    ''' </summary>
+    Private Shared Function RunSetup(ByVal folder As String, ByVal ParamArray args As String()) As String()
+        Dim start As New ProcessStartInfo("mono", """" & TestAssembly & """ " & String.Join(" ", args)) With {.UseShellExecute = False, .RedirectStandardError = True}
+        start.EnvironmentVariables("MONO_CFG_DIR") = folder
+        start.EnvironmentVariables("MONO_PATH") = folder
+        Using setup As Process = Process.Start(start)
+            Dim errors As String = setup.StandardError.ReadToEnd()
+            setup.WaitForExit()
+            Assert.True(setup.ExitCode = 0, errors)
+        End Using
+        Dim document As New Xml.XmlDocument()
+        document.Load(IO.Path.Combine(folder, "mono", "4.5", "machine.config"))
+        Dim manager As New Xml.XmlNamespaceManager(document.NameTable)
+        manager.AddNamespace("asm", "urn:schemas-microsoft-com:asm.v1")
+        Return document.SelectNodes("/configuration/runtime/asm:assemblyBinding/asm:dependentAssembly/asm:bindingRedirect", manager).Cast(Of Xml.XmlElement)().
+            Select(Function(redirect) redirect.SelectSingleNode("../asm:assemblyIdentity/@name", manager).Value & " " & redirect.GetAttribute("oldVersion") & " " & redirect.GetAttribute("newVersion")).ToArray()
+    End Function
 
     Private Shared Function WithParameters(ByVal ParamArray namesAndValues As String()) As Installer
         Dim installer As New Installer()
