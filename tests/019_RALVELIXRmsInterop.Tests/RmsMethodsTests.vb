@@ -16,9 +16,12 @@ Public Class RmsMethodsTests
 
     <Fact>
     Public Sub DecompressOfTextThatIsNotCompressedFailsInTheWrapper()
-        Dim fault As TargetInvocationException = Assert.Throws(Of TargetInvocationException)(Function() RmsMethods.Decompress("not compressed"))
-        Assert.IsType(Of ComWrapperException)(fault.InnerException)
-        Assert.Equal("The text is not valid compressed data.", fault.InnerException.Message)
+        ' Text that isn't Base64, and Base64 text ("not compressed") that isn't compressed data.
+        For Each badText In {"not compressed", "bm90IGNvbXByZXNzZWQ="}
+            Dim fault As TargetInvocationException = Assert.Throws(Of TargetInvocationException)(Function() RmsMethods.Decompress(badText))
+            Assert.IsType(Of ComWrapperException)(fault.InnerException)
+            Assert.Equal("The text is not valid compressed data.", fault.InnerException.Message)
+        Next
     End Sub
 
     ''' <summary>

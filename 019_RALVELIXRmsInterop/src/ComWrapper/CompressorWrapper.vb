@@ -35,6 +35,8 @@ Namespace ComWrapper
         Throw New ComWrapperException(My.Resources.CompressedDataIsInvalidMessage, ex)
       Catch ex As InvalidDataException
         Throw New ComWrapperException(My.Resources.CompressedDataIsInvalidMessage, ex)
+      Catch ex As IOException
+        Throw New ComWrapperException(My.Resources.CompressedDataIsInvalidMessage, ex)
       End Try
     End Function
 
