@@ -7,7 +7,7 @@ Partial Public Class Jobs
 
     ''' <summary>
     ''' The "RMS" gateway on the store database: lists customers and items, creates an item with an
-    ''' alias and a supplier, edits it, shows a concurrent edit refused, and deletes it.
+    ''' alias and a supplier, edits it, shows a concurrent edit refused, and deletes them.
     ''' </summary>
     Public Shared Sub Job_RmsGateway()
         Dim code As String = "EX" & DateTime.Now.ToString("HHmmss")
@@ -59,6 +59,7 @@ Partial Public Class Jobs
             Next
             For Each entry As ISupplierListEntry In item.Suppliers.ToList()
                 data.DeleteEntity(entry)
+                data.DeleteEntity(entry.Supplier)
             Next
             data.DeleteEntity(item)
             data.CommitChanges()
