@@ -5,6 +5,8 @@ Public Module Program
     <STAThread()>
     Public Sub Main(ByVal args As String())
         Application.EnableVisualStyles()
+        ' As .NET's default does, an exception that escapes an event handler is shown and the program goes on.
+        AddHandler Application.ThreadException, Sub(sender, e) MessageBox.Show(e.Exception.Message, "RALVELIX example")
         ' The host's setup part: its registry values (pictures and logo folders) that the editors read.
         Dim pictures = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Pictures")
         IO.Directory.CreateDirectory(pictures)
