@@ -378,6 +378,15 @@ End Sub
     Private m_Company As String
 
     ''' <summary>
+    ''' The company under the name that the shared customer columns bind, as ReadOnlyCustomer has it.
+    ''' </summary>
+    Public Overridable ReadOnly Property Company() As String
+        Get
+            Return Me.CompanyName
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Gets or sets the country that contains the customers mailing address.
     ''' </summary>
     Public Overridable Property Country() As String Implements IShippable.Country

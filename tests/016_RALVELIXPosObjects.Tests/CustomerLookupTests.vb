@@ -71,27 +71,33 @@ Public Class CustomerLookupTests
         Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [ShipTo] WHERE [Name] = 'Deleted016'")))
     End Sub
 
-    ''' <summary>The find form lists a found customer's email address.</summary>
+    ''' <summary>The lookup lists a customer's company; the find form lists its company and email address.</summary>
     <Fact>
-    Public Sub FoundCustomerShowsItsEmailAddress()
+    Public Sub ListedAndFoundCustomerShowsItsCompanyAndEmailAddress()
         StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16EM'")
-        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [EmailAddress]) VALUES ('T16EM', 'Tester016EM', 'em016@example.com')")
-        Dim shown As Object = Nothing
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [Company], [EmailAddress]) VALUES ('T16EM', 'Tester016EM', 'Acme016EM', 'em016@example.com')")
+        Dim shown As New List(Of Object)
         Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
-            driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f) UiDriver.Click(f, "FindButton")) _
+            driver.When(Of EditableObjectLookupForm)(AddressOf Ready, Sub(f)
+                                                                         shown.Add(UiDriver.Find(Of DataGridView)(f, "lookupDataGridView").Rows.Cast(Of DataGridViewRow)().
+                                                                             Single(Function(r) Equals(r.Cells("dgvtbcAccountNumber").Value, "T16EM")).Cells("dgvtbcCompany").Value)
+                                                                         UiDriver.Click(f, "FindButton")
+                                                                     End Sub) _
                 .When(Of FindForm)(Sub(f)
                                       UiDriver.Find(Of CheckedListBox)(f, "clbFields").SetItemChecked(1, True)
                                       UiDriver.Find(Of ComboBox)(f, "cmbSearch").Text = "Tester016EM"
                                       UiDriver.Click(f, "btnFindNow")
-                                      shown = UiDriver.Find(Of DataGridView)(f, "rdgvResults").Rows(0).Cells("dtvtbcEmail").Value
+                                      Dim row As DataGridViewRow = UiDriver.Find(Of DataGridView)(f, "rdgvResults").Rows(0)
+                                      shown.Add(row.Cells("dgvtbcCompany").Value)
+                                      shown.Add(row.Cells("dtvtbcEmail").Value)
                                       UiDriver.Click(f, "btnCancel")
                                   End Sub) _
                 .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
             driver.Run(Sub() process.LookupObjects(Modes))
         End Using
         StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16EM'")
-        Assert.Equal("em016@example.com", shown)
+        Assert.Equal(New Object() {"Acme016EM", "Acme016EM", "em016@example.com"}, shown)
     End Sub
 
     ''' <summary>
