@@ -44,4 +44,46 @@ Public Class ReasonCodeLookupTests
         Assert.Equal("Tester016 reason", StoreDatabase.Execute("SELECT [Description] FROM [ReasonCode] WHERE [Code] = 'T16NS2'"))
     End Sub
 
+    ''' <summary>
+    ''' Every type in the list can be chosen; the chosen one is saved and shown again when the code
+    ''' is reopened.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryTypeCanBeChosenSavedAndShownAgain()
+        StoreDatabase.Execute("DELETE FROM [ReasonCode] WHERE [Code] = 'T16TYPE'")
+        Dim snapped As New List(Of String)
+        Dim chosen As New List(Of ReasonCodeType)
+        Dim shown As String = Nothing
+        Using process As New ReasonCodeLookupProcessController(ConnectionManager.PrimaryConnection)
+            process.ReasonCodeStyles = ReasonCodeStyles.All
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "btnNew").Enabled, Sub(f) UiDriver.Click(f, "btnNew")) _
+                .When(Of ReasonCodePropertiesForm)(Sub(f)
+                                                      Dim types As ComboBox = UiDriver.Find(Of ComboBox)(f, "cmbType")
+                                                      ' From the new code's type (item 2) round to Inventory Manual Adjustment (item 1).
+                                                      For index As Integer = 2 To types.Items.Count + 1
+                                                          Dim wanted As Integer = index Mod types.Items.Count
+                                                          types.SelectedIndex = wanted
+                                                          If types.SelectedIndex <> wanted Then snapped.Add(CStr(types.Items(wanted)))
+                                                          chosen.Add(f.ReasonCode.Type)
+                                                      Next
+                                                      EnterCode("T16TYPE")(f)
+                                                  End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f)
+                                                       f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of ReasonCode)().Single(Function(r) r.Code = "T16TYPE"))
+                                                       UiDriver.Click(f, "btnProperties")
+                                                   End Sub) _
+                .When(Of ReasonCodePropertiesForm)(Sub(f)
+                                                      shown = UiDriver.Find(Of ComboBox)(f, "cmbType").Text
+                                                      UiDriver.Click(f, "btnCancel")
+                                                  End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(LookupProcessModes.Editable))
+        End Using
+        Assert.Empty(snapped)
+        Assert.Equal(chosen.Count, chosen.Distinct().Count())
+        Assert.Equal(ReasonCodeType.InventoryManualAdjustment, CType(StoreDatabase.Execute("SELECT [Type] FROM [ReasonCode] WHERE [Code] = 'T16TYPE'"), ReasonCodeType))
+        Assert.Equal(StoreDatabase.Text("ManualAdjustmentReasonCode"), shown)
+    End Sub
+
 End Class
