@@ -128,6 +128,8 @@ Public Class DepartmentAndCategoryPropertiesForm
                 ' the row in place.
                 Me.OnDeletingCategory(e2)
 
+                If e2.Cancel Then Return
+
                 Me.bsCategories.Remove(selectedCategory)
 
             Else
@@ -139,6 +141,8 @@ Public Class DepartmentAndCategoryPropertiesForm
                 Dim e2 As New ValidationEventArgs(Of Department)(selectedDepartment)
 
                 Me.OnDeletingDepartment(e2)
+
+                If e2.Cancel Then Return
 
                 Me.bsDepartments.Remove(selectedDepartment)
 
@@ -267,9 +271,10 @@ Public Class DepartmentAndCategoryPropertiesForm
 
     End Sub
 
-    Private Sub DataGridView_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles rdgvDepartments.GotFocus, rdgvCategories.GotFocus
+    Private Sub DataGridView_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles rdgvDepartments.GotFocus, rdgvCategories.GotFocus, rdgvDepartments.MouseDown, rdgvCategories.MouseDown
 
-        ' Remembers the grid that Delete and Properties will act on.
+        ' Remembers the grid that Delete and Properties will act on. A click counts too, because
+        ' Mono raises no GotFocus for a grid clicked after a modal dialog has closed.
         Me.m_SelectedDataGridView = DirectCast(sender, System.Windows.Forms.DataGridView)
 
     End Sub

@@ -1482,6 +1482,13 @@ Namespace RALVELIX.Data
                 Return ActiveList(index)
             End Get
             Set(ByVal value As T)
+                ' A sorted or filtered view replaces the item in the source too, as Remove does, so
+                ' the next sort or filter keeps the new item.
+                If IsModified Then
+                    _InitiatedLocally = True
+                    OriginalList(OriginalList.IndexOf(ActiveList(index))) = value
+                    _InitiatedLocally = False
+                End If
                 ActiveList(index) = value
             End Set
 
