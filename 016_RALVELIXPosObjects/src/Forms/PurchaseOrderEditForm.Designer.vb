@@ -555,6 +555,7 @@ Partial Class PurchaseOrderEditForm
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         TableLayoutPanel1.SetColumnSpan(Me.txtTitle, 4)
+        Me.txtTitle.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.bsPurchaseOrder, "PoTitle", True))
         Me.txtTitle.Location = New System.Drawing.Point(6, 59)
         Me.txtTitle.MaxLength = 50
         Me.txtTitle.Name = "txtTitle"
