@@ -22,7 +22,7 @@ Partial Public Class Jobs
     ''' <summary>Reason codes listed and edited in ReasonCodePropertiesForm.</summary>
     Public Shared Sub Job_RmsReasonCodeEditor()
         Using editor As New ReasonCodeEditor(ConnectionManager.PrimaryConnection)
-            RmsShowSelection(editor.LookupEntities(LookupOptions.All).Select(Function(r) r.Code))
+            RmsShowSelection(editor.LookupEntities(LookupOptions.All, Nothing, Nothing, ReasonCodeTypes.Any).Select(Function(r) r.Code))
         End Using
     End Sub
 

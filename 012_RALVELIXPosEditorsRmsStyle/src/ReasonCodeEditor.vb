@@ -295,9 +295,10 @@ Public Class ReasonCodeEditor
     Protected Overridable Sub OnValidatingReasonCode(ByVal e As ValidateEntityEventArgs(Of Pos.Entities.IReasonCode))
         If e Is Nothing Then ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(ValidateEntityEventArgs(Of Pos.Entities.IReasonCode)))
         With e
-            ' The query compares against every stored reason code, so any stored match on Code
-            ' fails validation.
-            If (EditorDataContext.RetrieveDataLayer(Of Pos.Entities.IReasonCode).Any(Function(ReasonCode) ReasonCode.Code = .Entity.Code)) Then
+            ' The query compares against every other stored reason code; the entity's own row
+            ' doesn't count.
+            Dim reasonCodeId As Integer = .Entity.Id
+            If (EditorDataContext.RetrieveDataLayer(Of Pos.Entities.IReasonCode).Any(Function(ReasonCode) ReasonCode.Code = .Entity.Code AndAlso ReasonCode.Id <> reasonCodeId)) Then
                 'The Code should be unique; end validation
                 Dim UserMessage As String = My.Resources.ReasonCodeMustBeUniqueError
                 ' The message is owned by the properties form so it appears over the open

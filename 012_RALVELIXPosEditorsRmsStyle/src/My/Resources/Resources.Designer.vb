@@ -1521,7 +1521,7 @@ Namespace My.Resources
         End Property
         
         '<summary>
-        '  Looks up a localized string similar to "Manual Adjustment".
+        '  Looks up a localized string similar to "Inventory Manual Adjustment".
         '</summary>
         Friend ReadOnly Property ReasonCode_ManualAdjustment() As String
             Get
@@ -1548,7 +1548,7 @@ Namespace My.Resources
         End Property
         
         '<summary>
-        '  Looks up a localized string similar to "Return to Main".
+        '  Looks up a localized string similar to "Return to Main Inventory".
         '</summary>
         Friend ReadOnly Property ReasonCode_ReturnToMain() As String
             Get
@@ -1557,7 +1557,7 @@ Namespace My.Resources
         End Property
         
         '<summary>
-        '  Looks up a localized string similar to "Return to Offline".
+        '  Looks up a localized string similar to "Return to Offline Inventory".
         '</summary>
         Friend ReadOnly Property ReasonCode_ReturnToOffline() As String
             Get
@@ -1575,7 +1575,7 @@ Namespace My.Resources
         End Property
         
         '<summary>
-        '  Looks up a localized string similar to "Transfer Main to Offline".
+        '  Looks up a localized string similar to "Inventory Transfer from Main to Offline".
         '</summary>
         Friend ReadOnly Property ReasonCode_TransferMainToOffline() As String
             Get
