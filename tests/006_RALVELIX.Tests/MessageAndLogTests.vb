@@ -28,6 +28,27 @@ Public Class MessageAndLogTests
     End Sub
 
     <Fact>
+    Public Sub MessageBoxWithAnOwnerIsATopLevelWindow()
+        Using owner As New Form With {.StartPosition = FormStartPosition.Manual, .Location = New Drawing.Point(400, 300), .Size = New Drawing.Size(200, 100)}
+            owner.Show()
+            Dim offset As Drawing.Point
+            DialogDriver.WhenShown(
+                Function(f) f.Text = "Owned caption",
+                Sub(box)
+                    Dim client As Drawing.Point = box.PointToScreen(Drawing.Point.Empty)
+                    offset = New Drawing.Point(client.X - box.Left, client.Y - box.Top)
+                    DialogDriver.Find(Of Button)(box, "button1").PerformClick()
+                End Sub)
+
+            RalvelixMessageBox.Show(owner, "Shown over its owner", "Owned caption", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+            ' A child window of the owner would lie the owner's position further on, clipped by it.
+            Assert.InRange(offset.X, 0, 50)
+            Assert.InRange(offset.Y, 0, 50)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LoggedExceptionIsWrittenToTheApplicationLog()
         Dim application As RalvelixApplicationInfo = RalvelixApplicationInfo.ExecutingApplicationInfo
         Dim marker As String = Guid.NewGuid().ToString()

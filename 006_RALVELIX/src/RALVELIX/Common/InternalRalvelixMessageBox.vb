@@ -569,8 +569,10 @@ Partial Friend NotInheritable Class InternalRalvelixMessageBox
             Dim cp As CreateParams = MyBase.CreateParams
 
             ' CreateParams is read when the window handle is created, so _OwnerHandle must already
-            ' be set by then. A zero handle leaves the framework's parent untouched.
-            If _OwnerHandle <> IntPtr.Zero Then
+            ' be set by then. A zero handle leaves the framework's parent untouched. Mono's X11
+            ' driver would make the box a child window clipped by its owner; there ShowDialog
+            ' takes the active form as the owner instead.
+            If _OwnerHandle <> IntPtr.Zero AndAlso Type.GetType("Mono.Runtime") Is Nothing Then
                 cp.Parent = _OwnerHandle
             End If
 
