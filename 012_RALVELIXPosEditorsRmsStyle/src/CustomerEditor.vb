@@ -441,8 +441,9 @@ Public Class CustomerEditor
         If String.Equals(e.ValidationKey, accountNumber, StringComparison.OrdinalIgnoreCase) Then
             Exit Sub
         End If
-        'IF RULE 1 PASSED THEN LOOKUP THE CUSTOMER TO MAKE SURE IT'S UNIQUE.
-        Dim isRepeated As Boolean = EditorDataContext.RetrieveDataLayer(Of ICustomer).Any(Function(customers) customers.AccountNumber = e.Entity.AccountNumber)
+        'IF RULE 1 PASSED THEN LOOKUP THE CUSTOMER TO MAKE SURE IT'S UNIQUE; ITS OWN ROW DOESN'T COUNT.
+        Dim customerId As Integer = e.Entity.Id
+        Dim isRepeated As Boolean = EditorDataContext.RetrieveDataLayer(Of ICustomer).Any(Function(customers) customers.AccountNumber = e.Entity.AccountNumber AndAlso customers.Id <> customerId)
         If Not isRepeated Then Return
         RalvelixMessageBox.Show(My.Resources.AccountNumberMustBeUniqueMessage, My.Resources.AccountNumberPromptTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         e.Cancel = True

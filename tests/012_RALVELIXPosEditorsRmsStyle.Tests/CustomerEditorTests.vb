@@ -5,7 +5,7 @@ Imports RALVELIX.Pos.Editors.RmsStyle
 Public Class CustomerEditorTests
 
     <Fact>
-    Public Sub NewCustomerGetsTheNextAccountNumberAndADuplicateNumberIsRefused()
+    Public Sub NewCustomerGetsTheNextAccountNumberIsEditedAgainAndADuplicateNumberIsRefused()
         Dim lastName As String = "T012" & DateTime.Now.ToString("HHmmssfff")
         Dim nextNumber As Integer = CInt(StoreDatabase.Execute("SELECT [NextAutoAccountNumber] FROM [Configuration] WHERE [ID] = 1"))
         Dim messages As New List(Of String)
@@ -19,9 +19,17 @@ Public Class CustomerEditorTests
                                                          UiDriver.Click(f, "btnOk")
                                                      End Sub) _
                     .Answer("Yes", messages) _
+                    .When(Of EntityLookupForm)(Sub(f)
+                                                   generated = CStr(StoreDatabase.Execute("SELECT [AccountNumber] FROM [Customer] WHERE [LastName] = @p0", lastName))
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of CustomerSubset)).First(Function(c) c.AccountNumber = generated))
+                                                   UiDriver.Click(f, "PropertiesButton")
+                                               End Sub) _
+                    .When(Of CustomerPropertiesForm)(Sub(f)
+                                                         UiDriver.SetText(f, "txtCompany", "Edited 012")
+                                                         UiDriver.Click(f, "btnOk")
+                                                     End Sub) _
                     .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "NewButton")) _
                     .When(Of CustomerPropertiesForm)(Sub(f)
-                                                         generated = CStr(StoreDatabase.Execute("SELECT [AccountNumber] FROM [Customer] WHERE [LastName] = @p0", lastName))
                                                          UiDriver.SetText(f, "txtAccountNumber", generated)
                                                          UiDriver.SetText(f, "txtLastName", lastName)
                                                          UiDriver.Click(f, "btnOk")
@@ -35,6 +43,7 @@ Public Class CustomerEditorTests
             Assert.Matches("^\d{7}$", generated)
             Assert.True(CInt(generated) > nextNumber)
             Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [Customer] WHERE [LastName] = @p0", lastName)))
+            Assert.Equal("Edited 012", StoreDatabase.Execute("SELECT [Company] FROM [Customer] WHERE [LastName] = @p0", lastName))
         Finally
             StoreDatabase.Execute("DELETE FROM [Customer] WHERE [LastName] = @p0", lastName)
         End Try
