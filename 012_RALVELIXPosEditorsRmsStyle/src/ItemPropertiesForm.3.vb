@@ -241,9 +241,12 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
                 li = TryCast(Me.bsSupplierEntries.Item(i), ISupplierListEntry)
                 If li Is Nothing Then Continue For
                 ' One entry per supplier, matched on Supplier.Id. A second entry for the same
-                ' supplier is refused with a message.
+                ' supplier is refused with a message and unlinked from the item and the supplier,
+                ' which would otherwise save it.
                 If li.Supplier.Id = ea.Selection.Supplier.Id Then
                     RalvelixMessageBox.Show(My.Resources.SupplierSetForItemMessage, My.Resources.AddSupplierPromptTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ea.Selection.Item = Nothing
+                    ea.Selection.Supplier = Nothing
                     Return
                 End If
             Next
