@@ -20,6 +20,9 @@ Public Class RalvelixTextBox
     Private _ReplaceEmptyStringWithZero As Boolean
     Private _TextBoxStyle As RalvelixTextBoxStyle
     Private _UseFixedDecimal As Boolean
+    ' Set while TextChanged is raised, when a binding that updates its source on every change
+    ' writes the text being typed.
+    Private _TextChanging As Boolean
 
 #End Region
 
@@ -66,16 +69,37 @@ Public Class RalvelixTextBox
             Select Case e.Action
                 Case CollectionChangeAction.Add
                     AddHandler dataBinding.Format, AddressOf TextBinding_Format
+                    AddHandler dataBinding.Parse, AddressOf TextBinding_Parse
                 Case CollectionChangeAction.Remove
                     RemoveHandler dataBinding.Format, AddressOf TextBinding_Format
+                    RemoveHandler dataBinding.Parse, AddressOf TextBinding_Parse
             End Select
         End If
     End Sub
 
     Private Sub TextBinding_Format(ByVal sender As Object, ByVal e As ConvertEventArgs)
-        ' Only conversions to String are reformatted; values written back to the source are not
-        ' touched here.
-        If e.DesiredType Is GetType(String) Then e.Value = FormatData(e.Value)
+        ' Only conversions to String are reformatted. The source's change that the text being
+        ' typed made leaves that text as it is, caret included.
+        If e.DesiredType Is GetType(String) Then e.Value = If(_TextChanging, Text, FormatData(e.Value))
+    End Sub
+
+    ''' <summary>
+    ''' Reads the text back as the number that FormatData shows, currency symbol and separators
+    ''' included. Text that is no number yet while it is typed leaves the source's value as it is.
+    ''' </summary>
+    Private Sub TextBinding_Parse(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        Dim text As String = TryCast(e.Value, String)
+        Dim code As TypeCode = Type.GetTypeCode(e.DesiredType)
+        If text Is Nothing OrElse code < TypeCode.SByte OrElse code > TypeCode.Decimal Then Return
+        If TextBoxStyle = RalvelixTextBoxStyle.Percentage Then text = text.Replace(CurrentFormat.PercentSymbol, String.Empty)
+        Dim number As Decimal
+        If Decimal.TryParse(text, NumberStyles.Any, CurrentFormat, number) Then
+            e.Value = System.Convert.ChangeType(number, e.DesiredType, CurrentFormat)
+        ElseIf _TextChanging Then
+            Dim dataBinding As Binding = DirectCast(sender, Binding)
+            Dim current As Object = dataBinding.BindingManagerBase.Current
+            e.Value = TypeDescriptor.GetProperties(current).Find(dataBinding.BindingMemberInfo.BindingField, True).GetValue(current)
+        End If
     End Sub
 
 #End Region
@@ -283,6 +307,15 @@ Public Class RalvelixTextBox
         If e Is Nothing Then e = EventArgs.Empty
 
         RaiseEvent UseFixedDecimalChanged(Me, e)
+    End Sub
+
+    Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+        _TextChanging = True
+        Try
+            MyBase.OnTextChanged(e)
+        Finally
+            _TextChanging = False
+        End Try
     End Sub
 
     Protected Overrides Sub OnValidating(ByVal e As CancelEventArgs)

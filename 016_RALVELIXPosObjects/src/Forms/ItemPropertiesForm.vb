@@ -215,32 +215,6 @@ Partial Public Class ItemPropertiesForm
         For Each itemTypeName As String In New String() {"Standard", "Serialized", "Kit", "Gasoline", "Weighted", "Voucher", "NonInventory"}
             cmbItemType.Items.Add(My.Resources.ResourceManager.GetString(itemTypeName, My.Resources.Culture))
         Next
-        AddNumberParsing(Me)
-    End Sub
-
-    ''' <summary>
-    ''' The bound amounts are shown with their currency format ("C2"); reading them back accepts
-    ''' that format too, as not every runtime's binding parses currency text by itself.
-    ''' </summary>
-    Private Sub AddNumberParsing(ByVal parent As Control)
-        For Each child As Control In parent.Controls
-            For Each binding As Binding In child.DataBindings
-                AddHandler binding.Parse, AddressOf Binding_Parse
-            Next
-            AddNumberParsing(child)
-        Next
-    End Sub
-
-    Private Shared Sub Binding_Parse(ByVal sender As Object, ByVal e As ConvertEventArgs)
-        Dim text As String = TryCast(e.Value, String)
-        If text Is Nothing Then Return
-        Dim amount As Decimal
-        Dim number As Double
-        If e.DesiredType Is GetType(Decimal) AndAlso Decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, amount) Then
-            e.Value = amount
-        ElseIf e.DesiredType Is GetType(Double) AndAlso Double.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, number) Then
-            e.Value = number
-        End If
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
