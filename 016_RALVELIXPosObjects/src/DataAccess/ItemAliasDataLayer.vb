@@ -75,14 +75,8 @@ Namespace DataAccess
     ''' <CreatedDate date="16-01-2009"/>
     ''' <ModifiedHistory date="16-01-2009">Created.</ModifiedHistory>
     Public Function BusinessObjectExists(ByVal [alias] As String) As Boolean
-      Dim item As ItemAlias
       ' GetItemID yields 0 when no alias matches exactly.
-      item = GetSingle(GetItemID([alias]))
-      If item Is Nothing Then
-        Return False
-      Else
-        Return True
-      End If
+      Return GetItemID([alias]) <> 0
     End Function
 
     ''' <summary>

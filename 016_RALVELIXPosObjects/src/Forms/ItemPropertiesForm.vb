@@ -205,7 +205,7 @@ Partial Public Class ItemPropertiesForm
         MyBase.New()
         InitializeComponent()
 
-        ' The alias grid follows bsItem, so its edits are applied or undone with the item.
+        ' The alias grid lists the item's own aliases, so its edits are applied or undone with the item.
         ChildBindingSources.Add(bsAliases)
 
         ' Both combos list their entries in enumeration order: the index is the value.
@@ -397,6 +397,7 @@ Partial Public Class ItemPropertiesForm
         End If
         bsSubstitutes.DataSource = substituteItems
         bsSuppliers.DataSource = m_SupplierList
+        bsAliases.DataSource = Item.Aliases
         UpdateEntryCount(bsAliases, lblAliasEntries, btnDeleteAlias)
         UpdateEntryCount(bsSubstitutes, lblSubstitutionEntries, btnDeleteSubstituation)
         UpdateEntryCount(bsSuppliers, lblSupplierListEntries, btnDeleteSupplier, btnMakePrimarySupplier)
