@@ -1109,9 +1109,7 @@ Partial Public Class ItemPropertiesForm
         dgvPricingTable.Enabled = rdoQuantityPricing.Checked
         chkDiscountOddItems.Enabled = rdoQuantityPricing.Checked
 
-        For Each control As Control In grpCommissionSchedule.Controls
-            control.Enabled = rdoCommissionBySchedule.Checked
-        Next
+        grpCommissionSchedule.Enabled = rdoCommissionBySchedule.Checked
 
         If Item Is Nothing Then Return
         btnLookupCategory.Enabled = Item.DepartmentId <> 0
