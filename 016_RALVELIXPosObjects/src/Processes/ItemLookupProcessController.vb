@@ -694,7 +694,8 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
 
     ''' <summary>
     ''' Same rule as for substitutes: entries with ItemId 0 take e.Owner.ID and keep their Id and
-    ''' SupplierId. For example, (3, 0, 9) with owner 15 becomes (3, 15, 9).
+    ''' SupplierId. For example, (3, 0, 9) with owner 15 becomes (3, 15, 9). The values typed on
+    ''' the entry go with it.
     ''' </summary>
     Protected Overridable Sub OnSavingSupplierList(e As SavingSupplierItemEventArgs)
         If e Is Nothing Then
@@ -703,7 +704,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         Dim newSubSet As New Collection(Of SupplierListItem)
         For Each supplierEntry As SupplierListItem In e.Item
             If supplierEntry.ItemId = 0 Then
-                newSubSet.Add(New SupplierListItem(supplierEntry.Id, e.Owner.ID, supplierEntry.SupplierId))
+                newSubSet.Add(New SupplierListItem(supplierEntry.Id, e.Owner.ID, supplierEntry.SupplierId) With {.Cost = supplierEntry.Cost, .MasterPackQuantity = supplierEntry.MasterPackQuantity, .MinimumOrder = supplierEntry.MinimumOrder, .ReorderNumber = supplierEntry.ReorderNumber, .TaxRate = supplierEntry.TaxRate})
             Else
                 newSubSet.Add(supplierEntry)
             End If
