@@ -69,9 +69,14 @@ Public Class ItemTests
         Return row.ToString()
     End Function
 
+    ''' <summary>
+    ''' A new item keeps the price and cost typed key by key and the values typed on its supplier
+    ''' row.
+    ''' </summary>
     <Fact>
     Public Sub ItemLookupListsAddsEditsCopiesAndDeletesItems()
         NewItem("X", inactive:=True)
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Supplies")
         Dim listed As List(Of String) = Nothing
         Dim listedWithInactive As List(Of String) = Nothing
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
@@ -84,6 +89,15 @@ Public Class ItemTests
                 .When(Of ItemPropertiesForm)(Sub(f)
                                                  Type(f, "txtItemLookupCode", m_Prefix & "A")
                                                  Type(f, "txtDescription", "Added")
+                                                 TypeKeys(f, "atbGeneralPrice", "12.50")
+                                                 TypeKeys(f, "atbGeneralCost", "7.25")
+                                                 Press(f, "btnAddSupplier")
+                                             End Sub)
+            Pick(driver, m_Prefix & " Supplies") _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 Dim row As DataGridViewRow = Show(Of DataGridView)(f, "dgvSupplierList").Rows(0)
+                                                 row.Cells("dgvtbcMinOrder").Value = 5.0
+                                                 row.Cells("dgvtbcCost").Value = 3.75D
                                                  UiDriver.Click(f, "btnOk")
                                              End Sub) _
                 .When(Of EditableObjectLookupForm)(Function(f) f.CurrentSelection IsNot Nothing, Sub(f) UiDriver.Click(f, "btnProperties")) _
@@ -112,6 +126,10 @@ Public Class ItemTests
         Assert.DoesNotContain(m_Prefix & "X", listed)
         Assert.Contains(m_Prefix & "X", listedWithInactive)
         Assert.Equal("Edited", Scalar("Description", "A"))
+        Assert.Equal(12.5D, CDec(Scalar("Price", "A")))
+        Assert.Equal(7.25D, CDec(Scalar("Cost", "A")))
+        Assert.Equal(5.0, CDbl(StoreDatabase.Execute("SELECT [MinimumOrder] FROM [SupplierList] WHERE [ItemID] = @p0", Scalar("ID", "A"))))
+        Assert.Equal(3.75D, CDec(StoreDatabase.Execute("SELECT [Cost] FROM [SupplierList] WHERE [ItemID] = @p0", Scalar("ID", "A"))))
         Assert.Null(Scalar("ID", "C"))
     End Sub
 
@@ -133,6 +151,15 @@ Public Class ItemTests
     Private Shared Sub Type(ByVal form As Control, ByVal name As String, ByVal text As String)
         Show(Of Control)(form, name)
         UiDriver.SetText(form, name, text)
+    End Sub
+
+    ''' <summary>Types into a box one key at a time at the caret, after selecting its text as tabbing in does.</summary>
+    Friend Shared Sub TypeKeys(ByVal form As Control, ByVal name As String, ByVal text As String)
+        Dim box As TextBox = Show(Of TextBox)(form, name)
+        box.SelectAll()
+        For Each key As Char In text
+            box.SelectedText = key
+        Next
     End Sub
 
     ''' <summary>
@@ -185,6 +212,8 @@ Public Class ItemTests
         StoreDatabase.Execute("INSERT INTO [Department] ([Code], [Name]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Dept")
         StoreDatabase.Execute("INSERT INTO [ItemMessage] ([Title], [Message]) VALUES (@p0, @p1)", m_Prefix & "MSG", "Check the ID")
         Dim serials As List(Of String) = Nothing
+        Dim aliases As List(Of String) = Nothing
+        Dim scheduleEnabled As Boolean
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
             Dim driver As New UiDriver()
             driver.When(Of ItemPropertiesForm)(Sub(f)
@@ -196,6 +225,7 @@ Public Class ItemTests
                                                    Check(f, "rdoSpecificPeriod")
                                                    Show(Of DateTimePicker)(f, "dtpStartDate").Checked = True
                                                    Check(f, "rdoCommissionBySchedule")
+                                                   scheduleEnabled = UiDriver.Find(Of GroupBox)(f, "grpCommissionSchedule").Enabled
                                                    Type(f, "atbCommissionPercentOfSale", "5")
                                                    Check(f, "rdo2SerialNumbers")
                                                    Check(f, "chkBlockSales")
@@ -210,7 +240,10 @@ Public Class ItemTests
                                            Type(f, "txtAlias", m_Prefix & "AL")
                                            UiDriver.Click(f, "btnOk")
                                        End Sub) _
-                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnLookupParentItem"))
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 aliases = UiDriver.Find(Of DataGridView)(f, "dgvAliases").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                                                 Press(f, "btnLookupParentItem")
+                                             End Sub)
             Pick(driver, m_Prefix & "P") _
                 .When(Of ItemPropertiesForm)(Sub(f)
                                                  Type(f, "atbChildQuantity", "2")
@@ -243,6 +276,8 @@ Public Class ItemTests
         End Using
         Dim id As Object = Scalar("ID", "M")
         Assert.Equal({"SN2"}, serials)
+        Assert.Equal({m_Prefix & "AL"}, aliases)
+        Assert.True(scheduleEnabled)
         Assert.Equal("Sub one", Scalar("SubDescription1", "M"))
         Assert.Equal(3, CInt(Scalar("BarcodeFormat", "M")))
         Assert.Equal(CInt(ItemType.Serialized), CInt(Scalar("ItemType", "M")))

@@ -6,7 +6,10 @@ Imports RALVELIX.PosObjects.Processes
 
 Public Class PropertiesFormTests
 
-    ''' <summary>The cashier lookup's Properties opens CashierPropertiesForm, and OK saves its edits.</summary>
+    ''' <summary>
+    ''' The cashier lookup's Properties opens CashierPropertiesForm, and OK saves its edits; an
+    ''' amount typed in cents shows as currency and is read back from that text.
+    ''' </summary>
     <Fact>
     Public Sub CashierPropertiesAreEditedFromTheLookup()
         StoreDatabase.Execute("DELETE FROM [Cashier] WHERE [Number] = 'T16CP'")
@@ -22,18 +25,20 @@ Public Class PropertiesFormTests
                                                    UiDriver.SetText(f, "txtName", "Edited016")
                                                    UiDriver.Find(Of ComboBox)(f, "cmbCashDrawer").SelectedIndex = 2
                                                    UiDriver.Find(Of ComboBox)(f, "cmbSecuirtyLevel").SelectedIndex = 5
+                                                   ItemTests.TypeKeys(f, "rtxtFloorLimit", "2500")
                                                    UiDriver.Click(f, "btnOk")
                                                End Sub) _
                 .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
             driver.Run(Sub() process.LookupObjects(LookupProcessModes.Editable Or LookupProcessModes.DisableNew))
         End Using
         Using connection As IDbConnection = StoreDatabase.Connect(), command As IDbCommand = connection.CreateCommand()
-            command.CommandText = "SELECT [Name], [CashDrawerNumber], [SecurityLevel] FROM [Cashier] WHERE [Number] = 'T16CP'"
+            command.CommandText = "SELECT [Name], [CashDrawerNumber], [SecurityLevel], [FloorLimit] FROM [Cashier] WHERE [Number] = 'T16CP'"
             Using reader As IDataReader = command.ExecuteReader()
                 Assert.True(reader.Read())
                 Assert.Equal("Edited016", reader.GetString(0))
                 Assert.Equal(2, CInt(reader(1)))
                 Assert.Equal(5, CInt(reader(2)))
+                Assert.Equal(25D, CDec(reader(3)))
             End Using
         End Using
     End Sub
