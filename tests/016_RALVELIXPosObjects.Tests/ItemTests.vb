@@ -203,15 +203,19 @@ Public Class ItemTests
         If TypeOf button Is RadioButton Then DirectCast(button, RadioButton).Checked = True Else DirectCast(button, CheckBox).Checked = True
     End Sub
 
+    ''' <summary>
+    ''' Every tab's edits are saved on OK; an alias that another item has is refused first.
+    ''' </summary>
     <Fact>
     Public Sub ItemPropertiesFormSavesEveryTabOnOk()
         Dim item As Item = NewItem("M")
-        NewItem("P")
+        StoreDatabase.Execute("INSERT INTO [Alias] ([Alias], [ItemID]) VALUES (@p0, @p1)", m_Prefix & "PA", NewItem("P").ID)
         NewItem("S")
         StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Supplies")
         StoreDatabase.Execute("INSERT INTO [Department] ([Code], [Name]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Dept")
         StoreDatabase.Execute("INSERT INTO [ItemMessage] ([Title], [Message]) VALUES (@p0, @p1)", m_Prefix & "MSG", "Check the ID")
         Dim serials As List(Of String) = Nothing
+        Dim messages As New List(Of String)
         Dim aliases As List(Of String) = Nothing
         Dim scheduleEnabled As Boolean
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
@@ -236,6 +240,11 @@ Public Class ItemTests
                                                    table.Rows(0).Cells(1).Value = 2.25D
                                                    Press(f, "btnAddAlias")
                                                End Sub) _
+                .When(Of AddAliasForm)(Sub(f)
+                                           Type(f, "txtAlias", m_Prefix & "PA")
+                                           UiDriver.Click(f, "btnOk")
+                                       End Sub) _
+                .Answer("OK", messages) _
                 .When(Of AddAliasForm)(Sub(f)
                                            Type(f, "txtAlias", m_Prefix & "AL")
                                            UiDriver.Click(f, "btnOk")
@@ -276,6 +285,7 @@ Public Class ItemTests
         End Using
         Dim id As Object = Scalar("ID", "M")
         Assert.Equal({"SN2"}, serials)
+        Assert.Equal({New Resources.ResourceManager("Resources", GetType(Item).Assembly).GetString("AliasNotUniqueMessage")}, messages)
         Assert.Equal({m_Prefix & "AL"}, aliases)
         Assert.True(scheduleEnabled)
         Assert.Equal("Sub one", Scalar("SubDescription1", "M"))
