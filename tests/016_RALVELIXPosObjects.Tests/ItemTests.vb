@@ -204,7 +204,8 @@ Public Class ItemTests
     End Sub
 
     ''' <summary>
-    ''' Every tab's edits are saved on OK; an alias that another item has is refused first.
+    ''' Every tab's edits are saved on OK; an alias that another item has is refused first, and of
+    ''' two new aliases the one selected is deleted.
     ''' </summary>
     <Fact>
     Public Sub ItemPropertiesFormSavesEveryTabOnOk()
@@ -249,6 +250,17 @@ Public Class ItemTests
                                            Type(f, "txtAlias", m_Prefix & "AL")
                                            UiDriver.Click(f, "btnOk")
                                        End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnAddAlias")) _
+                .When(Of AddAliasForm)(Sub(f)
+                                           Type(f, "txtAlias", m_Prefix & "DX")
+                                           UiDriver.Click(f, "btnOk")
+                                       End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 Dim grid As DataGridView = UiDriver.Find(Of DataGridView)(f, "dgvAliases")
+                                                 grid.CurrentCell = grid.Rows(1).Cells(0)
+                                                 Press(f, "btnDeleteAlias")
+                                             End Sub) _
+                .Answer("Yes") _
                 .When(Of ItemPropertiesForm)(Sub(f)
                                                  aliases = UiDriver.Find(Of DataGridView)(f, "dgvAliases").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList()
                                                  Press(f, "btnLookupParentItem")

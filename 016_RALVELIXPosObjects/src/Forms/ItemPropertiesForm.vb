@@ -502,8 +502,8 @@ Partial Public Class ItemPropertiesForm
         Dim args As New ValidationEventArgs(Of ItemAlias)(selectedAlias)
         RaiseEvent DeletingAlias(Me, args)
         If args.Cancel Then Return
-        Item.Aliases.Remove(selectedAlias)
-        bsAliases.ResetBindings(False)
+        ' By position: two new aliases (both ID 0) are equal, so removing by value could take the other.
+        bsAliases.RemoveCurrent()
     End Sub
 
     ''' <summary>
