@@ -22,7 +22,7 @@ Public Class ItemTests
             StoreDatabase.Execute("DELETE FROM [" & table & "] WHERE [ItemID] IN (SELECT [ID] FROM [Item] WHERE [ItemLookupCode] LIKE @p0)", m_Prefix & "%")
         Next
         StoreDatabase.Execute("DELETE FROM [QuantityDiscount] WHERE [Description] LIKE @p0", m_Prefix & "%")
-        StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
+        StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] LIKE @p0", m_Prefix & "%")
         StoreDatabase.Execute("DELETE FROM [Department] WHERE [Code] = @p0", m_Prefix)
         StoreDatabase.Execute("DELETE FROM [ItemMessage] WHERE [Title] = @p0", m_Prefix & "MSG")
         StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] LIKE @p0", m_Prefix & "%")
@@ -71,12 +71,13 @@ Public Class ItemTests
 
     ''' <summary>
     ''' A new item keeps the price and cost typed key by key and the values typed on its supplier
-    ''' row.
+    ''' row; of two new supplier rows, Delete removes the selected one.
     ''' </summary>
     <Fact>
     Public Sub ItemLookupListsAddsEditsCopiesAndDeletesItems()
         NewItem("X", inactive:=True)
         StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix, m_Prefix & " Supplies")
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([Code], [SupplierName]) VALUES (@p0, @p1)", m_Prefix & "O", m_Prefix & " Other")
         Dim listed As List(Of String) = Nothing
         Dim listedWithInactive As List(Of String) = Nothing
         Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
@@ -94,6 +95,14 @@ Public Class ItemTests
                                                  Press(f, "btnAddSupplier")
                                              End Sub)
             Pick(driver, m_Prefix & " Supplies") _
+                .When(Of ItemPropertiesForm)(Sub(f) Press(f, "btnAddSupplier"))
+            Pick(driver, m_Prefix & " Other") _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 Dim grid As DataGridView = Show(Of DataGridView)(f, "dgvSupplierList")
+                                                 grid.CurrentCell = grid.Rows(1).Cells("dgvtbcMinOrder")
+                                                 Press(f, "btnDeleteSupplier")
+                                             End Sub) _
+                .Answer("Yes") _
                 .When(Of ItemPropertiesForm)(Sub(f)
                                                  Dim row As DataGridViewRow = Show(Of DataGridView)(f, "dgvSupplierList").Rows(0)
                                                  row.Cells("dgvtbcMinOrder").Value = 5.0
@@ -128,6 +137,7 @@ Public Class ItemTests
         Assert.Equal("Edited", Scalar("Description", "A"))
         Assert.Equal(12.5D, CDec(Scalar("Price", "A")))
         Assert.Equal(7.25D, CDec(Scalar("Cost", "A")))
+        Assert.Equal(StoreDatabase.Execute("SELECT [ID] FROM [Supplier] WHERE [Code] = @p0", m_Prefix), StoreDatabase.Execute("SELECT [SupplierID] FROM [SupplierList] WHERE [ItemID] = @p0", Scalar("ID", "A")))
         Assert.Equal(5.0, CDbl(StoreDatabase.Execute("SELECT [MinimumOrder] FROM [SupplierList] WHERE [ItemID] = @p0", Scalar("ID", "A"))))
         Assert.Equal(3.75D, CDec(StoreDatabase.Execute("SELECT [Cost] FROM [SupplierList] WHERE [ItemID] = @p0", Scalar("ID", "A"))))
         Assert.Null(Scalar("ID", "C"))

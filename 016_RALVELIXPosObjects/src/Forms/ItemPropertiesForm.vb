@@ -562,7 +562,8 @@ Partial Public Class ItemPropertiesForm
         Dim args As New ValidationEventArgs(Of SupplierListItem)(entry)
         RaiseEvent DeletingSupplier(Me, args)
         If args.Cancel Then Return
-        bsSuppliers.Remove(entry)
+        ' By position, as for aliases: new entries (both ID 0) are equal.
+        bsSuppliers.RemoveCurrent()
         If Item.PrimarySupplierId = entry.SupplierId Then
             Item.PrimarySupplierId = If(m_SupplierList.Count > 0, m_SupplierList(0).SupplierId, 0)
         End If
