@@ -771,7 +771,7 @@ Public Class Item
 
   Public Overridable ReadOnly Property ProfitMargin() As Nullable(Of Double)
     Get
-      If Me.Cost = 0 AndAlso Me.Price = 0 Then
+      If Me.Price = 0 Then
         Return Nothing
 
       ElseIf Me.Cost = 0 AndAlso Me.Price <> 0 Then
