@@ -143,6 +143,36 @@ Public Class ItemTests
         Assert.Null(Scalar("ID", "C"))
     End Sub
 
+    ''' <summary>
+    ''' The form is kept for the next item: closed on the Aliases tab, it shows the next item's
+    ''' own aliases.
+    ''' </summary>
+    <Fact>
+    Public Sub NextItemShowsItsOwnAliasesAfterClosingOnTheAliasesTab()
+        Dim first As Item = NewItem("V1")
+        Dim second As Item = NewItem("V2")
+        first.Aliases.Add(m_Prefix & "V1A")
+        second.Aliases.Add(m_Prefix & "V2A")
+        second.Aliases.Add(m_Prefix & "V2B")
+        Dim aliases As List(Of String) = Nothing
+        Using process As New ItemLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of ItemPropertiesForm)(Sub(f)
+                                                   Show(Of DataGridView)(f, "dgvAliases")
+                                                   UiDriver.Click(f, "btnCancel")
+                                               End Sub) _
+                .When(Of ItemPropertiesForm)(Sub(f)
+                                                 aliases = Show(Of DataGridView)(f, "dgvAliases").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).FormattedValue)).ToList()
+                                                 UiDriver.Click(f, "btnCancel")
+                                             End Sub)
+            driver.Run(Sub()
+                           process.EditItem(first)
+                           process.EditItem(second)
+                       End Sub)
+        End Using
+        Assert.Equal({m_Prefix & "V2A", m_Prefix & "V2B"}, aliases)
+    End Sub
+
     ''' <summary>Shows the tab of a control of the form, as a user does before using it.</summary>
     Private Shared Function Show(Of TControl As Control)(ByVal form As Control, ByVal name As String) As TControl
         Dim control As TControl = UiDriver.Find(Of TControl)(form, name)

@@ -205,9 +205,6 @@ Partial Public Class ItemPropertiesForm
         MyBase.New()
         InitializeComponent()
 
-        ' The alias grid lists the item's own aliases, so its edits are applied or undone with the item.
-        ChildBindingSources.Add(bsAliases)
-
         ' Both combos list their entries in enumeration order: the index is the value.
         For Each barcodeName As String In [Enum].GetNames(GetType(BarcodeType))
             cmbBarcode.Items.Add(My.Resources.ResourceManager.GetString(barcodeName, My.Resources.Culture))
