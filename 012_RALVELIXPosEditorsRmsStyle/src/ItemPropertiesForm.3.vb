@@ -368,8 +368,8 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
                 End If
                 Return
             End If
-            ' Only entries that are not new go into the deleted list. A new entry is simply
-            ' dropped from the binding source.
+            ' Only entries that are not new go into the deleted list. A new entry is dropped from
+            ' the binding source and, at the end, unlinked from the item and the supplier.
             If Not da.IsNew Then Me._DeletedSupplierEntries.Add(da)
             Me.bsSupplierEntries.Remove(da)
             ' Runs after the entry has left the list, so a removed primary is replaced by whatever
@@ -383,6 +383,11 @@ Partial Public Class ItemPropertiesForm : Inherits RalvelixForm
                 Else
                     Me._CachedPrimarySupplier = Nothing
                 End If
+            End If
+            ' As with a refused duplicate, a new entry left linked would still be saved.
+            If da.IsNew Then
+                da.Item = Nothing
+                da.Supplier = Nothing
             End If
 
         Finally

@@ -776,7 +776,7 @@ Partial Public Class ItemPropertiesForm
             Dim args As LookupListEventArgs(Of Integer, Entities.ISupplierListEntry) = _
                 New LookupListEventArgs(Of Integer, Entities.ISupplierListEntry) _
                 (Me.Item.Id)
-            ' As with serial numbers, new items and Nothing results leave the supplier list empty.
+            ' As with serial numbers, Nothing results leave the supplier list empty.
             ' The primary supplier check box is updated only after the list is bound.
             OnListingSuppliersForItem(args)
 
@@ -784,6 +784,9 @@ Partial Public Class ItemPropertiesForm
             If Not (args.Results Is Nothing) Then
                 suppliers.AddRange(args.Results)
             End If
+        Else
+            ' A new item lists the entries it already holds, such as those of a copied item.
+            suppliers.AddRange(Me.Item.Suppliers)
         End If
 
         ' Reset bindings on the bindingsource.

@@ -233,6 +233,82 @@ Public Class ItemEditorTests
     End Sub
 
     <Fact>
+    Public Sub ASupplierAddedAndDeletedBeforeOkIsNotSaved()
+        Dim code As String = "V012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Supplied 012', 2, 1)", code)
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([SupplierName], [Code]) VALUES (@p0, @p0)", code)
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                     UiDriver.Click(f, "PropertiesButton")
+                                                 End Sub) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSuppliers")
+                                                     UiDriver.Click(f, "btnAddSupplier")
+                                                     UiDriver.Click(f, "btnDeleteSupplier")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "OkButton").Enabled,
+                                               Sub(f)
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ISupplier)).First(Function(s) s.Code = code))
+                                                   UiDriver.Click(f, "OkButton")
+                                               End Sub) _
+                    .Answer("Yes") _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal(0, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [SupplierList] l JOIN [Supplier] s ON s.[ID] = l.[SupplierID] WHERE s.[Code] = @p0", code)))
+        Finally
+            StoreDatabase.Execute("DELETE l FROM [SupplierList] l JOIN [Supplier] s ON s.[ID] = l.[SupplierID] WHERE s.[Code] = @p0", code)
+            StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = @p0", code)
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] = @p0", code)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACopyListsTheCopiedSupplierEntryAndRefusesItAgain()
+        Dim code As String = "W012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Supplied 012', 2, 1)", code)
+        StoreDatabase.Execute("INSERT INTO [Supplier] ([SupplierName], [Code]) VALUES (@p0, @p0)", code)
+        StoreDatabase.Execute("INSERT INTO [SupplierList] ([ItemID], [SupplierID]) SELECT i.[ID], s.[ID] FROM [Item] i, [Supplier] s WHERE i.[ItemLookupCode] = @p0 AND s.[Code] = @p0", code)
+        Dim messages As New List(Of String)
+        Try
+            Using editor As New ItemEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf Ready,
+                                                 Sub(f)
+                                                     f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ItemSubset)).First(Function(i) i.ItemLookupCode = code))
+                                                     UiDriver.Click(f, "CopyButton")
+                                                 End Sub) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     UiDriver.SetText(f, "txtItemLookupCode", code & "C")
+                                                     UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSuppliers")
+                                                     Assert.Equal(1, UiDriver.Find(Of DataGridView)(f, "dgvSupplierList").Rows.Count)
+                                                     UiDriver.Click(f, "btnAddSupplier")
+                                                     UiDriver.Click(f, "btnOk")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "OkButton").Enabled,
+                                               Sub(f)
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ISupplier)).First(Function(s) s.Code = code))
+                                                   UiDriver.Click(f, "OkButton")
+                                               End Sub) _
+                    .Answer("Ok", messages) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal({"Supplier entry exists for item."}, messages.ToArray())
+            Assert.Equal(1, CInt(StoreDatabase.Execute("SELECT COUNT(*) FROM [SupplierList] l JOIN [Item] i ON i.[ID] = l.[ItemID] WHERE i.[ItemLookupCode] = @p0", code & "C")))
+        Finally
+            StoreDatabase.Execute("DELETE l FROM [SupplierList] l JOIN [Supplier] s ON s.[ID] = l.[SupplierID] WHERE s.[Code] = @p0", code)
+            StoreDatabase.Execute("DELETE FROM [Supplier] WHERE [Code] = @p0", code)
+            StoreDatabase.Execute("DELETE FROM [Item] WHERE [ItemLookupCode] IN (@p0, @p1)", code, code & "C")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ASupplierRefusedAsADuplicateIsNotSaved()
         Dim code As String = "U012" & DateTime.Now.ToString("HHmmssfff")
         StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Supplied 012', 2, 1)", code)
