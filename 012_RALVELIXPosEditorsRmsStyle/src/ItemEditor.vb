@@ -336,8 +336,15 @@ Public Class ItemEditor
 
             Case Else
 
-                ' Cancel path. A new item was never inserted into the context, so nothing in the
-                ' store can be reloaded; leaving here simply drops the edits.
+                ' Cancel path. New supplier entries were linked to the item and the supplier when
+                ' they were added, so they are unlinked first, or the next submit would save them.
+                For Each entry As ISupplierListEntry In item.Suppliers.Where(Function(s) s.IsNew).ToList()
+                    entry.Item = Nothing
+                    entry.Supplier = Nothing
+                Next
+
+                ' A new item was never inserted into the context, so nothing in the store can be
+                ' reloaded; leaving here simply drops the edits.
                 If item.IsNew Then Exit Sub
 
                 ' The loop runs from the last index down to zero because unsaved aliases are

@@ -233,7 +233,7 @@ Public Class ItemEditorTests
     End Sub
 
     <Fact>
-    Public Sub ASupplierAddedAndDeletedBeforeOkIsNotSaved()
+    Public Sub ASupplierAddedAndDeletedOrCancelledIsNotSaved()
         Dim code As String = "V012" & DateTime.Now.ToString("HHmmssfff")
         StoreDatabase.Execute("INSERT INTO [Item] ([ItemLookupCode], [Description], [Price], [Cost]) VALUES (@p0, 'Supplied 012', 2, 1)", code)
         StoreDatabase.Execute("INSERT INTO [Supplier] ([SupplierName], [Code]) VALUES (@p0, @p0)", code)
@@ -257,6 +257,19 @@ Public Class ItemEditorTests
                                                    UiDriver.Click(f, "OkButton")
                                                End Sub) _
                     .Answer("Yes") _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "PropertiesButton")) _
+                    .When(Of ItemPropertiesForm)(Sub(f)
+                                                     UiDriver.Find(Of TabControl)(f, "tcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpSuppliers")
+                                                     UiDriver.Click(f, "btnAddSupplier")
+                                                     UiDriver.Click(f, "btnCancel")
+                                                 End Sub) _
+                    .When(Of EntityLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "OkButton").Enabled,
+                                               Sub(f)
+                                                   f.SelectEntity(DirectCast(f.DataSource, IEnumerable(Of ISupplier)).First(Function(s) s.Code = code))
+                                                   UiDriver.Click(f, "OkButton")
+                                               End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "PropertiesButton")) _
+                    .When(Of ItemPropertiesForm)(Sub(f) UiDriver.Click(f, "btnOk")) _
                     .When(Of EntityLookupForm)(Sub(f) UiDriver.Click(f, "CloseButton"))
                 driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
             End Using
