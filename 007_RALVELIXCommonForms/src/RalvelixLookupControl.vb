@@ -75,6 +75,10 @@ Public Class RalvelixLookupControl
 
     OnListChanged(e)
 
+    ' The virtual grid reads its cells only when it paints, so a changed item shows once the grid
+    ' is painted again.
+    If e.ListChangedType = ListChangedType.ItemChanged Then LookupDataGridView.Invalidate()
+
     If e.ListChangedType = ListChangedType.ItemAdded OrElse _
         e.ListChangedType = ListChangedType.ItemDeleted OrElse _
         e.ListChangedType = ListChangedType.Reset Then

@@ -346,12 +346,14 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
         isNew = entity.IsNew
 
         ' Notifications are off while the edit dialog is open. Changes made during the edit do
-        ' not raise ListChanged on the grid's source until the dialog returns.
+        ' not raise ListChanged on the grid's source; the edited row is reset once the dialog
+        ' returns, so the grid shows it as saved, or as Cancel reloaded it.
         Me.EntityLookupDataSource.RaiseListChangedEvents = False
 
         EditEntity(entity, Me.EntityLookupForm)
 
         Me.EntityLookupDataSource.RaiseListChangedEvents = True
+        Me.EntityLookupDataSource.ResetItem(e.Selection)
 
         ' isNew is read before the edit. A row is added only when a new entity was saved
         ' (IsNew turned False), so a cancelled new entity never appears in the list.

@@ -84,4 +84,43 @@ Public Class CustomerEditorTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnEditedCustomerIsShownInTheListAsSavedWhenTheDialogReturns()
+        Dim account As String = "U012" & DateTime.Now.ToString("HHmmssfff")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [PhoneNumber]) VALUES (@p0, 'Before 012', '555-0100')", account)
+        Dim painted As String = Nothing
+        Dim shown As String = Nothing
+        Try
+            Using editor As New CustomerEditor(ConnectionManager.PrimaryConnection)
+                Dim driver As New UiDriver()
+                driver.When(Of EntityLookupForm)(AddressOf ItemEditorTests.Ready,
+                                                 Sub(f)
+                                                     Dim customers = DirectCast(f.DataSource, IList(Of CustomerSubset))
+                                                     Dim row As Integer = customers.IndexOf(customers.First(Function(c) c.AccountNumber = account))
+                                                     Dim grid As DataGridView = UiDriver.Find(Of DataGridView)(f, "LookupDataGridView")
+                                                     ' What the screen last got in the row's phone cell: a paint draws only inside its clip.
+                                                     AddHandler grid.CellPainting,
+                                                         Sub(sender, e)
+                                                             If e.RowIndex = row AndAlso e.ColumnIndex = grid.Columns("PhoneNumber").Index AndAlso e.ClipBounds.IntersectsWith(e.CellBounds) Then painted = CStr(e.FormattedValue)
+                                                         End Sub
+                                                     f.SelectEntity(customers(row))
+                                                     UiDriver.Click(f, "PropertiesButton")
+                                                 End Sub) _
+                    .When(Of CustomerPropertiesForm)(Sub(f)
+                                                         UiDriver.SetText(f, "txtPhoneNumber", "555-0199")
+                                                         UiDriver.Click(f, "btnOk")
+                                                     End Sub) _
+                    .When(Of EntityLookupForm)(Sub(f)
+                                                   shown = painted
+                                                   UiDriver.Click(f, "CloseButton")
+                                               End Sub)
+                driver.Run(Sub() editor.LookupEntities(LookupOptions.All))
+            End Using
+            Assert.Equal("555-0199", StoreDatabase.Execute("SELECT [PhoneNumber] FROM [Customer] WHERE [AccountNumber] = @p0", account))
+            Assert.Equal("555-0199", shown)
+        Finally
+            StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = @p0", account)
+        End Try
+    End Sub
+
 End Class
