@@ -56,9 +56,9 @@ namespace RALVELIX.RalvelixCollaborationServices
                 foreach (Type implementation in assembly.GetTypes())
                 {
                     // Matches by interface short name, ignoring case, so any interface named
-                    // IRalvelixCollaborator qualifies; abstract types or ones lacking a public
+                    // IRalvelixCollaborator qualifies; abstract types are skipped, and ones lacking a public
                     // parameterless constructor make CreateInstance throw.
-                    if (implementation.GetInterface(typeof(IRalvelixCollaborator).Name , true) == null)
+                    if (implementation.IsAbstract || implementation.GetInterface(typeof(IRalvelixCollaborator).Name , true) == null)
                     {
                         continue;
                     }

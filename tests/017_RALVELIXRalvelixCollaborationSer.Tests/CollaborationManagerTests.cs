@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using RALVELIX.RalvelixCollaborationServices;
 using Xunit;
 
@@ -25,8 +26,23 @@ namespace RALVELIX.RalvelixCollaborationServices.Tests
         }
     }
 
+    /// <summary>
+    /// A base that a program's collaborators share: abstract, so the scan passes it by.
+    /// </summary>
+    public abstract class GreetingCollaboratorBase : CollaboratorBase
+    {
+    }
+
     public class CollaborationManagerTests
     {
+        [Fact]
+        public void AnAbstractCollaboratorInAMarkedAssemblyIsSkipped()
+        {
+            CollaborationManager.RefreshLoadedCollaborators();
+
+            Assert.Equal(new[] { "Greeter" }, CollaborationManager.LoadedCollaborators.Select(collaborator => collaborator.Name));
+        }
+
         [Fact]
         public void FindsTheCollaboratorByNameAndRunsItsTask()
         {
