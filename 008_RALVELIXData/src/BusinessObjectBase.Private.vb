@@ -569,7 +569,7 @@ Public MustInherit Class BusinessObjectBase
 	''' <summary>
 	''' Returns <see cref="P:Csla.BusinessBase.EditLevel" />.
 	''' </summary>
-	Private ReadOnly Property System_Csla_Core_IEditableBusinessObject_EditLevel() As Integer Implements IEditableBusinessObject.EditLevel
+	Private ReadOnly Property IEditableBusinessObject_EditLevel() As Integer Implements IEditableBusinessObject.EditLevel
 
 		Get
 
