@@ -74,7 +74,7 @@ Public MustInherit Class ReadOnlyBusinessObjectBase(Of T As ReadOnlyBusinessObje
     ''' Creates a clone of the object.
     ''' </summary>
     ''' <returns>A clone of the object.</returns>
-    Private Function Clone1() As Object Implements System.ICloneable.Clone
+    Private Function ICloneable_Clone() As Object Implements System.ICloneable.Clone
         ' Routes ICloneable.Clone through the same CreateClone override as the typed Clone.
         Return Me.CreateClone()
     End Function

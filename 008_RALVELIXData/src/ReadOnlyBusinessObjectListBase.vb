@@ -52,7 +52,7 @@ Public Class ReadOnlyBusinessObjectListBase(Of T As ReadOnlyBusinessObjectListBa
     ''' <summary>
     ''' Routes ICloneable.Clone through the same CreateClone override as the typed Clone.
     ''' </summary>
-    Private Function Clone1() As Object Implements System.ICloneable.Clone
+    Private Function ICloneable_Clone() As Object Implements System.ICloneable.Clone
         Return Me.CreateClone()
     End Function
 

@@ -60,7 +60,7 @@ Friend Class RuleMethod(Of T, R As RuleArgs)
 
     End Function
 
-    Private Function CompareTo1(ByVal other As IRuleMethod) As Integer Implements System.IComparable(Of IRuleMethod).CompareTo
+    Private Function CompareTo(ByVal other As IRuleMethod) As Integer Implements System.IComparable(Of IRuleMethod).CompareTo
 
         Return Me.Priority.CompareTo(other.Priority)
 
@@ -178,7 +178,7 @@ Friend Class RuleMethod
 
     End Function
 
-    Private Function CompareTo1(ByVal other As IRuleMethod) As Integer Implements System.IComparable(Of IRuleMethod).CompareTo
+    Private Function CompareTo(ByVal other As IRuleMethod) As Integer Implements System.IComparable(Of IRuleMethod).CompareTo
 
         Return Me.Priority.CompareTo(other.Priority)
 
