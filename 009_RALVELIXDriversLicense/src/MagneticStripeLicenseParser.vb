@@ -147,8 +147,7 @@ Imports RALVELIX.Data
             Return EyeColor.Unknown
         End If
 
-        Dim data As String = input.ToUpper(My.Application.Culture)
-        Select Case data
+        Select Case input.ToUpper(My.Application.Culture)
             Case "BLU"
                 Return EyeColor.Blue
             Case "BRN", "BRO", "DBR"
@@ -309,12 +308,12 @@ Imports RALVELIX.Data
             _LicenseNumber = azResult.ToString()
         ElseIf _State = StateCode.IN Then
             Dim lic As String = matches.Groups("LicenseNumber").Value.Trim()
-            Dim azResult As New Text.StringBuilder
-            azResult.Append(lic.Substring(0, 3))
-            azResult.Append(ParseLetterFromNumber(lic.Substring(3, 2)))
-            azResult.Append(ParseLetterFromNumber(lic.Substring(5, 2)))
-            azResult.Append(lic.Substring(7, 4))
-            _LicenseNumber = azResult.ToString()
+            Dim inResult As New Text.StringBuilder
+            inResult.Append(lic.Substring(0, 3))
+            inResult.Append(ParseLetterFromNumber(lic.Substring(3, 2)))
+            inResult.Append(ParseLetterFromNumber(lic.Substring(5, 2)))
+            inResult.Append(lic.Substring(7, 4))
+            _LicenseNumber = inResult.ToString()
         Else
             _LicenseNumber = matches.Groups("LicenseNumber").Value.Trim()
         End If
