@@ -171,9 +171,7 @@ Public Partial Class LicenseParserControl
                ' Stored before the event is raised so handlers can read the License property.
                _License = license
 
-               Dim args As New DriversLicenseEventArgs(license)
-
-               OnLicenseParsed(args)
+               OnLicenseParsed(New DriversLicenseEventArgs(license))
            Catch ex As Exception
                ' This also catches exceptions thrown by LicenseParsed handlers, which then turn
                ' the result into an error and clear License.
