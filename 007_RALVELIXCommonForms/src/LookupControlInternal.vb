@@ -667,8 +667,7 @@ Partial Public Class LookupControlInternal
         Dim list As IList = Me.CurrencyManager.List
         If list Is Nothing Then Return
 
-        Dim contained As Boolean = list.Contains(selection)
-        If Not contained Then Return
+        If Not list.Contains(selection) Then Return
 
         Me.CurrencyManager.Position = list.IndexOf(selection)
     End Sub

@@ -91,8 +91,7 @@ Public Class RalvelixDataGridView
     Dim info As DataGridView.HitTestInfo = Me.HitTest(e.X, e.Y)
     ' Header clicks and empty areas are ignored. Only a Cell hit raises RowDoubleClick.
     If info.Type <> DataGridViewHitTestType.Cell Then Return
-    Dim args As DataGridViewCellEventArgs = New DataGridViewCellEventArgs(info.ColumnIndex, info.RowIndex)
-    OnRowDoubleClick(args)
+    OnRowDoubleClick(New DataGridViewCellEventArgs(info.ColumnIndex, info.RowIndex))
   End Sub
 
   Protected Overrides Sub OnMouseDown(e As MouseEventArgs)

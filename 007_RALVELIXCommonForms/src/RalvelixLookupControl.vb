@@ -694,8 +694,7 @@ Public Class RalvelixLookupControl
 
       'If the search text matches the beginning of the string value then clear the grid selection
       'and select the row of the match.
-      Dim match As Boolean = value.ToString().StartsWith(searchText, True, My.Application.Culture)
-      If match Then
+      If value.ToString().StartsWith(searchText, True, My.Application.Culture) Then
         SelectRow(rowIndex)
 
         Exit Do
