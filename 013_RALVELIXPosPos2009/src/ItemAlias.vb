@@ -51,7 +51,7 @@ Public Class ItemAlias
         End Get
     End Property
 
-    Private Property Alias1() As String Implements Entities.IItemAlias.Alias
+    Private Property IItemAlias_Alias() As String Implements Entities.IItemAlias.Alias
         Get
             Return Me.Alias
         End Get
@@ -60,13 +60,13 @@ Public Class ItemAlias
         End Set
     End Property
 
-    Private ReadOnly Property Id1() As Integer Implements IEntity.Id
+    Private ReadOnly Property IEntity_Id() As Integer Implements IEntity.Id
         Get
             Return Me.Id
         End Get
     End Property
 
-    Private Property Item1() As Entities.IItem Implements Entities.IItemAlias.Item
+    Private Property IItemAlias_Item() As Entities.IItem Implements Entities.IItemAlias.Item
         Get
             Return Me.Item
         End Get
@@ -167,16 +167,16 @@ Public Class ItemAlias
             Return Me._Item.Entity
         End Get
         Set(ByVal value As Item)
-            Dim local_Previous As Item = Me._Item.Entity
+            Dim previousValue As Item = Me._Item.Entity
             ' Also runs when the reference was never loaded or assigned, so setting the same
             ' item still records the link and syncs ItemId.
-            If ((Object.Equals(local_Previous, value) = False) OrElse (Me._Item.HasLoadedOrAssignedValue = False)) Then
+            If ((Object.Equals(previousValue, value) = False) OrElse (Me._Item.HasLoadedOrAssignedValue = False)) Then
                 Me.SendPropertyChanging()
-                If ((local_Previous Is Nothing) = False) Then
+                If ((previousValue Is Nothing) = False) Then
                     ' Cleared before the old item's Aliases list is updated, so anything that
                     ' list does in response sees this alias already detached.
                     Me._Item.Entity = Nothing
-                    local_Previous.Aliases.Remove(Me)
+                    previousValue.Aliases.Remove(Me)
                 End If
                 Me._Item.Entity = value
                 If (value Is Nothing) = False Then
