@@ -33,11 +33,9 @@ Namespace RmsHeadquarters
             Return (Me.UserPrivileges And rights) = rights
         End Function
 
-        Private Function isInRole1(ByVal role As String) As Boolean Implements IPrincipal.IsInRole
+        Private Function IPrincipal_IsInRole(ByVal role As String) As Boolean Implements IPrincipal.IsInRole
 
-            Dim fRet = [Enum].IsDefined(GetType(HqUserRights), role)
-
-            If fRet = False Then
+            If [Enum].IsDefined(GetType(HqUserRights), role) = False Then
                 Return False
             End If
 
@@ -47,19 +45,19 @@ Namespace RmsHeadquarters
 
         End Function
 
-        Private ReadOnly Property Id1() As Integer Implements IEntity.Id
+        Private ReadOnly Property IEntity_Id() As Integer Implements IEntity.Id
             Get
                 Return _Id
             End Get
         End Property
 
-        Private ReadOnly Property Isnew1() As Boolean Implements IEntity.IsNew
+        Private ReadOnly Property IEntity_IsNew() As Boolean Implements IEntity.IsNew
             Get
                 Return _Id = 0
             End Get
         End Property
 
-        Private Property Account2() As String Implements IHQUser.Account
+        Private Property IHQUser_Account() As String Implements IHQUser.Account
             Get
                 Return Account
             End Get
@@ -67,7 +65,7 @@ Namespace RmsHeadquarters
                 Account = value.Truncate(30)
             End Set
         End Property
-        Private Property EmailAddress2() As String Implements IHQUser.EmailAddress
+        Private Property IHQUser_EmailAddress() As String Implements IHQUser.EmailAddress
             Get
                 Return EmailAddress
             End Get
@@ -77,7 +75,7 @@ Namespace RmsHeadquarters
         End Property
 
 
-        Private Property Password2() As String Implements IHQUser.Password
+        Private Property IHQUser_Password() As String Implements IHQUser.Password
             Get
                 Return Password
             End Get
@@ -86,7 +84,7 @@ Namespace RmsHeadquarters
             End Set
         End Property
 
-        Private Property SecurityLevel2() As Integer Implements IHQUser.SecurityLevel
+        Private Property IHQUser_SecurityLevel() As Integer Implements IHQUser.SecurityLevel
             Get
                 Return SecurityLevel
             End Get
@@ -96,7 +94,7 @@ Namespace RmsHeadquarters
         End Property
 
 
-        Private Property UserName2() As String Implements IHQUser.Username
+        Private Property IHQUser_Username() As String Implements IHQUser.Username
             Get
                 Return UserName
             End Get
@@ -105,7 +103,7 @@ Namespace RmsHeadquarters
             End Set
         End Property
 
-        Private Property UserPrvileges2() As HqUserRights Implements IHQUser.UserPrvileges
+        Private Property IHQUser_UserPrvileges() As HqUserRights Implements IHQUser.UserPrvileges
             Get
                 Return UserPrivileges
             End Get
