@@ -64,7 +64,7 @@ Public Class Tender
         End Get
     End Property
 
-    Private Property IITender_AllowMultipleEntries() As Boolean Implements Entities.ITender.AllowMultipleEntries
+    Private Property ITender_AllowMultipleEntries() As Boolean Implements Entities.ITender.AllowMultipleEntries
         Get
             Return Me.AllowMultipleEntries
         End Get
@@ -73,7 +73,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_CashBackFee() As Decimal Implements Entities.ITender.CashBackFee
+    Private Property ITender_CashBackFee() As Decimal Implements Entities.ITender.CashBackFee
         Get
             Return Me.CashBackFee
         End Get
@@ -82,7 +82,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_CashBackLimit() As Decimal Implements Entities.ITender.CashBackLimit
+    Private Property ITender_CashBackLimit() As Decimal Implements Entities.ITender.CashBackLimit
         Get
             Return Me.CashBackLimit
         End Get
@@ -91,7 +91,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_CheckVerificationType() As Entities.CheckVerificationType Implements Entities.ITender.CheckVerificationType
+    Private Property ITender_CheckVerificationType() As Entities.CheckVerificationType Implements Entities.ITender.CheckVerificationType
         Get
             Return Me.CheckVerificationType
         End Get
@@ -100,7 +100,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_Code() As String Implements Entities.ITender.Code
+    Private Property ITender_Code() As String Implements Entities.ITender.Code
         Get
             Return Me.Code
         End Get
@@ -109,7 +109,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_Currency() As Entities.ICurrency Implements Entities.ITender.Currency
+    Private Property ITender_Currency() As Entities.ICurrency Implements Entities.ITender.Currency
         Get
             Return Me.Currency
         End Get
@@ -120,7 +120,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_DebitSurcharge() As Decimal Implements Entities.ITender.DebitSurcharge
+    Private Property ITender_DebitSurcharge() As Decimal Implements Entities.ITender.DebitSurcharge
         Get
             Return Me.DebitSurcharge
         End Get
@@ -129,7 +129,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private ReadOnly Property IITender_Denominations() As ICollection(Of Entities.ITenderDenomination) Implements Entities.ITender.Denominations
+    Private ReadOnly Property ITender_Denominations() As ICollection(Of Entities.ITenderDenomination) Implements Entities.ITender.Denominations
         Get
             ' The wrapper is built once over the EntitySet. The Denominations setter calls
             ' Assign on that same set instead of replacing it, so the cached wrapper keeps
@@ -141,7 +141,7 @@ Public Class Tender
         End Get
     End Property
 
-    Private Property IITender_Description() As String Implements Entities.ITender.Description
+    Private Property ITender_Description() As String Implements Entities.ITender.Description
         Get
             Return Me.Description
         End Get
@@ -150,7 +150,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_DisplayOrder() As Integer Implements Entities.ITender.DisplayOrder
+    Private Property ITender_DisplayOrder() As Integer Implements Entities.ITender.DisplayOrder
         Get
             Return Me.DisplayOrder
         End Get
@@ -159,7 +159,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_GeneralLedgerAccount() As String Implements Entities.ITender.GeneralLedgerAccount
+    Private Property ITender_GeneralLedgerAccount() As String Implements Entities.ITender.GeneralLedgerAccount
         Get
             Return Me.GeneralLedgerAccount
         End Get
@@ -171,13 +171,13 @@ Public Class Tender
     ''' <summary>
     ''' Read-only through ITender, although HQId can still be set through the public property.
     ''' </summary>
-    Private ReadOnly Property IITender_HQId() As Integer Implements Entities.ITender.HQId
+    Private ReadOnly Property ITender_HQId() As Integer Implements Entities.ITender.HQId
         Get
             Return Me.HQId
         End Get
     End Property
 
-    Private Property IITender_MaximumAmount() As Decimal Implements Entities.ITender.MaximumAmount
+    Private Property ITender_MaximumAmount() As Decimal Implements Entities.ITender.MaximumAmount
         Get
             Return Me.MaximumAmount
         End Get
@@ -186,7 +186,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_DoNotPopCashDrawer() As Boolean Implements Entities.ITender.DoNotPopCashDrawer
+    Private Property ITender_DoNotPopCashDrawer() As Boolean Implements Entities.ITender.DoNotPopCashDrawer
         Get
             Return Me.DoNotPopCashDrawer
         End Get
@@ -195,7 +195,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_PreventOverTendering() As Boolean Implements Entities.ITender.PreventOverTendering
+    Private Property ITender_PreventOverTendering() As Boolean Implements Entities.ITender.PreventOverTendering
         Get
             Return Me.PreventOverTendering
         End Get
@@ -204,7 +204,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_RoundToValue() As Decimal Implements Entities.ITender.RoundToValue
+    Private Property ITender_RoundToValue() As Decimal Implements Entities.ITender.RoundToValue
         Get
             Return Me.RoundToValue
         End Get
@@ -213,7 +213,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_ScanCode() As Short Implements Entities.ITender.ScanCode
+    Private Property ITender_ScanCode() As Short Implements Entities.ITender.ScanCode
         Get
             Return Me.ScanCode
         End Get
@@ -222,7 +222,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_SignatureRequired() As Boolean Implements Entities.ITender.SignatureRequired
+    Private Property ITender_SignatureRequired() As Boolean Implements Entities.ITender.SignatureRequired
         Get
             Return Me.SignatureRequired
         End Get
@@ -231,7 +231,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_SupportCashBack() As Boolean Implements Entities.ITender.SupportCashBack
+    Private Property ITender_SupportCashBack() As Boolean Implements Entities.ITender.SupportCashBack
         Get
             Return Me.SupportCashBack
         End Get
@@ -240,7 +240,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_TenderType() As Entities.TenderType Implements Entities.ITender.TenderType
+    Private Property ITender_TenderType() As Entities.TenderType Implements Entities.ITender.TenderType
         Get
             Return Me.TenderType
         End Get
@@ -249,7 +249,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_PrinterValidation() As Boolean Implements Entities.ITender.PrinterValidation
+    Private Property ITender_PrinterValidation() As Boolean Implements Entities.ITender.PrinterValidation
         Get
             Return Me.PrinterValidation
         End Get
@@ -258,7 +258,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_ValidationLine1() As String Implements Entities.ITender.ValidationLine1
+    Private Property ITender_ValidationLine1() As String Implements Entities.ITender.ValidationLine1
         Get
             Return Me.ValidationLine1
         End Get
@@ -267,7 +267,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_ValidationLine2() As String Implements Entities.ITender.ValidationLine2
+    Private Property ITender_ValidationLine2() As String Implements Entities.ITender.ValidationLine2
         Get
             Return Me.ValidationLine2
         End Get
@@ -276,7 +276,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_ValidationLine3() As String Implements Entities.ITender.ValidationLine3
+    Private Property ITender_ValidationLine3() As String Implements Entities.ITender.ValidationLine3
         Get
             Return Me.ValidationLine3
         End Get
@@ -285,7 +285,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_ValidationMask() As String Implements Entities.ITender.ValidationMask
+    Private Property ITender_ValidationMask() As String Implements Entities.ITender.ValidationMask
         Get
             Return Me.ValidationMask
         End Get
@@ -294,7 +294,7 @@ Public Class Tender
         End Set
     End Property
 
-    Private Property IITender_VerifyViaEdc() As Boolean Implements Entities.ITender.VerifyViaEdc
+    Private Property ITender_VerifyViaEdc() As Boolean Implements Entities.ITender.VerifyViaEdc
         Get
             Return Me.VerifyViaEdc
         End Get

@@ -43,7 +43,7 @@ Public Class TenderDenomination
         End Get
     End Property
 
-    Private Property IITenderDenomination_Description() As String Implements Entities.ITenderDenomination.Description
+    Private Property ITenderDenomination_Description() As String Implements Entities.ITenderDenomination.Description
         Get
             Return Me.Description
         End Get
@@ -52,7 +52,7 @@ Public Class TenderDenomination
         End Set
     End Property
 
-    Private Property IITenderDenomination_Tender() As Entities.ITender Implements Entities.ITenderDenomination.Tender
+    Private Property ITenderDenomination_Tender() As Entities.ITender Implements Entities.ITenderDenomination.Tender
         Get
             Return Me.Tender
         End Get
@@ -63,7 +63,7 @@ Public Class TenderDenomination
         End Set
     End Property
 
-    Private Property IITenderDenomination_Value() As Decimal Implements Entities.ITenderDenomination.Value
+    Private Property ITenderDenomination_Value() As Decimal Implements Entities.ITenderDenomination.Value
         Get
             Return Me.Value
         End Get
