@@ -335,7 +335,7 @@ Public Class SupplierList
                     ' not yet inserted.
                     Me._SupplierID = value.Id
                 Else
-                    Me._SupplierID = CType(0, Integer)
+                    Me._SupplierID = 0
                 End If
                 Me.SendPropertyChanged("Supplier")
             End If
@@ -364,7 +364,7 @@ Public Class SupplierList
                     value.Suppliers.Add(Me)
                     Me._ItemID = value.Id
                 Else
-                    Me._ItemID = CType(0, Integer)
+                    Me._ItemID = 0
                 End If
                 Me.SendPropertyChanged("Item")
             End If
