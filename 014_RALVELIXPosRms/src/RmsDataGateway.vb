@@ -169,16 +169,16 @@ Public Class RmsDataGateway
     <SuppressMessage("Microsoft.Design", "CA1004:GenericMethodsShouldProvideTypeParameter", _
        Justification:="This method cannot have its parameters inferred.")> _
     Public Overrides Function ListEntities(Of T As IEntity)() As System.Collections.Generic.IEnumerable(Of T)
-        Dim t1 As Type = GetType(T)
+        Dim entityType As Type = GetType(T)
         ' The type check is by exact identity, so only ICustomer itself takes the compiled
         ' query path. At this point T is ICustomer, so the CType from IEnumerable(Of
         ' ICustomer) is a plain reference conversion.
-        If t1 Is GetType(ICustomer) Then
+        If entityType Is GetType(ICustomer) Then
             Return CType(ListCustomers(), IEnumerable(Of T))
         End If
 
         ' IItem is routed the same way to the compiled item query.
-        If t1 Is GetType(IItem) Then
+        If entityType Is GetType(IItem) Then
             Return CType(ListItems(), IEnumerable(Of T))
         End If
 
