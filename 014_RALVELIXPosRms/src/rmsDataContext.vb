@@ -181,11 +181,9 @@ Public Class RmsDataContext
 		' written.
 		AccountType.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.AccountTypes.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
 		' No member differs from its original value, so there is nothing to write and no UPDATE is
 		' sent.
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -195,9 +193,7 @@ Public Class RmsDataContext
         ' trip, even when nothing is then written.
         Cashier.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.Cashiers.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -205,9 +201,7 @@ Public Class RmsDataContext
 	Private Sub UpdateCategory(ByVal instance As Category)
 		Category.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Categories.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -227,9 +221,7 @@ Public Class RmsDataContext
 	Private Sub UpdateCustomCaption(ByVal instance As CustomCaption)
 		CustomCaption.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.CustomCaptions.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -237,9 +229,7 @@ Public Class RmsDataContext
     Private Sub UpdateCustomer(ByVal instance As Customer)
         Customer.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.Customers.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -247,9 +237,7 @@ Public Class RmsDataContext
 	Private Sub UpdateDepartment(ByVal instance As Department)
 		Department.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Departments.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -257,9 +245,7 @@ Public Class RmsDataContext
 	Private Sub UpdateItem(ByVal instance As Item)
 		Item.PrepareInstanceForUpdate(instance, GetSystemDate())
 		Dim changes As ModifiedMemberInfo() = Me.Items.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -268,9 +254,7 @@ Public Class RmsDataContext
 		RALVELIX.Pos.Rms.ItemAlias.PrepareInstanceForUpdate(instance)
 		' Me.ItemAlias is the table property here, not the type.
 		Dim changes As ModifiedMemberInfo() = Me.ItemAlias.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -278,9 +262,7 @@ Public Class RmsDataContext
 	Private Sub UpdateItemMessage(ByVal instance As ItemMessage)
 		ItemMessage.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.ItemMessages.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -288,9 +270,7 @@ Public Class RmsDataContext
 	Private Sub UpdateItemTax(ByVal instance As ItemTax)
 		ItemTax.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.ItemTaxes.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -298,9 +278,7 @@ Public Class RmsDataContext
     Private Sub UpdateOrder(ByVal instance As Order)
         Order.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.Orders.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -308,9 +286,7 @@ Public Class RmsDataContext
     Private Sub UpdateOrderEntry(ByVal instance As OrderEntry)
         OrderEntry.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.OrderEntries.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -318,9 +294,7 @@ Public Class RmsDataContext
 	Private Sub UpdateOrderHistory(ByVal instance As OrderHistory)
 		OrderHistory.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.OrderHistories.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -344,9 +318,7 @@ Public Class RmsDataContext
     Private Sub UpdatePurchaseOrder(ByVal instance As PurchaseOrder)
         PurchaseOrder.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.PurchaseOrders.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -354,9 +326,7 @@ Public Class RmsDataContext
     Private Sub UpdatePurchaseOrderEntry(ByVal instance As PurchaseOrderEntry)
         PurchaseOrderEntry.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.PurchaseOrderEntries.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -364,9 +334,7 @@ Public Class RmsDataContext
 	Private Sub UpdateQuantityDiscount(ByVal instance As QuantityDiscount)
 		QuantityDiscount.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.QuantityDiscounts.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -374,9 +342,7 @@ Public Class RmsDataContext
 	Private Sub UpdateReasonCode(ByVal instance As ReasonCode)
 		ReasonCode.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.ReasonCodes.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -388,9 +354,7 @@ Public Class RmsDataContext
 	Private Sub UpdateRmsConfiguration(ByVal instance As RmsConfiguration)
         RmsConfiguration.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.RmsConfigurations.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -398,9 +362,7 @@ Public Class RmsDataContext
 	Private Sub UpdateSalesRep(ByVal instance As SalesRep)
         SalesRep.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.SalesReps.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -408,9 +370,7 @@ Public Class RmsDataContext
 	Private Sub UpdateSchedule(ByVal instance As Schedule)
 		Schedule.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Schedules.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -418,9 +378,7 @@ Public Class RmsDataContext
 	Private Sub UpdateSerialEntry(ByVal instance As SerialEntry)
         SerialEntry.PrepareInstanceForUpdate(instance, GetSystemDate())
 		Dim changes As ModifiedMemberInfo() = Me.SerialEntries.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -428,9 +386,7 @@ Public Class RmsDataContext
 	Private Sub UpdateShipping(ByVal instance As Shipping)
 		Shipping.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Shippings.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -438,9 +394,7 @@ Public Class RmsDataContext
 	Private Sub UpdateShippingCarrier(ByVal instance As ShippingCarrier)
         ShippingCarrier.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.ShippingCarriers.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -448,9 +402,7 @@ Public Class RmsDataContext
 	Private Sub UpdateShippingService(ByVal instance As ShippingService)
         ShippingService.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.ShippingServices.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -458,9 +410,7 @@ Public Class RmsDataContext
 	Private Sub UpdateShipTo(ByVal instance As ShipTo)
         ShipTo.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.ShipToAddresses.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -471,9 +421,7 @@ Public Class RmsDataContext
 	Private Sub UpdateStore(ByVal instance As Store)
         Store.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.Stores.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -481,9 +429,7 @@ Public Class RmsDataContext
     Private Sub UpdateSupplier(ByVal instance As Supplier)
         Supplier.PrepareInstanceForUpdate(instance, GetSystemDate())
         Dim changes As ModifiedMemberInfo() = Me.Suppliers.GetModifiedMembers(instance)
-        Dim count As Integer
-        count = changes.Length
-        If (count = 0) Then
+        If (changes.Length = 0) Then
             Return
         End If
         Me.ExecuteDynamicUpdate(instance)
@@ -491,9 +437,7 @@ Public Class RmsDataContext
 	Private Sub UpdateSupplierList(ByVal instance As SupplierList)
 		SupplierList.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.SupplierLists.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -501,9 +445,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTax(ByVal instance As Tax)
 		Tax.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Taxes.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -511,9 +453,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTender(ByVal instance As Tender)
 		Tender.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Tenders.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -521,9 +461,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTenderDenomination(ByVal instance As TenderDenomination)
 		TenderDenomination.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.TenderDenominations.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -531,9 +469,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTransaction(ByVal instance As Transaction)
 		RALVELIX.Pos.Rms.Transaction.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.Transactions.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -541,9 +477,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTransactionEntry(ByVal instance As TransactionEntry)
 		TransactionEntry.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.TransactionEntries.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -551,9 +485,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTransactionHold(ByVal instance As TransactionHold)
 		TransactionHold.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.TransactionHolds.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
@@ -561,9 +493,7 @@ Public Class RmsDataContext
 	Private Sub UpdateTransactionHoldEntry(ByVal instance As TransactionHoldEntry)
 		TransactionHoldEntry.PrepareInstanceForUpdate(instance)
 		Dim changes As ModifiedMemberInfo() = Me.TransactionHoldEntries.GetModifiedMembers(instance)
-		Dim count As Integer
-		count = changes.Length
-		If (count = 0) Then
+		If (changes.Length = 0) Then
 			Return
 		End If
 		Me.ExecuteDynamicUpdate(instance)
