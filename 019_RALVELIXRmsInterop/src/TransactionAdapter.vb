@@ -519,9 +519,9 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property AnyItemsOrdered() As Boolean
         Get
-            ' Casting to Object forces a late-bound call. The host's result is converted to
+            ' The call is late-bound. The host's result is converted to
             ' Boolean on return.
-            Return CType(Me.RawObject, Object).AnyItemsOrdered()
+            Return Me.RawObject.AnyItemsOrdered()
         End Get
     End Property
     ''' <summary>
@@ -533,7 +533,7 @@ Public NotInheritable Class TransactionAdapter
         Get
             ' The host value is converted to Decimal on return. A value of another type raises
             ' a cast error here.
-            Return CType(Me.RawObject, Object).Balance
+            Return Me.RawObject.Balance
         End Get
     End Property
     ''' <summary>
@@ -543,7 +543,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property CashBackSurcharge() As Decimal
         Get
-            Return CType(Me.RawObject, Object).CashBackSurcharge
+            Return Me.RawObject.CashBackSurcharge
         End Get
     End Property
     ''' <summary>
@@ -553,7 +553,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ChangeFoodStamp() As Decimal
         Get
-            Return CType(Me.RawObject, Object).ChangeFoodStamp
+            Return Me.RawObject.ChangeFoodStamp
         End Get
     End Property
     ''' <summary>
@@ -565,7 +565,7 @@ Public NotInheritable Class TransactionAdapter
     ''' method should be used.</remarks>
     Public Property Comment() As String
         Get
-            Return CType(Me.RawObject, Object).Comment
+            Return Me.RawObject.Comment
         End Get
         Set(ByVal value As String)
             ' Every assignment is a round trip to the host. AppendComment relies on this
@@ -617,7 +617,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property CurrentEntryKey() As String
         Get
-            Return CType(Me.RawObject, Object).CurrentEntryKey
+            Return Me.RawObject.CurrentEntryKey
         End Get
         Set(ByVal value As String)
             ' The key stored here is what CurrentEntry uses to index Entries. An empty key
@@ -654,7 +654,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DebitAllSurcharges() As Boolean
         Get
-            Return CType(Me.RawObject, Object).DebitAllSurcharges
+            Return Me.RawObject.DebitAllSurcharges
         End Get
     End Property
     ''' <summary>
@@ -665,7 +665,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DebitSurcharge() As Decimal
         Get
-            Return CType(Me.RawObject, Object).DebitSurcharge
+            Return Me.RawObject.DebitSurcharge
         End Get
     End Property
     ''' <summary>
@@ -756,7 +756,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Deposit() As Decimal
         Get
-            Return CType(Me.RawObject, Object).Deposit
+            Return Me.RawObject.Deposit
         End Get
     End Property
     ''' <summary>
@@ -781,7 +781,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DepositPrevious() As Decimal
         Get
-            Return CType(Me.RawObject, Object).DepositPrevious
+            Return Me.RawObject.DepositPrevious
         End Get
     End Property
     ''' <summary>
@@ -791,7 +791,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DepositTotal() As Decimal
         Get
-            Return CType(Me.RawObject, Object).DepositTotal
+            Return Me.RawObject.DepositTotal
         End Get
     End Property
     ''' <summary>
@@ -803,7 +803,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Discount() As Decimal
         Get
-            Return CType(Me.RawObject, Object).Discount()
+            Return Me.RawObject.Discount()
         End Get
     End Property
     ''' <summary>
@@ -813,7 +813,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DiscountMethod() As DiscountMethod
         Get
-            Return CType(Me.RawObject, Object).DiscountMethod()
+            Return Me.RawObject.DiscountMethod()
         End Get
     End Property
     ''' <summary>
@@ -823,7 +823,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DiscountPercent() As Double
         Get
-            Return CType(Me.RawObject, Object).DiscountPercent()
+            Return Me.RawObject.DiscountPercent()
         End Get
     End Property
     ''' <summary>
@@ -833,7 +833,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DiscountPurchased() As Decimal
         Get
-            Return CType(Me.RawObject, Object).DiscountPurchased()
+            Return Me.RawObject.DiscountPurchased()
         End Get
     End Property
     ''' <summary>
@@ -843,7 +843,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DropAmount() As Decimal
         Get
-            Return CType(Me.RawObject, Object).DropAmount
+            Return Me.RawObject.DropAmount
         End Get
     End Property
     ''' <summary>
@@ -853,7 +853,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property DropPayoutId() As Integer
         Get
-            Return CType(Me.RawObject, Object).DropPayoutID()
+            Return Me.RawObject.DropPayoutID()
         End Get
     End Property
     ''' <summary>
@@ -875,7 +875,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property ExchangeId() As Integer
         Get
-            Return CType(Me.RawObject, Object).ExchangeId
+            Return Me.RawObject.ExchangeId
         End Get
         Set(ByVal value As Integer)
             ' Stored straight on the host, with no validation in this adapter.
@@ -889,7 +889,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property ExchangeStatus() As Integer
         Get
-            Return CType(Me.RawObject, Object).ExchangeStatus
+            Return Me.RawObject.ExchangeStatus
         End Get
         Set(ByVal value As Integer)
             ' Stored straight on the host, with no validation in this adapter.
@@ -903,7 +903,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property ExpirationOrDueDate() As DateTime
         Get
-            Return CType(Me.RawObject, Object).ExpirationOrDueDate
+            Return Me.RawObject.ExpirationOrDueDate
         End Get
         Set(ByVal value As DateTime)
             ' The DateTime is passed through unchanged, so any time-zone or date-only handling
@@ -918,7 +918,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property HoldComment() As String
         Get
-            Return CType(Me.RawObject, Object).HoldComment
+            Return Me.RawObject.HoldComment
         End Get
     End Property
     ''' <summary>
@@ -928,7 +928,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property InProgress() As Boolean
         Get
-            Return CType(Me.RawObject, Object).InProgress()
+            Return Me.RawObject.InProgress()
         End Get
     End Property
     ''' <summary>
@@ -950,7 +950,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property IsOrder() As Boolean
         Get
-            Return CType(Me.RawObject, Object).IsOrder()
+            Return Me.RawObject.IsOrder()
         End Get
     End Property
     ''' <summary>
@@ -973,7 +973,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property NonTenderTransactionId() As Integer
         Get
-            Return CType(Me.RawObject, Object).NonTenderTransactionID()
+            Return Me.RawObject.NonTenderTransactionID()
         End Get
     End Property
     ''' <summary>
@@ -983,7 +983,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property OrderBalance() As Decimal
         Get
-            Return CType(Me.RawObject, Object).OrderBalance
+            Return Me.RawObject.OrderBalance
         End Get
     End Property
     ''' <summary>
@@ -993,7 +993,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property OrderClosed() As Boolean
         Get
-            Return CType(Me.RawObject, Object).OrderClosed
+            Return Me.RawObject.OrderClosed
         End Get
     End Property
     Public ReadOnly Property OrderHistoryId() As Integer
@@ -1015,7 +1015,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property PaymentId() As Integer
         Get
-            Return CType(Me.RawObject, Object).PaymentID()
+            Return Me.RawObject.PaymentID()
         End Get
     End Property
     ''' <summary>
@@ -1025,7 +1025,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property PayoutAmount() As Decimal
         Get
-            Return CType(Me.RawObject, Object).PayoutAmount()
+            Return Me.RawObject.PayoutAmount()
         End Get
     End Property
     ''' <summary>
@@ -1035,7 +1035,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property PayoutRecipient() As String
         Get
-            Return CType(Me.RawObject, Object).PayoutRecipient()
+            Return Me.RawObject.PayoutRecipient()
         End Get
     End Property
     ''' <summary>
@@ -1045,7 +1045,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Points() As String
         Get
-            Return CType(Me.RawObject, Object).Points()
+            Return Me.RawObject.Points()
         End Get
     End Property
     ''' <summary>
@@ -1055,7 +1055,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property PriceLevel() As CustomerPriceLevel
         Get
-            Return CType(Me.RawObject, Object).PriceLevel()
+            Return Me.RawObject.PriceLevel()
         End Get
     End Property
     ''' <summary>
@@ -1068,7 +1068,7 @@ Public NotInheritable Class TransactionAdapter
     ''' total and other calculations.  The goal is to eliminate PurchasesSaved from the database.</remarks>
     Public ReadOnly Property Purchases() As Decimal
         Get
-            Return CType(Me.RawObject, Object).Purchases
+            Return Me.RawObject.Purchases
         End Get
     End Property
     ''' <summary>
@@ -1100,7 +1100,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Recalled() As Boolean
         Get
-            Return CType(Me.RawObject, Object).Recalled()
+            Return Me.RawObject.Recalled()
         End Get
     End Property
     ''' <summary>
@@ -1110,7 +1110,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property RecallId() As Integer
         Get
-            Return CType(Me.RawObject, Object).RecallID()
+            Return Me.RawObject.RecallID()
         End Get
     End Property
     ''' <summary>
@@ -1120,7 +1120,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property RecallType() As RmsRecallType
         Get
-            Return CType(Me.RawObject, Object).RecallType()
+            Return Me.RawObject.RecallType()
         End Get
     End Property
     ''' <summary>
@@ -1130,7 +1130,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReferenceId() As Integer
         Get
-            Return CType(Me.RawObject, Object).ReferenceID()
+            Return Me.RawObject.ReferenceID()
         End Get
     End Property
     ''' <summary>
@@ -1140,7 +1140,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property ReferenceNumber() As String
         Get
-            Return CType(Me.RawObject, Object).ReferenceNumber()
+            Return Me.RawObject.ReferenceNumber()
         End Get
         Set(ByVal value As String)
             ' The string is passed through unchanged, including Nothing.
@@ -1155,7 +1155,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReceiptReferenceNumber() As Integer
         Get
-            Return CType(Me.RawObject, Object).ReceiptReferenceNumber()
+            Return Me.RawObject.ReceiptReferenceNumber()
         End Get
     End Property
     ''' <summary>
@@ -1165,7 +1165,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReceiptReferenceType() As TransactionType
         Get
-            Return CType(Me.RawObject, Object).ReceiptReferenceType()
+            Return Me.RawObject.ReceiptReferenceType()
         End Get
     End Property
     ''' <summary>
@@ -1175,7 +1175,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReceiptTransactionNumber() As String
         Get
-            Return CType(Me.RawObject, Object).ReceiptTransactionNumber()
+            Return Me.RawObject.ReceiptTransactionNumber()
         End Get
     End Property
     ''' <summary>
@@ -1185,7 +1185,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReceiptTransactionType() As TransactionType
         Get
-            Return CType(Me.RawObject, Object).ReceiptTransactionType()
+            Return Me.RawObject.ReceiptTransactionType()
         End Get
     End Property
     ''' <summary>
@@ -1196,7 +1196,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property ReturningItems() As Boolean
         Get
-            Return CType(Me.RawObject, Object).ReturningItems()
+            Return Me.RawObject.ReturningItems()
         End Get
     End Property
     ''' <summary>
@@ -1206,7 +1206,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property ReturnMode() As Boolean
         Get
-            Return CType(Me.RawObject, Object).ReturnMode
+            Return Me.RawObject.ReturnMode
         End Get
         Set(ByVal value As Boolean)
             ' Written straight to the host, with no status check.
@@ -1233,7 +1233,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SalesTax() As Decimal
         Get
-            Return CType(Me.RawObject, Object).SalesTax()
+            Return Me.RawObject.SalesTax()
         End Get
     End Property
     ''' <summary>
@@ -1256,7 +1256,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SalesTaxOnOrder() As Decimal
         Get
-            Return CType(Me.RawObject, Object).SalesTaxOnOrder
+            Return Me.RawObject.SalesTaxOnOrder
         End Get
     End Property
     ''' <summary>
@@ -1266,7 +1266,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SalesTaxPurchased() As Decimal
         Get
-            Return CType(Me.RawObject, Object).SalesTaxPurchased
+            Return Me.RawObject.SalesTaxPurchased
         End Get
     End Property
     ''' <summary>
@@ -1276,7 +1276,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SubReferenceId() As Integer
         Get
-            Return CType(Me.RawObject, Object).SubReferenceID()
+            Return Me.RawObject.SubReferenceID()
         End Get
     End Property
     ''' <summary>
@@ -1286,7 +1286,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Subtotal() As Decimal
         Get
-            Return CType(Me.RawObject, Object).Subtotal()
+            Return Me.RawObject.Subtotal()
         End Get
     End Property
     ''' <summary>
@@ -1296,7 +1296,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SubtotalOnOrder() As Decimal
         Get
-            Return CType(Me.RawObject, Object).SubTotalOnOrder()
+            Return Me.RawObject.SubTotalOnOrder()
         End Get
     End Property
     ''' <summary>
@@ -1306,7 +1306,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property SubtotalPurchased() As Decimal
         Get
-            Return CType(Me.RawObject, Object).SubTotalPurchased()
+            Return Me.RawObject.SubTotalPurchased()
         End Get
     End Property
     ''' <summary>
@@ -1316,7 +1316,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public Property Taxable() As Boolean
         Get
-            Return CType(Me.RawObject, Object).Taxable
+            Return Me.RawObject.Taxable
         End Get
         Set(ByVal value As Boolean)
             ' Uses the same host call and acceptance rule as SetTaxable. Setting the property
@@ -1354,7 +1354,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TenderedFoodStamps() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TenderedFoodStamps()
+            Return Me.RawObject.TenderedFoodStamps()
         End Get
     End Property
     ''' <summary>
@@ -1370,7 +1370,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TenderedInFoodStamps() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TenderedInFoodStamps()
+            Return Me.RawObject.TenderedInFoodStamps()
         End Get
     End Property
     ''' <summary>
@@ -1380,7 +1380,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TenderPopsCashDrawer() As Boolean
         Get
-            Return CType(Me.RawObject, Object).TenderPopsCashDrawer()
+            Return Me.RawObject.TenderPopsCashDrawer()
         End Get
     End Property
     ''' <summary>
@@ -1402,7 +1402,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property Total() As Decimal
         Get
-            Return CType(Me.RawObject, Object).Total()
+            Return Me.RawObject.Total()
         End Get
     End Property
     ''' <summary>
@@ -1428,7 +1428,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalOnOrder() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalOnOrder()
+            Return Me.RawObject.TotalOnOrder()
         End Get
     End Property
     ''' <summary>
@@ -1438,7 +1438,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalPreviousPaid() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalPreviousPaid()
+            Return Me.RawObject.TotalPreviousPaid()
         End Get
     End Property
     ''' <summary>
@@ -1448,7 +1448,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalPurchased() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalPurchased()
+            Return Me.RawObject.TotalPurchased()
         End Get
     End Property
     ''' <summary>
@@ -1458,7 +1458,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalQuantity() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalQuantity()
+            Return Me.RawObject.TotalQuantity()
         End Get
     End Property
     ''' <summary>
@@ -1468,7 +1468,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalQuantityOnOrder() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalQuantityOnOrder()
+            Return Me.RawObject.TotalQuantityOnOrder()
         End Get
     End Property
     ''' <summary>
@@ -1478,7 +1478,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalQuantityPurchased() As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalQuantityPurchased()
+            Return Me.RawObject.TotalQuantityPurchased()
         End Get
     End Property
     ''' <summary>
@@ -1501,7 +1501,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalTendered(ByVal tenderKey As String) As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalTendered(tenderKey)
+            Return Me.RawObject.TotalTendered(tenderKey)
         End Get
     End Property
     ''' <summary>
@@ -1525,7 +1525,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalTenderIn(ByVal tenderKey As String) As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalTenderIn(tenderKey)
+            Return Me.RawObject.TotalTenderIn(tenderKey)
         End Get
     End Property
     ''' <summary>
@@ -1550,7 +1550,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalTenderOut(ByVal tenderKey As String) As Decimal
         Get
-            Return CType(Me.RawObject, Object).TotalTenderOut(tenderKey)
+            Return Me.RawObject.TotalTenderOut(tenderKey)
         End Get
     End Property
     ''' <summary>
@@ -1560,7 +1560,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalWeight() As Double
         Get
-            Return CType(Me.RawObject, Object).TotalWeight()
+            Return Me.RawObject.TotalWeight()
         End Get
     End Property
     ''' <summary>
@@ -1570,7 +1570,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalWeightOnOrder() As Double
         Get
-            Return CType(Me.RawObject, Object).TotalWeightOnOrder()
+            Return Me.RawObject.TotalWeightOnOrder()
         End Get
     End Property
     ''' <summary>
@@ -1580,7 +1580,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TotalWeightPurchased() As Double
         Get
-            Return CType(Me.RawObject, Object).TotalWeightPurchased()
+            Return Me.RawObject.TotalWeightPurchased()
         End Get
     End Property
     ''' <summary>
@@ -1602,7 +1602,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TransactionNumber() As Integer
         Get
-            Return CType(Me.RawObject, Object).TransactionNumber
+            Return Me.RawObject.TransactionNumber
         End Get
     End Property
     ''' <summary>
@@ -1612,7 +1612,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TransactionTime() As DateTime
         Get
-            Return CType(Me.RawObject, Object).TransactionTime
+            Return Me.RawObject.TransactionTime
         End Get
     End Property
     ''' <summary>
@@ -1622,7 +1622,7 @@ Public NotInheritable Class TransactionAdapter
     ''' <remarks></remarks>
     Public ReadOnly Property TransactionType() As TransactionType
         Get
-            Return CType(Me.RawObject, Object).TransactionType()
+            Return Me.RawObject.TransactionType()
         End Get
     End Property
 
