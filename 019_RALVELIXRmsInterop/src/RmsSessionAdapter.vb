@@ -68,25 +68,25 @@ Public Class RmsSessionAdapter
   Public Sub CancelCurrentTransaction()
 
     Me.Transaction.SetTransactionType(TransactionType.AbortedTransaction)
-    Dim sc As StatusCategory = RawSessionObject.Transaction.Post()
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.Transaction.Post()
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
         Me.InitializeTransaction()
 
         Me.InitializeTransaction()
 
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
 
   Public Sub ClearCashierMessages(ByVal priorTo As Date)
-    Dim sc As StatusCategory = RawSessionObject.PurgeMessages(priorTo)
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.PurgeMessages(priorTo)
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
@@ -119,12 +119,12 @@ Public Class RmsSessionAdapter
   End Function
 
   Public Sub InitializeTransaction()
-    Dim sc As StatusCategory = RawSessionObject.InitializeTransaction
+    Dim status As StatusCategory = RawSessionObject.InitializeTransaction
     ' As in the other calls here, a warning status counts as success; only other statuses throw.
-    Select Case sc
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
@@ -197,31 +197,31 @@ Public Class RmsSessionAdapter
   End Sub
 
   Public Sub PlaceCurrentTransactionOnHold(ByVal comment As String)
-    Dim sc As StatusCategory = RawSessionObject.HoldCurrentTransaction(comment)
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.HoldCurrentTransaction(comment)
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
 
   Public Sub PunchTimeClock(ByVal cashierId As Integer, ByVal punchIn As Boolean)
-    Dim sc As StatusCategory = RawSessionObject.TimeClockPunch(cashierId, punchIn)
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.TimeClockPunch(cashierId, punchIn)
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
 
   Public Sub RecallTransaction(ByVal recallType As RmsRecallType, ByVal referenceId As Integer)
-    Dim sc As StatusCategory = RawSessionObject.RecallTransaction(recallType, referenceId)
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.RecallTransaction(recallType, referenceId)
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
@@ -240,11 +240,11 @@ Public Class RmsSessionAdapter
 
 
   Public Sub SendCashierMessage(ByVal toCashierId As Integer, ByVal title As String, ByVal text As String)
-    Dim sc As StatusCategory = RawSessionObject.SendMessage(toCashierId, title, text)
-    Select Case sc
+    Dim status As StatusCategory = RawSessionObject.SendMessage(toCashierId, title, text)
+    Select Case status
       Case StatusCategory.Success, StatusCategory.Warning
       Case Else
-        Throw New RmsException(Me.CurrentStatusText, sc)
+        Throw New RmsException(Me.CurrentStatusText, status)
 
     End Select
   End Sub
@@ -256,7 +256,7 @@ Public Class RmsSessionAdapter
   ''' Returns immediately, and activation happens on a background thread with 3 attempts.
   ''' </summary>
   Public Sub SetFocusToPointOfSale()
-    Dim posThread As New Thread(AddressOf Me.SetFocustToPointOfSaleInternal)
+    Dim posThread As New Thread(AddressOf Me.SetFocusToPointOfSaleInternal)
     posThread.Start(3)
   End Sub
 
@@ -265,7 +265,7 @@ Public Class RmsSessionAdapter
   ''' the same thread. The lock also keeps two focus requests from interleaving their keystrokes.
   ''' After activation, Tab followed by Shift+Tab leaves focus on the control that had it.
   ''' </summary>
-  Private Sub SetFocustToPointOfSaleInternal(ByVal data As Object)
+  Private Sub SetFocusToPointOfSaleInternal(ByVal data As Object)
 
     SyncLock _SetFocusToPosSyncObject
       Dim tries As Integer = CInt(data)
@@ -281,7 +281,7 @@ Public Class RmsSessionAdapter
 
         Catch ex2 As ArgumentException
           Thread.Sleep(1000)
-          Me.SetFocustToPointOfSaleInternal(tries - 1)
+          Me.SetFocusToPointOfSaleInternal(tries - 1)
           Return
 
         End Try
