@@ -17,7 +17,7 @@ Public Class Order
 
 #Region " Private Collections "
     ''' <summary>
-    ''' Lazily created interface view over _Entries; see iorder_e.
+    ''' Lazily created interface view over _Entries; see IOrder_Entries.
     ''' </summary>
     Private __Entries As ICollection(Of IOrderEntry)
 #End Region
@@ -74,7 +74,7 @@ Public Class Order
     ''' Writes made through the interface therefore raise the same change events as direct
     ''' writes.
     ''' </summary>
-    Private Property iorder_cs() As Integer Implements IOrder.ChannelType
+    Private Property IOrder_ChannelType() As Integer Implements IOrder.ChannelType
         Get
             Return ChannelType
         End Get
@@ -83,7 +83,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_c() As Boolean Implements IOrder.Closed
+    Private Property IOrder_Closed() As Boolean Implements IOrder.Closed
         Get
             Return Closed
         End Get
@@ -92,7 +92,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_comm() As String Implements IOrder.Comment
+    Private Property IOrder_Comment() As String Implements IOrder.Comment
         Get
             Return Comment
         End Get
@@ -101,7 +101,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_cust() As ICustomer Implements IOrder.Customer
+    Private Property IOrder_Customer() As ICustomer Implements IOrder.Customer
         Get
             Return Customer
         End Get
@@ -112,13 +112,13 @@ Public Class Order
         End Set
     End Property
 
-    Private ReadOnly Property iorder_dtec() As Date Implements IOrder.DateCreated
+    Private ReadOnly Property IOrder_DateCreated() As Date Implements IOrder.DateCreated
         Get
             Return DateCreated
         End Get
     End Property
 
-    Private Property iorder_ddrc() As IReasonCode Implements IOrder.DefaultDiscountReasonCode
+    Private Property IOrder_DefaultDiscountReasonCode() As IReasonCode Implements IOrder.DefaultDiscountReasonCode
         Get
             Return DefaultDiscountReasonCode
         End Get
@@ -129,7 +129,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_drrc() As IReasonCode Implements IOrder.DefaultReturnReasonCode
+    Private Property IOrder_DefaultReturnReasonCode() As IReasonCode Implements IOrder.DefaultReturnReasonCode
         Get
             Return DefaultReturnReasonCode
         End Get
@@ -138,7 +138,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_dtr() As IReasonCode Implements IOrder.DefaultTaxChangeReasonCode
+    Private Property IOrder_DefaultTaxChangeReasonCode() As IReasonCode Implements IOrder.DefaultTaxChangeReasonCode
         Get
             Return DefaultTaxChangeReasonCode
         End Get
@@ -147,7 +147,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_d() As Decimal Implements IOrder.Deposit
+    Private Property IOrder_Deposit() As Decimal Implements IOrder.Deposit
         Get
             Return Deposit
         End Get
@@ -156,7 +156,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_do() As Boolean Implements IOrder.DepositOverride
+    Private Property IOrder_DepositOverride() As Boolean Implements IOrder.DepositOverride
         Get
             Return DepositOverride
         End Get
@@ -165,7 +165,7 @@ Public Class Order
         End Set
     End Property
 
-    Private ReadOnly Property iorder_e() As ICollection(Of IOrderEntry) _
+    Private ReadOnly Property IOrder_Entries() As ICollection(Of IOrderEntry) _
       Implements IOrder.Entries
         Get
             ' The wrapper is built once over the EntitySet held in _Entries. That field is
@@ -176,7 +176,7 @@ Public Class Order
         End Get
     End Property
 
-    Private Property iorder_ei() As Integer _
+    Private Property IOrder_ExchangeId() As Integer _
       Implements IOrder.ExchangeId
         Get
             Return ExchangeId
@@ -186,7 +186,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_expdd() As Date _
+    Private Property IOrder_ExpirationOrDueDate() As Date _
       Implements IOrder.ExpirationOrDueDate
         Get
             Return ExpirationOrDueDate
@@ -196,14 +196,14 @@ Public Class Order
         End Set
     End Property
 
-    Private ReadOnly Property iorder_lu() As Date _
+    Private ReadOnly Property IOrder_LastUpdated() As Date _
       Implements IOrder.LastUpdated
         Get
             Return LastUpdated
         End Get
     End Property
 
-    Private Property iorder_rc() As IReasonCode _
+    Private Property IOrder_ReasonCode() As IReasonCode _
       Implements IOrder.ReasonCode
         Get
             Return ReasonCode
@@ -213,7 +213,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_rn() As String _
+    Private Property IOrder_ReferenceNumber() As String _
       Implements IOrder.ReferenceNumber
         Get
             Return ReferenceNumber
@@ -223,7 +223,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_SR() As ISalesRep _
+    Private Property IOrder_SalesRep() As ISalesRep _
       Implements IOrder.SalesRep
         Get
             Return SalesRep
@@ -233,7 +233,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_sc() As Decimal _
+    Private Property IOrder_ShippingChargeOnOrder() As Decimal _
         Implements IOrder.ShippingChargeOnOrder
         Get
             Return ShippingChargeOnOrder
@@ -243,7 +243,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_sco() As Boolean _
+    Private Property IOrder_ShippingChargeOverride() As Boolean _
         Implements IOrder.ShippingChargeOverride
         Get
             Return ShippingChargeOverride
@@ -253,7 +253,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_sn() As String _
+    Private Property IOrder_ShippingNotes() As String _
       Implements IOrder.ShippingNotes
         Get
             Return ShippingNotes
@@ -263,7 +263,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_ss() As IShippingService _
+    Private Property IOrder_ShippingService() As IShippingService _
       Implements IOrder.ShippingService
         Get
             Return ShippingService
@@ -273,7 +273,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_stn() As String _
+    Private Property IOrder_ShippingTrackingNumber() As String _
       Implements IOrder.ShippingTrackingNumber
         Get
             Return ShippingTrackingNumber
@@ -283,7 +283,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_st() As IShipTo _
+    Private Property IOrder_ShipTo() As IShipTo _
       Implements IOrder.ShipTo
         Get
             Return ShipTo
@@ -293,7 +293,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_storeId() As Integer _
+    Private Property IOrder_StoreId() As Integer _
        Implements IOrder.StoreId
         Get
             Return StoreId
@@ -303,7 +303,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_t() As Decimal _
+    Private Property IOrder_Tax() As Decimal _
       Implements IOrder.Tax
         Get
             Return Tax
@@ -313,7 +313,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_tx() As Boolean _
+    Private Property IOrder_Taxable() As Boolean _
         Implements IOrder.Taxable
         Get
             Return Taxable
@@ -323,7 +323,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_tot() As Decimal _
+    Private Property IOrder_Total() As Decimal _
       Implements IOrder.Total
         Get
             Return Total
@@ -333,7 +333,7 @@ Public Class Order
         End Set
     End Property
 
-    Private Property iorder_Type() As OrderType _
+    Private Property IOrder_Type() As OrderType _
       Implements IOrder.Type
         Get
             Return Type
