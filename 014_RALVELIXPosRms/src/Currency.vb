@@ -40,7 +40,7 @@ Public Class Currency
   ''' These private interface members forward to the public properties, so edits made through
   ''' ICurrency still raise change notifications.
   ''' </summary>
-  Private Property Code_RITEPOSEntitiesICurrency() As String Implements RALVELIX.Pos.Entities.ICurrency.Code
+  Private Property Code_ICurrency() As String Implements RALVELIX.Pos.Entities.ICurrency.Code
     Get
       Return Code
     End Get
@@ -49,7 +49,7 @@ Public Class Currency
     End Set
   End Property
 
-  Private Property Description_RITEPOSEntitiesICurrency() As String Implements RALVELIX.Pos.Entities.ICurrency.Description
+  Private Property Description_ICurrency() As String Implements RALVELIX.Pos.Entities.ICurrency.Description
     Get
       Return Description
     End Get
@@ -58,7 +58,7 @@ Public Class Currency
     End Set
   End Property
 
-  Private Property ExchangeRate_RITEPOSEntitiesICurrency() As System.Nullable(Of Double) Implements RALVELIX.Pos.Entities.ICurrency.ExchangeRate
+  Private Property ExchangeRate_ICurrency() As System.Nullable(Of Double) Implements RALVELIX.Pos.Entities.ICurrency.ExchangeRate
     Get
       Return ExchangeRate
     End Get
@@ -67,7 +67,7 @@ Public Class Currency
     End Set
   End Property
 
-  Private ReadOnly Property HQId_RITEPOSEntitiesICurrency() As Integer Implements RALVELIX.Pos.Entities.ICurrency.HQId
+  Private ReadOnly Property HQId_ICurrency() As Integer Implements RALVELIX.Pos.Entities.ICurrency.HQId
     Get
       Return HQId
     End Get
@@ -79,7 +79,7 @@ Public Class Currency
     End Get
   End Property
 
-  Private Property LocaleCode_RITEPOSEntitiesICurrency() As Global.RALVELIX.Pos.Entities.LocaleCode Implements RALVELIX.Pos.Entities.ICurrency.Locale
+  Private Property LocaleCode_ICurrency() As Global.RALVELIX.Pos.Entities.LocaleCode Implements RALVELIX.Pos.Entities.ICurrency.Locale
     Get
       Return LocaleId
     End Get

@@ -36,7 +36,7 @@ Public Class CustomCaption
   ''' These private interface members forward to the public properties, so edits made through
   ''' ICustomCaption still raise change notifications.
   ''' </summary>
-  Private Property Caption_RITEPOSEntitiesICustomCaption() As String Implements RALVELIX.Pos.Entities.ICustomCaption.Caption
+  Private Property Caption_ICustomCaption() As String Implements RALVELIX.Pos.Entities.ICustomCaption.Caption
     Get
       Return Caption
     End Get
@@ -45,7 +45,7 @@ Public Class CustomCaption
     End Set
   End Property
 
-  Private ReadOnly Property HQId_RITEPOSEntitiesICustomCaption() As Integer Implements RALVELIX.Pos.Entities.ICustomCaption.HQId
+  Private ReadOnly Property HQId_ICustomCaption() As Integer Implements RALVELIX.Pos.Entities.ICustomCaption.HQId
     Get
       Return HQId
     End Get
@@ -57,7 +57,7 @@ Public Class CustomCaption
     End Get
   End Property
 
-  Private Property Style_RITEPOSEntitiesICustomCaption() As Global.RALVELIX.Pos.Entities.CustomCaptionStyle Implements RALVELIX.Pos.Entities.ICustomCaption.Style
+  Private Property Style_ICustomCaption() As Global.RALVELIX.Pos.Entities.CustomCaptionStyle Implements RALVELIX.Pos.Entities.ICustomCaption.Style
     Get
       Return Style
     End Get
