@@ -562,7 +562,7 @@ Public Class ShippingService
     ''' <summary>
     ''' Gets the unique identifier for the ShippingService
     ''' </summary>
-    Private ReadOnly Property Id2 As Integer Implements IEntity.Id
+    Private ReadOnly Property IEntity_Id As Integer Implements IEntity.Id
         Get
             Return Me.Id
         End Get

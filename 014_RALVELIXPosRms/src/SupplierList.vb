@@ -74,7 +74,7 @@ Public Class SupplierList
     ''' properties. Every write through ISupplierListEntry still runs the equality checks and
     ''' raises the change events.
     ''' </summary>
-    Private Property Cost1 As Decimal Implements Entities.ISupplierListEntry.Cost
+    Private Property ISupplierListEntry_Cost As Decimal Implements Entities.ISupplierListEntry.Cost
         Get
             Return Cost
         End Get
@@ -83,13 +83,13 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private ReadOnly Property Id1 As Integer Implements Entities.IEntity.Id
+    Private ReadOnly Property IEntity_Id As Integer Implements Entities.IEntity.Id
         Get
             Return Id
         End Get
     End Property
 
-    Private Property Item1 As Entities.IItem Implements Entities.ISupplierListEntry.Item
+    Private Property ISupplierListEntry_Item As Entities.IItem Implements Entities.ISupplierListEntry.Item
         Get
             Return Item
         End Get
@@ -101,7 +101,7 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private Property MasterPackQuantity1 As Integer Implements Entities.ISupplierListEntry.MasterPackQuantity
+    Private Property ISupplierListEntry_MasterPackQuantity As Integer Implements Entities.ISupplierListEntry.MasterPackQuantity
         Get
             Return MasterPackQuantity
         End Get
@@ -110,7 +110,7 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private Property MinimumOrder1 As Double Implements Entities.ISupplierListEntry.MinimumOrder
+    Private Property ISupplierListEntry_MinimumOrder As Double Implements Entities.ISupplierListEntry.MinimumOrder
         Get
             Return MinimumOrder
         End Get
@@ -119,7 +119,7 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private Property ReorderNumber1 As String Implements Entities.ISupplierListEntry.ReorderNumber
+    Private Property ISupplierListEntry_ReorderNumber As String Implements Entities.ISupplierListEntry.ReorderNumber
         Get
             Return ReorderNumber
         End Get
@@ -128,7 +128,7 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private Property Supplier1 As Entities.ISupplier Implements Entities.ISupplierListEntry.Supplier
+    Private Property ISupplierListEntry_Supplier As Entities.ISupplier Implements Entities.ISupplierListEntry.Supplier
         Get
             Return Supplier
         End Get
@@ -139,7 +139,7 @@ Public Class SupplierList
         End Set
     End Property
 
-    Private Property TaxRate1 As Double Implements Entities.ISupplierListEntry.TaxRate
+    Private Property ISupplierListEntry_TaxRate As Double Implements Entities.ISupplierListEntry.TaxRate
         Get
             Return TaxRate
         End Get

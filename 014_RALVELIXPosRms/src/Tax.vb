@@ -102,7 +102,7 @@ Public Class Tax
     ''' The interface members are private and forward to the public properties. Writes through
     ''' ITax therefore still run the equality checks and raise change events.
     ''' </summary>
-    Private Property ApplyOverMinimum1 As Boolean Implements Entities.ITax.ApplyOverMinimum
+    Private Property ITax_ApplyOverMinimum As Boolean Implements Entities.ITax.ApplyOverMinimum
         Get
             Return ApplyOverMinimum
         End Get
@@ -111,7 +111,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket001 As Decimal Implements Entities.ITax.Bracket00
+    Private Property ITax_Bracket00 As Decimal Implements Entities.ITax.Bracket00
         Get
             Return Bracket00
         End Get
@@ -120,7 +120,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket011 As Decimal Implements Entities.ITax.Bracket01
+    Private Property ITax_Bracket01 As Decimal Implements Entities.ITax.Bracket01
         Get
             Return Bracket01
         End Get
@@ -129,7 +129,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket021 As Decimal Implements Entities.ITax.Bracket02
+    Private Property ITax_Bracket02 As Decimal Implements Entities.ITax.Bracket02
         Get
             Return Bracket02
         End Get
@@ -138,7 +138,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket031 As Decimal Implements Entities.ITax.Bracket03
+    Private Property ITax_Bracket03 As Decimal Implements Entities.ITax.Bracket03
         Get
             Return Bracket03
         End Get
@@ -147,7 +147,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket041 As Decimal Implements Entities.ITax.Bracket04
+    Private Property ITax_Bracket04 As Decimal Implements Entities.ITax.Bracket04
         Get
             Return Bracket04
         End Get
@@ -156,7 +156,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket051 As Decimal Implements Entities.ITax.Bracket05
+    Private Property ITax_Bracket05 As Decimal Implements Entities.ITax.Bracket05
         Get
             Return Bracket05
         End Get
@@ -165,7 +165,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket061 As Decimal Implements Entities.ITax.Bracket06
+    Private Property ITax_Bracket06 As Decimal Implements Entities.ITax.Bracket06
         Get
             Return Bracket06
         End Get
@@ -174,7 +174,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket071 As Decimal Implements Entities.ITax.Bracket07
+    Private Property ITax_Bracket07 As Decimal Implements Entities.ITax.Bracket07
         Get
             Return Bracket07
         End Get
@@ -183,7 +183,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket081 As Decimal Implements Entities.ITax.Bracket08
+    Private Property ITax_Bracket08 As Decimal Implements Entities.ITax.Bracket08
         Get
             Return Bracket08
         End Get
@@ -192,7 +192,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket091 As Decimal Implements Entities.ITax.Bracket09
+    Private Property ITax_Bracket09 As Decimal Implements Entities.ITax.Bracket09
         Get
             Return Bracket09
         End Get
@@ -201,7 +201,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Bracket101 As Decimal Implements Entities.ITax.Bracket10
+    Private Property ITax_Bracket10 As Decimal Implements Entities.ITax.Bracket10
         Get
             Return Bracket10
         End Get
@@ -210,7 +210,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Code1 As String Implements Entities.ITax.Code
+    Private Property ITax_Code As String Implements Entities.ITax.Code
         Get
             Return Code
         End Get
@@ -219,7 +219,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Description1 As String Implements Entities.ITax.Description
+    Private Property ITax_Description As String Implements Entities.ITax.Description
         Get
             Return Description
         End Get
@@ -228,7 +228,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property FixedAmount1 As Decimal Implements Entities.ITax.FixedAmount
+    Private Property ITax_FixedAmount As Decimal Implements Entities.ITax.FixedAmount
         Get
             Return FixedAmount
         End Get
@@ -240,19 +240,19 @@ Public Class Tax
     ''' <summary>
     ''' ITax exposes HQId as read-only, so it cannot be set through the interface either.
     ''' </summary>
-    Private ReadOnly Property HQId1 As Integer Implements Entities.ITax.HQId
+    Private ReadOnly Property ITax_HQId As Integer Implements Entities.ITax.HQId
         Get
             Return HQId
         End Get
     End Property
 
-    Private ReadOnly Property Id1 As Integer Implements Entities.IEntity.Id
+    Private ReadOnly Property IEntity_Id As Integer Implements Entities.IEntity.Id
         Get
             Return Id
         End Get
     End Property
 
-    Private Property IncludePreviousTax1 As Boolean Implements Entities.ITax.IncludePreviousTax
+    Private Property ITax_IncludePreviousTax As Boolean Implements Entities.ITax.IncludePreviousTax
         Get
             Return IncludePreviousTax
         End Get
@@ -261,7 +261,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property ItemMaximum1 As Decimal Implements Entities.ITax.ItemMaximum
+    Private Property ITax_ItemMaximum As Decimal Implements Entities.ITax.ItemMaximum
         Get
             Return ItemMaximum
         End Get
@@ -270,7 +270,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property ItemMinimum1 As Decimal Implements Entities.ITax.ItemMinimum
+    Private Property ITax_ItemMinimum As Decimal Implements Entities.ITax.ItemMinimum
         Get
             Return ItemMinimum
         End Get
@@ -279,7 +279,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property Percentage1 As Single Implements Entities.ITax.Percentage
+    Private Property ITax_Percentage As Single Implements Entities.ITax.Percentage
         Get
             Return Percentage
         End Get
@@ -288,7 +288,7 @@ Public Class Tax
         End Set
     End Property
 
-    Private Property UsePartialDollar1 As Boolean Implements Entities.ITax.UsePartialDollar
+    Private Property ITax_UsePartialDollar As Boolean Implements Entities.ITax.UsePartialDollar
         Get
             Return UsePartialDollar
         End Get

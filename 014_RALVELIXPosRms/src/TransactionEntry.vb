@@ -97,7 +97,7 @@ Public Class TransactionEntry
     ''' The ITransactionEntry members are implemented privately and forward to the public
     ''' properties, so a change made through the interface raises the same events.
     ''' </summary>
-    Private Property Comment1 As String Implements ITransactionEntry.Comment
+    Private Property ITransactionEntry_Comment As String Implements ITransactionEntry.Comment
         Get
             Return Me.Comment
         End Get
@@ -106,7 +106,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Commission1 As Decimal Implements ITransactionEntry.Commission
+    Private Property ITransactionEntry_Commission As Decimal Implements ITransactionEntry.Commission
         Get
             Return Me.Commission
         End Get
@@ -115,7 +115,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Cost1 As Decimal Implements ITransactionEntry.Cost
+    Private Property ITransactionEntry_Cost As Decimal Implements ITransactionEntry.Cost
         Get
             Return Me.Cost
         End Get
@@ -124,7 +124,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property DetailId1 As Integer Implements ITransactionEntry.DetailId
+    Private Property ITransactionEntry_DetailId As Integer Implements ITransactionEntry.DetailId
         Get
             Return Me.DetailId
         End Get
@@ -133,7 +133,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property DiscountReasonCode1 As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.DiscountReasonCode
+    Private Property ITransactionEntry_DiscountReasonCode As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.DiscountReasonCode
         Get
             Return Me.DiscountReasonCode
         End Get
@@ -144,7 +144,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property FullPrice1 As Decimal Implements ITransactionEntry.FullPrice
+    Private Property ITransactionEntry_FullPrice As Decimal Implements ITransactionEntry.FullPrice
         Get
             Return Me.FullPrice
         End Get
@@ -153,7 +153,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Item1 As RALVELIX.Pos.Entities.IItem Implements ITransactionEntry.Item
+    Private Property ITransactionEntry_Item As RALVELIX.Pos.Entities.IItem Implements ITransactionEntry.Item
         Get
             Return Me.Item
         End Get
@@ -162,7 +162,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Price1 As Decimal Implements ITransactionEntry.Price
+    Private Property ITransactionEntry_Price As Decimal Implements ITransactionEntry.Price
         Get
             Return Me.Price
         End Get
@@ -171,7 +171,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property PriceSource1 As PriceSource Implements ITransactionEntry.PriceSource
+    Private Property ITransactionEntry_PriceSource As PriceSource Implements ITransactionEntry.PriceSource
         Get
             Return Me.PriceSource
         End Get
@@ -180,7 +180,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Quantity1 As Double Implements ITransactionEntry.Quantity
+    Private Property ITransactionEntry_Quantity As Double Implements ITransactionEntry.Quantity
         Get
             Return Me.Quantity
         End Get
@@ -189,7 +189,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property ReturnReasonCode1 As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.ReturnReasonCode
+    Private Property ITransactionEntry_ReturnReasonCode As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.ReturnReasonCode
         Get
             Return Me.ReturnReasonCode
         End Get
@@ -198,7 +198,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property SalesRep1 As RALVELIX.Pos.Entities.ISalesRep Implements ITransactionEntry.SalesRep
+    Private Property ITransactionEntry_SalesRep As RALVELIX.Pos.Entities.ISalesRep Implements ITransactionEntry.SalesRep
         Get
             Return Me.SalesRep
         End Get
@@ -207,7 +207,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property SalesTax1 As Decimal Implements ITransactionEntry.SalesTax
+    Private Property ITransactionEntry_SalesTax As Decimal Implements ITransactionEntry.SalesTax
         Get
             Return Me.SalesTax
         End Get
@@ -216,7 +216,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Taxable1 As Boolean Implements ITransactionEntry.Taxable
+    Private Property ITransactionEntry_Taxable As Boolean Implements ITransactionEntry.Taxable
         Get
             Return Me.Taxable
         End Get
@@ -225,7 +225,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property TaxChangeReasonCode1 As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.TaxChangeReasonCode
+    Private Property ITransactionEntry_TaxChangeReasonCode As RALVELIX.Pos.Entities.IReasonCode Implements ITransactionEntry.TaxChangeReasonCode
         Get
             Return Me.TaxChangeReasonCode
         End Get
@@ -234,7 +234,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private Property Transaction1 As ITransaction Implements ITransactionEntry.Transaction
+    Private Property ITransactionEntry_Transaction As ITransaction Implements ITransactionEntry.Transaction
         Get
             Return Me.Transaction
         End Get
@@ -245,7 +245,7 @@ Public Class TransactionEntry
         End Set
     End Property
 
-    Private ReadOnly Property Id1 As Integer Implements IEntity.Id
+    Private ReadOnly Property IEntity_Id As Integer Implements IEntity.Id
         Get
             Return Me.Id
         End Get
