@@ -16,7 +16,6 @@ namespace RALVELIX.RalvelixCollaborationServices
         static CollaborationManager()
         {
             _LoadedCollaborators = new CollaboratorsCollection();
-            _LoadedCollaborators = new CollaboratorsCollection();
 
             // Runs after the collection exists; a failing scan here surfaces as a
             // TypeInitializationException on first use.
