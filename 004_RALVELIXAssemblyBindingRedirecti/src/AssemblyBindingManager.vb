@@ -240,10 +240,7 @@ Public NotInheritable Class AssemblyBindingManager
         ValidateAssemblyBindingNode(document,
             manager)
 
-        Dim numberOfAssemblies As Integer = _
-            assemblyNames.Length - 1
-
-        For i As Integer = 0 To numberOfAssemblies
+        For i As Integer = 0 To assemblyNames.Length - 1
             CheckBindingRedirectionForAssembly(document,
                 manager,
                 assemblyNames(i),
