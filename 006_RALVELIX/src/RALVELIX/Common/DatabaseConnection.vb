@@ -212,7 +212,7 @@ Namespace RALVELIX.Common
             ' The accepted range is 1 to MaxTimeout inclusive, and the lower bound equals
             ' MinTimeout. For example, "30" gives 30, while "0" and "1000000000" give -1.
             If Not success _
-              OrElse resultValue < 1 _
+              OrElse resultValue < DatabaseConnection.MinTimeout _
               OrElse resultValue > DatabaseConnection.MaxTimeout Then
                 Return -1
             Else

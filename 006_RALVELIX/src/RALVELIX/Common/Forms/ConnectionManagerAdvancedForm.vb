@@ -54,12 +54,12 @@ Friend NotInheritable Class ConnectionManagerAdvancedForm : Inherits System.Wind
 
                 ' Text that will not parse, such as an empty box, falls back to 1433.
                 If Not IsPortValid Then
-                    PortNumber = 1433
+                    PortNumber = DatabaseConnection.DefaultPort
                 End If
 
                 database.PortNumber = PortNumber
             Else
-                database.PortNumber = 1433
+                database.PortNumber = DatabaseConnection.DefaultPort
             End If
 
             Dim args As New DatabaseConnectionUpdatedEventArgs(database)
@@ -96,11 +96,11 @@ Friend NotInheritable Class ConnectionManagerAdvancedForm : Inherits System.Wind
 
             ' Unchecking the default port here enables the port box through
             ' chkDefaultPort_CheckedChanged.
-            If (database.PortNumber <> 1433) Then
+            If (database.PortNumber <> DatabaseConnection.DefaultPort) Then
                 Me.chkDefaultPort.Checked = False
                 Me.txtPort.Text = database.PortNumber.ToString(My.Application.Culture)
             Else
-                Me.txtPort.Text = CInt(1433).ToString(My.Application.Culture)
+                Me.txtPort.Text = DatabaseConnection.DefaultPort.ToString(My.Application.Culture)
             End If
         Finally
             Me.Cursor = Cursors.Default
@@ -118,7 +118,7 @@ Friend NotInheritable Class ConnectionManagerAdvancedForm : Inherits System.Wind
         Dim s As String = tb.Text
         Dim port As Integer = DatabaseConnection.ParseTimeout(s)
         ' Keeps the value within the TCP port range, 0 to 65535.
-        If port < 0 OrElse port > 65535 Then
+        If port < DatabaseConnection.MinPort OrElse port > DatabaseConnection.MaxPort Then
             ' Trim turns "Port:" into "Port" for the message.
             Dim msg As String = String.Format(My.Application.Culture, My.Resources.InvalidValueForTypeMessage, s, Me.lblPort.Text.Trim(":"c))
             RalvelixMessageBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
