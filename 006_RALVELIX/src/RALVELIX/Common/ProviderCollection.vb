@@ -8,8 +8,6 @@ Namespace RALVELIX.Common
 
       MyBase.New()
 
-      _Providers = New System.Collections.Generic.Dictionary(Of System.String, System.String)
-
     End Sub
 
     Friend Sub AddProvider(ByVal name As String, _
