@@ -48,10 +48,10 @@ Namespace DataAccess
             Dim cashFilter As New RALVELIX.Data.DataFilter(DataMappings("Number"), cashierNumber)
             Dim passFilter As New RALVELIX.Data.DataFilter(DataMappings("Password"), password)
             Dim cashierQuery As New RALVELIX.Data.DataQuery(New RALVELIX.Data.DataFilter() {cashFilter, passFilter})
-            Dim Opers As Collection(Of Cashier) = Query(cashierQuery)
+            Dim cashiers As Collection(Of Cashier) = Query(cashierQuery)
             'If nothing or no records found then return default.
-            If Opers Is Nothing OrElse Opers.Count = 0 Then Return Nothing
-            Return Opers(0)
+            If cashiers Is Nothing OrElse cashiers.Count = 0 Then Return Nothing
+            Return cashiers(0)
         End Function
 
         Public Overloads Shared Function GenerateDataMappings() As RALVELIX.Data.DataMappingCollection

@@ -204,17 +204,17 @@ Public Class PurchaseOrderEditForm
                 'if the object is delete marked, then the table cell will be truncated. 
                 'This causes craziness on the screen, and so I just replace its value with 0.
                 'When the datasource is committed to the database, of course, the 0 disappears.
-                Dim entry0 As PurchaseOrderEntry = TryCast(Me.bsPurchaseOrderEntries(e.RowIndex), PurchaseOrderEntry)
+                Dim entry As PurchaseOrderEntry = TryCast(Me.bsPurchaseOrderEntries(e.RowIndex), PurchaseOrderEntry)
                 ' TryCast gives Nothing when the row item is not a PurchaseOrderEntry. Only then
                 ' is the cell shown as 0, and otherwise the bound value is kept.
-                If entry0 Is Nothing Then
+                If entry Is Nothing Then
                     e.Value = 0
                 End If
             Case Me.dgvtbcQuantityCommitted.Name
                 'See comment above.
                 'My job is to make the quantity committed show up as zero if the item goes delete mark.
-                Dim entry1 As PurchaseOrderEntry = TryCast(Me.bsPurchaseOrderEntries(e.RowIndex), PurchaseOrderEntry)
-                If entry1 Is Nothing Then
+                Dim entry As PurchaseOrderEntry = TryCast(Me.bsPurchaseOrderEntries(e.RowIndex), PurchaseOrderEntry)
+                If entry Is Nothing Then
                     e.Value = 0
                 End If
             Case Me.dgvtbcTaxRate.Name
@@ -386,7 +386,7 @@ Public Class PurchaseOrderEditForm
 
     Private Sub SetInitialProperties()
 
-        Dim pOitem As Image
+        Dim statusImage As Image
         Dim inventoryLocationText As String
         Dim statusText As String
 
@@ -423,16 +423,16 @@ Public Class PurchaseOrderEditForm
             Select Case .Status
                 Case PurchaseOrderStatus.BackOrdered
                     statusText = My.Resources.BackOrdered
-                    pOitem = My.Resources.Partial_PO
+                    statusImage = My.Resources.Partial_PO
                 Case PurchaseOrderStatus.Closed
                     ' This runs after the PoType branch above, so a closed order also disables the
                     ' lookup buttons that branch enabled.
                     MakeFormReadOnly()
                     statusText = My.Resources.Closed
-                    pOitem = My.Resources.Closed_PO
+                    statusImage = My.Resources.Closed_PO
                 Case PurchaseOrderStatus.Open
                     statusText = My.Resources.Open
-                    pOitem = My.Resources.Open_PO
+                    statusImage = My.Resources.Open_PO
             End Select
 
             Me.txtStatus.Text = statusText
