@@ -165,7 +165,7 @@ Namespace DataAccess
                     ' database decides which ID comes back.
                     Using reader As IDataReader = command.ExecuteReader(CommandBehavior.SingleRow)
                         If reader.Read() Then
-                            returnValue = CInt(CType(reader, IDataRecord).Item("ID"))
+                            returnValue = CInt(reader.Item("ID"))
                         End If
                     End Using
                 End Using

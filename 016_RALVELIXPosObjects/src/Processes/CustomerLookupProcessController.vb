@@ -668,7 +668,7 @@ Namespace Processes
                     ' changes to PictureDirectory do not reach an existing form.
                     m_CustomerPropertiesForm.PictureDirectory = Me.PictureDirectory
 
-                    CType(m_CustomerPropertiesForm, Form).StartPosition = FormStartPosition.CenterParent
+                    m_CustomerPropertiesForm.StartPosition = FormStartPosition.CenterParent
                     Me.AddDisposableItem(m_CustomerPropertiesForm)
                 End If
 
@@ -806,7 +806,7 @@ Namespace Processes
             Get
                 If m_ShippingAddressPropertiesForm Is Nothing Then
                     m_ShippingAddressPropertiesForm = New ShippingAddressPropertiesForm()
-                    CType(m_ShippingAddressPropertiesForm, Form).StartPosition = FormStartPosition.CenterParent
+                    m_ShippingAddressPropertiesForm.StartPosition = FormStartPosition.CenterParent
                     Me.AddDisposableItem(m_ShippingAddressPropertiesForm)
                 End If
 

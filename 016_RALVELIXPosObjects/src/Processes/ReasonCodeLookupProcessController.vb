@@ -129,7 +129,7 @@ Namespace Processes
             Dim newObject As ReasonCode
             ' The copy is only shown in the properties form. It reaches the list and the database
             ' through the SavingReasonCode handler.
-            newObject = DirectCast(CType(reasonCode.Copy(), RALVELIX.Data.BusinessObjectBase), ReasonCode)
+            newObject = DirectCast(reasonCode.Copy(), ReasonCode)
 
             Me.ShowReasonCodePropertiesForm(newObject, Me.ActiveLookupForm)
 
