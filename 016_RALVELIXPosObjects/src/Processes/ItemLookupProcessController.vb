@@ -583,8 +583,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
         If config Is Nothing Then
             Return
         End If
-        Dim defaultItemTaxId As Integer = config.DefaultItemTaxId
-        e.Result = ItemTaxDataLayer.GetSingle(defaultItemTaxId)
+        e.Result = ItemTaxDataLayer.GetSingle(config.DefaultItemTaxId)
     End Sub
 
     Protected Overridable Sub OnResolvingCategory(ByVal e As Data.LookupByIdEventArgs(Of Integer, Category))
@@ -798,8 +797,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     End Sub
 
     Private Function SaveItem(ByVal item As Item) As Item
-        Dim returnValue As Item = ItemDataLayer.SaveBusinessObject(item)
-        Return returnValue
+        Return ItemDataLayer.SaveBusinessObject(item)
     End Function
 
     ''' <summary>
