@@ -104,7 +104,7 @@ Public NotInheritable Class RmsHqLogonProcess
             Dim showCustom As Boolean = (visibleConnections And DatabaseConnectionTypes.Custom) = DatabaseConnectionTypes.Custom
             Dim showHeadquarters As Boolean = (visibleConnections And DatabaseConnectionTypes.Headquarters) = DatabaseConnectionTypes.Headquarters
             Dim showOffline As Boolean = (visibleConnections And DatabaseConnectionTypes.Offline) = DatabaseConnectionTypes.Offline
-            Dim showPromotional As Boolean = (visibleConnections And DatabaseConnectionTypes.Primary) = DatabaseConnectionTypes.Primary
+            Dim showPrimary As Boolean = (visibleConnections And DatabaseConnectionTypes.Primary) = DatabaseConnectionTypes.Primary
 
             Using logonForm As New LoginForm()
                 AddHandler logonForm.LogOnRequested, AddressOf LogonForm_LogonRequested
@@ -112,7 +112,7 @@ Public NotInheritable Class RmsHqLogonProcess
                 logonForm.ShowCustomConnections = showCustom
                 logonForm.ShowHeadquartersConnection = showHeadquarters
                 logonForm.ShowOfflineConnection = showOffline
-                logonForm.ShowPrimaryConnection = showPromotional
+                logonForm.ShowPrimaryConnection = showPrimary
                 logonForm.StartPosition = Windows.Forms.FormStartPosition.CenterScreen
                 logonForm.ApplicationName = applicationName
                 logonForm.ShowDialog(owner)
