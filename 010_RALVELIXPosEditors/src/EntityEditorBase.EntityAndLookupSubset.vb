@@ -190,8 +190,7 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
         If initialSelections IsNot Nothing Then
             ' Nothing items are skipped. Each remaining entity is cached as its lookup subset
             ' so the form can select it after loading.
-            Dim e As Integer = initialSelections.Count - 1
-            For i As Integer = 0 To e
+            For i As Integer = 0 To initialSelections.Count - 1
                 Dim item As TEntity = initialSelections(i)
                 If item IsNot Nothing Then
                     Me._CachedSelections.Add(CreateSubsetFromEntity(item))
@@ -293,8 +292,7 @@ Public MustInherit Class EntityEditorBase(Of TEntity As {Class, IEntity}, TLooku
 
         ' For a title of "Items", the caption is "Items - Delete Entries".
         Dim deleteEntryCaption As System.String = Me.EntityLookupFormTitle + " - Delete Entries"
-        Dim deletePrompt As System.String = My.Resources.DeleteEntriesPrompt
-        Dim result As DialogResult = RALVELIX.Common.RalvelixMessageBox.Show(deletePrompt, deleteEntryCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        Dim result As DialogResult = RALVELIX.Common.RalvelixMessageBox.Show(My.Resources.DeleteEntriesPrompt, deleteEntryCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
         ' Only an explicit Yes proceeds. Closing the box deletes nothing.
         If result <> Windows.Forms.DialogResult.Yes Then
