@@ -416,7 +416,7 @@ Public Class CustomerEditor
         If e Is Nothing Then ExceptionHelper.ThrowNullObjectArgumentNullException("e", GetType(RALVELIX.Data.ValidateEntityEventArgs(Of String, ICustomer)))
         'CUSTOMER VALIDATION
         'START BY EXTRACTING THE NEW VALUE.
-        Dim accountNumber As String = DirectCast(e.Entity, ICustomer).AccountNumber
+        Dim accountNumber As String = e.Entity.AccountNumber
         'FIRST RULE IS THAT CUSTOMER CANNOT BE BLANK.
         If String.IsNullOrEmpty(accountNumber) Then
             ' A blank account number is generated only when the user agrees. Declining cancels
@@ -435,7 +435,7 @@ Public Class CustomerEditor
                 e.Cancel = True
                 Return
             End If
-            DirectCast(e.Entity, ICustomer).AccountNumber = accountNumber
+            e.Entity.AccountNumber = accountNumber
         End If
         'AN ACCOUNT NUMBER THAT WAS NOT CHANGED NEEDS NO FURTHER CHECK.
         If String.Equals(e.ValidationKey, accountNumber, StringComparison.OrdinalIgnoreCase) Then
