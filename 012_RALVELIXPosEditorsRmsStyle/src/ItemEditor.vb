@@ -323,11 +323,11 @@ Public Class ItemEditor
                 ' A fresh subset is built from the saved item and is located by IndexOf, which
                 ' goes by the subset's equality. When IndexOf returns -1 the lookup list stays as
                 ' it is, so this step does not add a new item to it.
-                Dim item2 = CreateSubsetFromEntity(item)
-                Dim i As Integer = EntityLookupDataSource.IndexOf(item2)
+                Dim itemSubset = CreateSubsetFromEntity(item)
+                Dim i As Integer = EntityLookupDataSource.IndexOf(itemSubset)
 
                 If (i >= 0) Then
-                    EntityLookupDataSource(i) = item2
+                    EntityLookupDataSource(i) = itemSubset
                     ' ResetItem raises ListChanged for that row, so a bound grid redraws the
                     ' replaced entry.
                     EntityLookupDataSource.ResetItem(i)

@@ -235,9 +235,9 @@ Public Class ReasonCodePropertiesForm
     Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'fix reason code and text
 
-        Dim temp As String = cmbType.SelectedItem.ToString().Replace(" ", String.Empty)
+        Dim typeName As String = cmbType.SelectedItem.ToString().Replace(" ", String.Empty)
         Try
-            ReasonCode.Type = CType(System.Enum.Parse(GetType(ReasonCodeType), temp, True), ReasonCodeType)
+            ReasonCode.Type = CType(System.Enum.Parse(GetType(ReasonCodeType), typeName, True), ReasonCodeType)
 
         Catch ex As ArgumentException
             TraceHelper.LogException(ex, RalvelixLogLevel.Error)
