@@ -478,8 +478,7 @@ Partial Public Class CustomerPropertiesForm
         Dim eventArgs As New SelectingEntityEventArgs(Of String)
         Me.OnResolvingPictureDirectory(eventArgs)
         Dim filePath As String = Path.Combine(eventArgs.Selection, Me.Customer.PictureName)
-        Dim fileExists As Boolean = File.Exists(filePath)
-        If Not fileExists Then _
+        If Not File.Exists(filePath) Then _
             Return
         Try
             ' GDI+ reports an unsupported or corrupt image file as OutOfMemoryException.

@@ -23,8 +23,7 @@ Public Class ShipToPropertiesForm
 
     Try
 
-      Dim isValidShipTo As Boolean = ValidateShipTo()
-      If Not isValidShipTo Then Return
+      If Not ValidateShipTo() Then Return
 
       DialogResult = Windows.Forms.DialogResult.OK
       Close()
