@@ -90,7 +90,7 @@ Public Class ItemEditor
         ' source.
         Dim Item As IItem = CreateNewEntity()
         Dim i As Integer
-        Dim Supplier As ISupplierListEntry
+        Dim SourceEntry As ISupplierListEntry
         Dim SupplierEntry As ISupplierListEntry
 
         With Item
@@ -168,17 +168,17 @@ Public Class ItemEditor
         ' entries. Null entries are skipped, and ElementAtOrDefault yields Nothing instead of
         ' throwing for an index out of range.
         For i = 0 To entity.Suppliers.Count - 1
-            Supplier = entity.Suppliers.ElementAtOrDefault(i)
-            If (Supplier Is Nothing) Then Continue For
+            SourceEntry = entity.Suppliers.ElementAtOrDefault(i)
+            If (SourceEntry Is Nothing) Then Continue For
 
             SupplierEntry = CreateNewSupplierListEntry()
             With SupplierEntry
-                .Cost = Supplier.Cost
-                .MasterPackQuantity = Supplier.MasterPackQuantity
-                .MinimumOrder = Supplier.MinimumOrder
-                .ReorderNumber = Supplier.ReorderNumber
-                .Supplier = Supplier.Supplier
-                .TaxRate = Supplier.TaxRate
+                .Cost = SourceEntry.Cost
+                .MasterPackQuantity = SourceEntry.MasterPackQuantity
+                .MinimumOrder = SourceEntry.MinimumOrder
+                .ReorderNumber = SourceEntry.ReorderNumber
+                .Supplier = SourceEntry.Supplier
+                .TaxRate = SourceEntry.TaxRate
             End With
             Item.Suppliers.Add(SupplierEntry)
         Next
