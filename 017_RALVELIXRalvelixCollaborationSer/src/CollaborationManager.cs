@@ -16,7 +16,6 @@ namespace RALVELIX.RalvelixCollaborationServices
         static CollaborationManager()
         {
             _LoadedCollaborators = new CollaboratorsCollection();
-            _LoadedCollaborators = new CollaboratorsCollection();
 
             // Runs after the collection exists; a failing scan here surfaces as a
             // TypeInitializationException on first use.
@@ -56,9 +55,9 @@ namespace RALVELIX.RalvelixCollaborationServices
                 foreach (Type implementation in assembly.GetTypes())
                 {
                     // Matches by interface short name, ignoring case, so any interface named
-                    // IRalvelixCollaborator qualifies; abstract types or ones lacking a public
+                    // IRalvelixCollaborator qualifies; abstract types are skipped, and ones lacking a public
                     // parameterless constructor make CreateInstance throw.
-                    if (implementation.GetInterface(typeof(IRalvelixCollaborator).Name , true) == null)
+                    if (implementation.IsAbstract || implementation.GetInterface(typeof(IRalvelixCollaborator).Name , true) == null)
                     {
                         continue;
                     }
