@@ -210,7 +210,7 @@ Public Class RmsHookManager
         End If
         Try
             For Each currentHook As Hook In Hooks
-                Dim hookKey As RegistryKey = rmsKey.OpenSubKey(currentHook.HookNumber, True)
+                Dim hookKey As RegistryKey = rmsKey.OpenSubKey(currentHook.HookNumber, False)
                 If hookKey Is Nothing Then
                     Continue For
                 End If
