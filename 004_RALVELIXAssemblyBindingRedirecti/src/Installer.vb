@@ -70,10 +70,10 @@ Public Class Installer
                 InstallException( _
                                  "Assemblies cannot be an empty string or null.")
         End If
-        ' Split does not trim: "A, B" yields " B", and the leading space becomes part of the
-        ' name written to machine.config. Empty entries from ",," pass through as empty names.
+        ' Each name is trimmed, so "A, B" yields "B", and entries that are empty after
+        ' trimming (for example from ",,") are dropped.
         Dim assemblies() As String = _
-            Split(assembliesCsv, ",")
+            Split(assembliesCsv, ",").Select(Function(s) s.Trim()).Where(Function(s) s.Length > 0).ToArray()
 
         If assemblies Is Nothing OrElse _
                 assemblies.Length = 0 Then
@@ -124,7 +124,7 @@ Public Class Installer
             Return
         End If
         Dim assemblies() As String = _
-            Split(assembliesCsv, ",")
+            Split(assembliesCsv, ",").Select(Function(s) s.Trim()).Where(Function(s) s.Length > 0).ToArray()
 
         If assemblies Is Nothing OrElse _
                 assemblies.Length = 0 Then

@@ -28,6 +28,9 @@ Public Class InstallerTests
             Assert.Equal({"RALVELIX 0.9.0.0-1.1.0.0 1.1.0.0", "RALVELIX.Data 0.9.0.0-1.1.0.0 1.1.0.0"},
                          RunSetup(folder, "Install", "Version=1.1.0.0", "MinimumVersion=0.9.0.0", "Assemblies=RALVELIX,RALVELIX.Data"))
             Assert.Empty(RunSetup(folder, "Uninstall", "MinimumVersion=0.9.0.0", "Assemblies=RALVELIX,RALVELIX.Data"))
+            ' A space after each comma, the usual way to write a list, names the same assemblies.
+            Assert.Equal({"RALVELIX 0.9.0.0-1.0.0.0 1.0.0.0", "RALVELIX.Data 0.9.0.0-1.0.0.0 1.0.0.0"},
+                         RunSetup(folder, "Install", "Version=1.0.0.0", "MinimumVersion=0.9.0.0", """Assemblies=RALVELIX, RALVELIX.Data"""))
         Finally
             If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         End Try
