@@ -132,7 +132,7 @@ Namespace RALVELIX.Common
 
                          End Sub
       ''NOTICE: We are executing this as an Async method.
-      logException.BeginInvoke(Nothing, Nothing)
+      logException.BeginInvoke(Sub(ar As IAsyncResult) logException.EndInvoke(ar), Nothing)
     End Sub
 
 #End Region
