@@ -26,7 +26,7 @@ Public NotInheritable Class EventsHelper
         ' rest still run.
         For Each handler As [Delegate] In [event].GetInvocationList()
             Try
-                handler.DynamicInvoke(args)
+                handler.DynamicInvoke(Nothing, args)
             Catch ex As Exception
             End Try
         Next handler
@@ -40,7 +40,7 @@ Public NotInheritable Class EventsHelper
         If [event] Is Nothing Then Return
         For Each handler As [Delegate] In [event].GetInvocationList()
             Try
-                handler.DynamicInvoke(args)
+                handler.DynamicInvoke(Nothing, args)
             Catch ex As Exception
             End Try
         Next handler
@@ -75,14 +75,14 @@ Public NotInheritable Class EventsHelper
         ' Invoke when off its thread, blocking this pool thread until it finishes. Other targets,
         ' including shared methods with no Target, run on the pool thread.
         Dim c As System.ComponentModel.ISynchronizeInvoke = TryCast([event].Target, System.ComponentModel.ISynchronizeInvoke)
-        If c IsNot Nothing AndAlso c.InvokeRequired Then c.Invoke([event], New Object() {args}) : Return
-        [event].DynamicInvoke(args)
+        If c IsNot Nothing AndAlso c.InvokeRequired Then c.Invoke([event], New Object() {Nothing, args}) : Return
+        [event].DynamicInvoke(Nothing, args)
     End Sub
 
     Private Shared Sub RaiseAsyncEvent(ByVal [event] As EventHandler, ByVal args As EventArgs)
         Dim c As System.ComponentModel.ISynchronizeInvoke = TryCast([event].Target, System.ComponentModel.ISynchronizeInvoke)
-        If c IsNot Nothing AndAlso c.InvokeRequired Then c.Invoke([event], New Object() {args}) : Return
-        [event].DynamicInvoke(args)
+        If c IsNot Nothing AndAlso c.InvokeRequired Then c.Invoke([event], New Object() {Nothing, args}) : Return
+        [event].DynamicInvoke(Nothing, args)
     End Sub
 End Class
 
