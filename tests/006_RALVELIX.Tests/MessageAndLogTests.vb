@@ -60,6 +60,19 @@ Public Class MessageAndLogTests
     End Sub
 
     <Fact>
+    Public Sub LoggingWhileTheLogFileIsInUseGivesUpAfterItsRetries()
+        Dim application As RalvelixApplicationInfo = RalvelixApplicationInfo.ExecutingApplicationInfo
+        Dim marker As String = Guid.NewGuid().ToString()
+        TraceHelper.LogInformation("The log file exists.")
+
+        Using held As New FileStream(application.LogFileLocation, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            TraceHelper.LogException(New InvalidOperationException(marker))
+        End Using
+
+        Assert.DoesNotContain(marker, File.ReadAllText(application.LogFileLocation))
+    End Sub
+
+    <Fact>
     Public Sub UnhandledExceptionIsReportedToThePortal()
         Dim port As Integer
         Dim probe As New TcpListener(IPAddress.Loopback, 0)

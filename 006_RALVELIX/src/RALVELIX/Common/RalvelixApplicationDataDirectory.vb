@@ -108,6 +108,9 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
         directoryInfo = fileInfo.Directory
         If Not directoryInfo.Exists Then
             Try
+                If Not directoryInfo.Parent.Exists Then
+                    directoryInfo.Parent.Create()
+                End If
                 Dim directorySecurityInfo As DirectorySecurity
                 directorySecurityInfo = GenerateDirectorySecurityInfo(directoryInfo.Parent.FullName)
                 directorySecurityInfo.RemoveAccessRuleAll(New FileSystemAccessRule(UsersGroupSID, 0, AccessControlType.Allow))
@@ -115,7 +118,7 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
                 directoryInfo.Create(directorySecurityInfo)
             Catch ioException As IO.IOException
                 If retryCount > 0 Then
-                    Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1)
+                    Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1, writeToEventLog)
                 Else
                     WriteException(ioException, writeToEventLog)
                     Return Nothing
@@ -125,11 +128,14 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
                     directoryInfo.Create()
                 Catch ioException As IO.IOException
                     If retryCount > 0 Then
-                        Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1)
+                        Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1, writeToEventLog)
                     Else
-                        WriteException(unauthorized, writeToEventLog)
+                        WriteException(ioException, writeToEventLog)
                         Return Nothing
                     End If
+                Catch unauthorizedCreate As UnauthorizedAccessException
+                    WriteException(unauthorizedCreate, writeToEventLog)
+                    Return Nothing
                 End Try
             Catch notSupported As PlatformNotSupportedException
                 ' Where the platform has no access control lists (Mono on Unix), the folder is
@@ -141,19 +147,19 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
             Return fileInfo.Open(fileMode, fileAccess, fileShare)
         Catch ioException As IO.IOException
             If retryCount > 0 Then
-                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1)
+                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1, writeToEventLog)
             End If
             WriteException(ioException, writeToEventLog)
             Return Nothing
         Catch unauthorized As UnauthorizedAccessException
             If retryCount > 0 Then
-                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1)
+                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1, writeToEventLog)
             End If
             WriteException(unauthorized, writeToEventLog)
             Return Nothing
         Catch securityException As Security.SecurityException
             If retryCount > 0 Then
-                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1)
+                Return OpenFile(fileName, fileMode, fileAccess, fileShare, retryCount - 1, writeToEventLog)
             End If
             WriteException(securityException, writeToEventLog)
             Return Nothing
@@ -225,9 +231,9 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
         End If
 
         authorizationRules = securityObject.GetAccessRules(True, False, identityType)
+        Dim defaultAccessRuleFound As Boolean
         If authorizationRules IsNot Nothing AndAlso authorizationRules.Count > 0 Then
             Dim accessRule As FileSystemAccessRule
-            Dim defaultAccessRuleFound As Boolean
             For Each accessRule In authorizationRules
                 If Not accessRule.IdentityReference.Equals(UsersGroupSID) Then
                 Else
@@ -238,9 +244,9 @@ Public NotInheritable Class RalvelixApplicationDataDirectory
                     End If
                 End If
             Next
-            If topLevel AndAlso Not defaultAccessRuleFound Then
-                securityObject.AddAccessRule(DefaultDirectoryAccessRule)
-            End If
+        End If
+        If topLevel AndAlso Not defaultAccessRuleFound Then
+            securityObject.AddAccessRule(DefaultDirectoryAccessRule)
         End If
     End Sub
 
