@@ -372,15 +372,17 @@ Namespace RALVELIX.Data
             Dim strippedValue As String = invalidCharacterReplacer.Replace(value, String.Empty)
 
             Try
-                ' Names are tried before codes. Enum.Parse throws ArgumentException when nothing
-                ' matches, including when stripping leaves an empty string, and that drives the
+                ' Names are tried before codes. Text that is not a member name, including an empty
+                ' string left by stripping, raises ArgumentException, and that drives the
                 ' fallback below.
+                If Not IsValidStateNameString(strippedValue) Then Throw New ArgumentException(My.Resources.StateParameterCannotBeConverted, "value")
                 Dim parsedName As StateName = CType([Enum].Parse(GetType(StateName), strippedValue, ignoreCase), StateName)
                 Return New State(parsedName)
 
             Catch argExc As ArgumentException
 
                 Try
+                    If Not IsValidStateCodeString(strippedValue) Then Throw New ArgumentException(My.Resources.StateParameterCannotBeConverted, "value")
                     Dim parsedCode As StateCode = CType([Enum].Parse(GetType(StateCode), strippedValue, ignoreCase), StateCode)
                     Return New State(parsedCode)
 
@@ -435,6 +437,9 @@ Namespace RALVELIX.Data
         ''' invalid character supression when a format option does not match
         ''' short, long, s, or l.</remarks>
         Public Overloads Function ToString(ByVal format As String) As String
+            If format Is Nothing Then
+                format = String.Empty
+            End If
             ' The short form is tested before the long one, so the short form wins if a format
             ' string matches both patterns.
             If Regex.IsMatch(format, ShortFormatPattern, RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
