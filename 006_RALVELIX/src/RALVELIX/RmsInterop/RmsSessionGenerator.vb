@@ -101,7 +101,7 @@ Namespace RALVELIX.RmsInterop
                 Return Nothing
             End If
 
-            conInfoType = Type.GetTypeFromProgID("QSRules.ConnectionInfo", True)
+            conInfoType = Type.GetTypeFromProgID("QSRules.ConnectionInfo", False)
 
             If conInfoType Is Nothing Then
                 If throwOnError Then
