@@ -294,6 +294,13 @@ Namespace System.Collections.ObjectModel
                     Me.Remove(Me.Dictionary(key))
 
             Else
+                For i As Integer = 0 To Me.Items.Count - 1
+                    If Me.Comparer.Equals(Me.GetKeyForItem(Me.Items(i)), key) Then
+                        Me.RemoveItem(Me.Items(i))
+                        Return True
+                    End If
+                Next
+
                 Return False
             End If
         End Function
