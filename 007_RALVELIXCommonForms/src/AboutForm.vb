@@ -21,7 +21,7 @@ Public NotInheritable Class AboutForm
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         Try
-            Process.Start("mailto://" & _
+            Process.Start("mailto:" & _
                 llEmail.Text & "?subject=SUPPORT: " & _
                 My.Application.Info.ProductName & " " & _
                 My.Application.Info.Version.ToString)
