@@ -100,7 +100,7 @@ Public Class DataGridViewColumnSelector
       UnwireParentFormEventHandlers(parent)
     End If
 
-    If parent.Visible Then
+    If parent.Visible AndAlso grid.Visible Then
       ' The layout is read only when the form is already showing, and always for the grid held
       ' by the DataGridView property.
       RalvelixDataGridViewSettingsSerializer.ReadSettings(New DataGridView() {DataGridView})
@@ -159,6 +159,7 @@ Public Class DataGridViewColumnSelector
   ''' for Opening.
   ''' </summary>
   Protected Overridable Sub AddContextMenuStripItems(menu As ContextMenuStrip)
+    If menu Is Nothing Then Return
     If menu.Items.Count > 0 AndAlso
     menu.Items(0).Name IsNot ShowHideColumnsToolStripButtonName Then
       menu.Items.Add(ShowHideColumnsToolStripSeparator)
@@ -267,6 +268,7 @@ Public Class DataGridViewColumnSelector
     RemoveHandler grid.RowContextMenuStripChanged, AddressOf DataGridView_RowContextMenuStripChanged
     RemoveHandler grid.RowsAdded, AddressOf DataGridView_RowsAdded
     RemoveHandler grid.VisibleChanged, AddressOf DataGridView_VisibleChanged
+    UnwireParentFormEventHandlers(grid.FindForm())
 
     ' Grid events are removed before the strip hooks.
     UnwireDataGridViewContextMenuStripEventHandlers(grid)
@@ -326,6 +328,7 @@ Public Class DataGridViewColumnSelector
     AddHandler grid.RowContextMenuStripChanged, AddressOf DataGridView_RowContextMenuStripChanged
     AddHandler grid.RowsAdded, AddressOf DataGridView_RowsAdded
     AddHandler grid.VisibleChanged, AddressOf DataGridView_VisibleChanged
+    If grid.Visible Then WireParentFormEventHandlers(grid.FindForm())
 
     WireDataGridViewContextMenuStripEventHandlers(grid)
     WireDataGridViewColumnContextMenuStripEventHandlers(grid)
@@ -419,11 +422,10 @@ Public Class DataGridViewColumnSelector
     Set(value As DataGridView)
       ' Assigning the current grid again does nothing: no rewiring and no DataGridViewChanged.
       If value Is DataGridView Then Return
-      ' Only a Nothing assignment unwires the previous grid and strips its menu items.
-      If value Is Nothing Then
-        UnwireDataGridViewEventHandlers(m_DataGridView)
-        RemoveShowHideColumnsContextMenuItems(m_DataGridView)
-      Else
+      ' Any assignment unwires the previous grid and strips its menu items.
+      UnwireDataGridViewEventHandlers(m_DataGridView)
+      RemoveShowHideColumnsContextMenuItems(m_DataGridView)
+      If value IsNot Nothing Then
         WireDataGridViewEventHandlers(value)
       End If
 
