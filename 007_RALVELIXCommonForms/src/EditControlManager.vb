@@ -10,7 +10,7 @@ Imports System.Windows.Forms
 ''' on each control in the designer. The Obsolete error flag makes every reference to this class
 ''' fail to compile.
 ''' </summary>
-<ProvideProperty("TrackingEnabled", GetType(Control))> _
+<ProvideProperty("TrackingEnabled", GetType(TextBoxBase))> _
 <EditorBrowsable(EditorBrowsableState.Never)> _
 <Obsolete("Unused class.", True)> _
 Public Class EditControlManager
@@ -210,6 +210,10 @@ Public Class EditControlManager
 
         ' Unwire the control
         UnwireControl(control)
+        If control Is ActiveControl Then
+            m_CurrentControl = Nothing
+            OnActiveControlChanged(EventArgs.Empty)
+        End If
 
         ' Remove it from our list
         ControlList.Remove(control)
@@ -225,6 +229,10 @@ Public Class EditControlManager
 
         ' Clear the list
         ControlList.Clear()
+        If ActiveControl IsNot Nothing Then
+            m_CurrentControl = Nothing
+            OnActiveControlChanged(EventArgs.Empty)
+        End If
     End Sub
 
     Public Sub SetTrackingEnabled(ByVal control As TextBoxBase, ByVal enabled As Boolean)
@@ -252,6 +260,10 @@ Public Class EditControlManager
             ' A new control added as disabled is still unwired. RemoveHandler for a handler
             ' that was never added does nothing.
             UnwireControl(control)
+            If control Is ActiveControl Then
+                m_CurrentControl = Nothing
+                OnActiveControlChanged(EventArgs.Empty)
+            End If
         End If
 
     End Sub
