@@ -474,7 +474,7 @@ Partial Public Class LookupControlInternal
 
             cellValue = row.Cells(Me.SelectedColumnIndex).Value
 
-            If cellValue Is Nothing Then Exit Sub
+            If cellValue Is Nothing Then Continue For
 
             cellText = cellValue.ToString
 
@@ -679,7 +679,7 @@ Partial Public Class LookupControlInternal
     Protected Overridable Sub SetLookupString()
         If Me.CurrentSelection Is Nothing Then Exit Sub
         If lookupDataGridView.VisibleColumnCount = 0 Then Exit Sub
-        If Me.SelectedColumnIndex > lookupDataGridView.ColumnCount Then Exit Sub
+        If Me.SelectedColumnIndex >= lookupDataGridView.ColumnCount Then Exit Sub
 
         Dim column As DataGridViewColumn
         Dim headerText As String
@@ -713,7 +713,7 @@ Partial Public Class LookupControlInternal
 
         If Me.DataSource Is Nothing _
                 OrElse lookupDataGridView.VisibleColumnCount = 0 _
-                OrElse Me.SelectedColumnIndex > lookupDataGridView.ColumnCount Then Return
+                OrElse Me.SelectedColumnIndex >= lookupDataGridView.ColumnCount Then Return
 
         Dim column As DataGridViewColumn
 
