@@ -116,7 +116,7 @@ Public Class RalvelixDataGridView
     If firstDisplayedScrollingRowIndex >= Me.RowCount - 1 Then
       Me.FirstDisplayedScrollingRowIndex = Me.RowCount - 1
     Else
-      Me.FirstDisplayedScrollingRowIndex = Me.FirstDisplayedScrollingRowIndex + 1
+      Me.FirstDisplayedScrollingRowIndex = firstDisplayedScrollingRowIndex
     End If
   End Sub
 
@@ -139,7 +139,7 @@ Public Class RalvelixDataGridView
       MyBase.PaintBackground(graphics, clipBounds, gridBounds)
     Else
       ' When disabled, only the clip area is filled, with the control colour.
-      graphics.FillRectangle(New SolidBrush(SystemColors.Control), clipBounds)
+      graphics.FillRectangle(SystemBrushes.Control, clipBounds)
     End If
   End Sub
 
