@@ -193,7 +193,9 @@ Public Class RalvelixSelectionBrowser
             Return txtValue.ReadOnly
         End Get
         Set(ByVal Value As Boolean)
+            If Value = txtValue.ReadOnly Then Exit Property
             txtValue.ReadOnly = Value
+            OnReadOnlyChanged(EventArgs.Empty)
         End Set
     End Property
 
