@@ -170,6 +170,7 @@ Public Class RalvelixTabControl
             Dim clipRegion As New Region(rectClip)
             clipRegion.Xor(rectTab)
             graphics.Clip = clipRegion
+            clipRegion.Dispose()
         End If
 
         ' Outer border. 
@@ -189,6 +190,7 @@ Public Class RalvelixTabControl
 
         ' The clip is restored so later drawing, such as the tabs, is not clipped.
         graphics.Clip = oldClip
+        oldClip.Dispose()
         p.Dispose()
     End Sub    'Draw3DBorder
 
@@ -293,6 +295,8 @@ Public Class RalvelixTabControl
             ' Fill the tab background. 
             If page Is SelectedTab Then
                 selectLine = 2
+            Else
+                selectLine = 1
             End If
             ' Colour priority is hover (enabled, unselected, HotTrack on, runtime only), then an
             ' explicit SelectedTabColor, then an explicit TabColor, then the page's own BackColor.
@@ -560,7 +564,9 @@ Public Class RalvelixTabControl
                         graphics.DrawImage(tabImage, r1.Location)
 
                     End Using
-                    DrawTabImage(graphics, index, r1)
+                    If DrawTabImage(graphics, index, r1) Then
+                        r1 = TextRectAfterImage(r1)
+                    End If
                     DrawTabText(graphics, index, r1)
                 End If
             Next
@@ -603,10 +609,25 @@ Public Class RalvelixTabControl
             ' The 2 px enlargement is undone so the image and text sit exactly where they do on
             ' unselected tabs.
             r1.Inflate(-2, -2)
-            DrawTabImage(graphics, SelectedIndex, r1)
+            If DrawTabImage(graphics, SelectedIndex, r1) Then
+                r1 = TextRectAfterImage(r1)
+            End If
             DrawTabText(graphics, SelectedIndex, r1)
         End If
     End Sub
+
+    Private Function TextRectAfterImage(ByVal tabRect As Rectangle) As Rectangle
+        If Alignment <= TabAlignment.Bottom Then
+            tabRect.Width = tabRect.Width - ImageList.ImageSize.Width
+            tabRect.Offset(ImageList.ImageSize.Width, 0)
+        ElseIf Alignment = TabAlignment.Left Then
+            tabRect.Height = tabRect.Height - ImageList.ImageSize.Height
+        Else
+            tabRect.Height = tabRect.Height - ImageList.ImageSize.Height
+            tabRect.Offset(0, ImageList.ImageSize.Height)
+        End If
+        Return tabRect
+    End Function
 
     Protected Overridable Function DrawTabImage(ByVal graphics As Graphics, ByVal index As Integer, ByVal tabRect As Rectangle) As Boolean
         ' Rectangles of 1 px or less are skipped.
@@ -718,6 +739,7 @@ Public Class RalvelixTabControl
                 ControlPaint.DrawStringDisabled(graphics, tab.Text, tabFont, disabledBackColor, tabRect, stringFormat)
             End If
             textBrush.Dispose()
+            stringFormat.Dispose()
 
             graphics.ResetTransform()
         End If
@@ -789,6 +811,7 @@ Public Class RalvelixTabControl
         MyBase.DestroyHandle()
         If VisualStylesEnabled() AndAlso _Theme IsNot Nothing Then
             _Theme.Close()
+            _Theme = Nothing
         End If
     End Sub
 
