@@ -137,10 +137,10 @@ Public Class RalvelixTextBox
             Case RalvelixTextBoxStyle.Currency
                 Dim formattedValue As String = value
 
-                ' Only digit-only input is shifted; text that already holds the decimal separator
-                ' is parsed as typed. With two decimal digits, "12345" becomes "123.45", "12"
-                ' becomes ".12" and "5" becomes ".05".
-                If UseFixedDecimal AndAlso Not value.Contains(format.CurrencyDecimalSeparator) Then
+                ' Only digit-only string input is shifted; text that already holds the decimal
+                ' separator is parsed as typed, and non-string values are never shifted. With two
+                ' decimal digits, "12345" becomes "123.45", "12" becomes ".12" and "5" becomes ".05".
+                If UseFixedDecimal AndAlso TypeOf data Is String AndAlso Not value.Contains(format.CurrencyDecimalSeparator) Then
                     Dim valueLength As Integer = value.Length
                     If valueLength < format.NumberDecimalDigits + 1 Then
                         formattedValue = format.CurrencyDecimalSeparator & value.PadLeft(format.NumberDecimalDigits, "0"c)

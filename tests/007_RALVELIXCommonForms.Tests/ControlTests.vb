@@ -66,6 +66,25 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub AFixedDecimalCurrencyBoxReadsTypedDigitsAsCentsButShowsBoundAmountsWhole()
+        Dim table As New DataTable()
+        table.Columns.Add("Price", GetType(Decimal))
+        table.Rows.Add(100D)
+        Using form As New Form()
+            Dim box As New RalvelixTextBox With {.TextBoxStyle = RalvelixTextBoxStyle.Currency, .UseFixedDecimal = True}
+            box.DataBindings.Add("Text", table, "Price", True)
+            form.Controls.Add(box)
+            form.Show()
+            Assert.Equal(100D.ToString("c", box.CurrentFormat), box.Text)
+
+            Validate(box, "12345")
+            Assert.Equal(123.45D, table.Rows(0)("Price"))
+            Assert.Equal(123.45D.ToString("c", box.CurrentFormat), box.Text)
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheStatePickersListAndSelectStates()
         Using form As New Form()
             Dim states As New StateComboBox()
