@@ -86,7 +86,7 @@ Public Class StringFilterControl
         End If
 
         DirectCast(Me.bindingSource(0), StringFilterNode).CheckState = selectAllItemCheckState
-        dgvMain.InvalidateRow(0)
+        If dgvMain.RowCount > 0 Then dgvMain.InvalidateRow(0)
 
         btnOk.Enabled = hasChecked
     End Sub
@@ -132,13 +132,14 @@ Public Class StringFilterControl
         If nodes Is Nothing Then
             Me.bindingSource.DataSource = GetType(StringFilterNode)
         Else
-            Me.bindingSource.DataSource = nodes
+            Me.bindingSource.DataSource = New List(Of StringFilterNode)(nodes)
 
             ' add select all node if trere are any items
             If Me.bindingSource.Count > 0 Then
                 ' The select-all row is added only when there are value rows, so an empty list
                 ' shows no rows at all.
                 Me.bindingSource.Insert(0, New StringFilterNode(My.Resources.SelectAll, CheckState.Checked))
+                CalculateSelectAllItemCheckState()
             End If
         End If
 
