@@ -149,9 +149,9 @@ Public MustInherit Class BindableBase
     Protected Function SetProperty(Of T)(ByVal propertyName As String, ByRef oldValue As T, ByVal newValue As T) As Boolean
         If String.IsNullOrEmpty(propertyName) Then ExceptionHelper.ThrowCannotBeNullOrEmptyStringArgumentException("propertyName")
 
-        ' Two Nothing references count as equal, so no change is raised. Value types skip this
-        ' test.
-        If Not GetType(T).IsValueType AndAlso oldValue Is Nothing AndAlso newValue Is Nothing Then Return False
+        ' Two Nothing references count as equal, so no change is raised. Two empty nullable
+        ' values count as equal too.
+        If oldValue Is Nothing AndAlso newValue Is Nothing Then Return False
 
         ' Equals is called on the old value. When the old value is Nothing and the new one is not,
         ' the assignment goes ahead. For example, 5 to 5 returns False, and Nothing to "a" returns
