@@ -170,10 +170,8 @@ Public MustInherit Class BusinessObjectBase
 	''' </summary>
 	Public Sub BeginEdit() Implements ISupportUndo.BeginEdit
 
-		Me.m_BindingEdit = True
-
 		' An explicit call always pushes a level. Data binding's BeginEdit is ignored while
-		' the flag set above is on.
+		' a binding edit is open.
 		Me.CopyState(Me.EditLevel + 1)
 
 	End Sub
@@ -267,7 +265,10 @@ Public MustInherit Class BusinessObjectBase
 		' Data binding may call BeginEdit many times for one row. Only the first call while no
 		' binding edit is open takes a snapshot, so one EndEdit or CancelEdit closes exactly
 		' one level.
-		If (Not (Me.m_DisableIEditableObject Or Me.m_BindingEdit)) Then Me.BeginEdit()
+		If (Not (Me.m_DisableIEditableObject Or Me.m_BindingEdit)) Then
+			Me.m_BindingEdit = True
+			Me.BeginEdit()
+		End If
 
 	End Sub
 

@@ -34,4 +34,16 @@ Public Class BindableFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CancelPutsTheBoundObjectBackAfterTheBindingEndedItsEdit()
+        Dim widget As New Widget(1, "Bolt", 3)
+        Using form As New WidgetForm(widget)
+            form.Show()
+            form.NameBox.Text = "Nut"
+            form.Source.EndEdit()
+            form.Finish(False)
+            Assert.Equal("Bolt", widget.Name)
+        End Using
+    End Sub
+
 End Class
