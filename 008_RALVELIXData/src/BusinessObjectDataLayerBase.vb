@@ -9,7 +9,7 @@ Imports System.Text.RegularExpressions
 Public MustInherit Class BusinessObjectDataLayerBase(Of T As IBusinessObject)
     Inherits SqlDataLayerBase
 #Region "Constant Fields"
-    Private Const PropertyNameSplitPattern As String = "^\w+\.\w+$"
+    Private Const PropertyNameSplitPattern As String = "\."
     Private Const RemoveSpecialSyntax As String = "[\[\]\.]"
     Private Const SelectCommandPattern As String = "^SELECT\s"
     ''' <summary>
@@ -180,12 +180,14 @@ Public MustInherit Class BusinessObjectDataLayerBase(Of T As IBusinessObject)
                         Case [OperatorType].Between
                             query.Append(Me.BuildBetweenFilterString(dataProperty, count))
                         Case Else
+                            Dim filterStart As Integer = query.Length
                             query.Append(Me.BuildFilterString(filterLoop.Operator, dataProperty, count))
                             If filterLoop.DataMapping.FilterType = FilterType.String AndAlso _
                             filterLoop.Operator = OperatorType.Equal AndAlso _
                             filterLoop.UpperValue Is Nothing Then
                                 ' A string equality with no value also matches NULL rows.
-                                query.AppendFormat(" OR {0} IS NULL", dataProperty)
+                                query.Insert(filterStart, "("c)
+                                query.AppendFormat(" OR {0} IS NULL)", dataProperty)
                             End If
                     End Select
             End Select
