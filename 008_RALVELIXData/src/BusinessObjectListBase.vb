@@ -489,7 +489,7 @@ Public MustInherit Class BusinessObjectListBase(Of T As BusinessObjectListBase(O
             Dim child As C = item
             child.SetParent(Me)
             Me.ForceBusinessObjectEditLevel(child)
-            child.EditLevelAdded = Me.EditLevel
+            If Not Object.ReferenceEquals(Me(index), item) Then child.EditLevelAdded = Me.EditLevel
             MyBase.SetItem(index, item)
 
         Finally
