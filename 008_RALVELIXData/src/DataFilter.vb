@@ -26,7 +26,7 @@ Public Class DataFilter
     ''' exists for the filter type.
     ''' </remarks>
     Public Sub New(ByVal mapping As DataMapping)
-        Me.New(mapping, CType(OperatorType.Equal, Object), OperatorType.Equal)
+        Me.New(mapping, CType(Nothing, Object), OperatorType.Equal)
     End Sub
 
     ''' <summary>
