@@ -100,8 +100,8 @@ Public MustInherit Class EditableBusinessObjectDataLayerBase(Of T As BusinessObj
 
         ' Query database.
         Dim filter As New DataFilter(DataMappings.UniqueIdentifier, item.GetIdValue)
-        ' The object exists when the query returns at least one row. Query returns Nothing
-        ' after logging an InvalidOperationException, and that also counts as not existing.
+        ' The object exists when the query returns at least one row. Query logs an
+        ' InvalidOperationException and passes it on to the caller.
         Dim results As Collection(Of T) = Me.Query(filter)
 
         ' Examine results.
@@ -211,15 +211,14 @@ Public MustInherit Class EditableBusinessObjectDataLayerBase(Of T As BusinessObj
                 Do While reader.Read
                     ' Attempt to map row to a business object.
                     Dim item As T
-                    ' A NullReferenceException from Map stops reading and returns the objects
-                    ' mapped so far, and the remaining rows are dropped. A Nothing result only
-                    ' skips that one row.
+                    ' A NullReferenceException from Map is passed on to the caller. A Nothing
+                    ' result only skips that one row.
                     Try
                         ' Map item.
                         item = Me.Map(reader)
                     Catch ex As NullReferenceException
-                        ' Already added entitlements that exist so we dont need to add it again.
-                        Return results
+                        ' Pass the error on.
+                        Throw
                     End Try
 
                     ' Check that a valid item was returned.
@@ -262,14 +261,14 @@ Public MustInherit Class EditableBusinessObjectDataLayerBase(Of T As BusinessObj
 
                     ' Attempt to map row to a business object.
                     Dim item As T
-                    ' Same handling as OnQueryInternal: a NullReferenceException ends the read
-                    ' with partial results.
+                    ' Same handling as OnQueryInternal: a NullReferenceException is passed on
+                    ' to the caller.
                     Try
                         ' Map item.
                         item = Me.Map(reader)
                     Catch ex As NullReferenceException
-                        ' Already added entitlements that exist so we dont need to add it again.
-                        Return results
+                        ' Pass the error on.
+                        Throw
                     End Try
 
                     ' Check that a valid item was returned.
@@ -387,8 +386,8 @@ Public MustInherit Class EditableBusinessObjectDataLayerBase(Of T As BusinessObj
             ' Extract value.
             Dim value As Object
             Try
-                ' Any exception while reading or converting a property drops that one
-                ' parameter and moves on, so the command is built without it.
+                ' Any exception while reading or converting a property is passed on, so the
+                ' command is never built without that parameter.
                 value = DetermineSqlValue(ExtractValueFromProperty(mapping.PropertyName, item))
                 ' Nothing and DBNull both become DBNull.Value, because ADO.NET sends SQL NULL
                 ' only for DBNull.Value.
@@ -399,7 +398,7 @@ Public MustInherit Class EditableBusinessObjectDataLayerBase(Of T As BusinessObj
                     parameter.Value = value
                 End If
             Catch
-                Continue For
+                Throw
             End Try
 
 AddParameter:
@@ -430,6 +429,7 @@ AddParameter:
             Return OnQueryInternal(filters)
         Catch ex As InvalidOperationException
             TraceHelper.LogException(ex, RalvelixLogLevel.Information)
+            Throw
         Finally
             ' Close the connection.
             If Not connectionIsAlreadyOpen Then
@@ -481,10 +481,10 @@ AddParameter:
             ' connection only after every row is read.
             Return OnQuery(dataQuery)
         Catch ex As InvalidOperationException
-            ' An InvalidOperationException is logged at Information level and the method
-            ' returns Nothing, so callers must handle Nothing. Other exceptions propagate
-            ' after the connection is closed.
+            ' An InvalidOperationException is logged at Information level and then passed on
+            ' to the caller. Other exceptions propagate after the connection is closed.
             TraceHelper.LogException(ex, RalvelixLogLevel.Information)
+            Throw
         Finally
             ' Close the connection.
             If Not connectionIsAlreadyOpen Then
