@@ -54,6 +54,7 @@ Public NotInheritable Class RalvelixMath
         ' Inverse of the cost formula: price = cost / (1 − margin/100). For example, cost 170 and
         ' margin 15 give 200. Margins above 100 give a negative price: cost 100 and margin 150
         ' give −200.
+        If cost = 0@ Then Return 0@
         Return CDec(CDbl(cost) / (1.0R - (profitMargin / 100.0R)))
 
     End Function
@@ -111,6 +112,7 @@ Public NotInheritable Class RalvelixMath
         Dim power As Double = 10.0R ^ places
         Dim result As Double
 
+        If places >= 0 AndAlso places <= 15 AndAlso Math.Round(d, places) = d Then Return d
         result = (d * power)
         result = Math.Floor(result)
         Return (result / power)
@@ -146,6 +148,7 @@ Public NotInheritable Class RalvelixMath
         Dim power As Double = 10.0R ^ places
         Dim result As Double
 
+        If places >= 0 AndAlso places <= 15 AndAlso Math.Round(d, places) = d Then Return d
         result = (d * power)
         result = Math.Ceiling(result)
         Return (result / power)
