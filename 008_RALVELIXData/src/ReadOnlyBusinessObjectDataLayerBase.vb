@@ -55,12 +55,12 @@ Public MustInherit Class ReadOnlyBusinessObjectDataLayerBase(Of T As IReadOnlyBu
                 While (rdr.Read())
                     Dim obj As T
                     Try
-                        ' A NullReferenceException while mapping stops the read and returns the
-                        ' rows mapped so far. The Using blocks still dispose the reader and the
+                        ' A NullReferenceException while mapping stops the read and is rethrown
+                        ' to the caller. The Using blocks still dispose the reader and the
                         ' command.
                         obj = Me.Map(rdr)
                     Catch ex As NullReferenceException
-                        Return items
+                        Throw
 
                     End Try
 
@@ -112,7 +112,7 @@ Public MustInherit Class ReadOnlyBusinessObjectDataLayerBase(Of T As IReadOnlyBu
                     Try
                         obj = Me.Map(rdr)
                     Catch ex As NullReferenceException
-                        Return items
+                        Throw
 
                     End Try
 
