@@ -34,16 +34,19 @@ Public MustInherit Class SqlDataLayerBase
     Private ReadOnly _Connection As IDbConnection
     Private ReadOnly _ConnectionType As ConnectionType
     ''' <summary>
-    ''' Shared across every instance and connection in the process. Nested BeginTransaction calls
-    ''' from any data layer join the one transaction, which was opened on whichever connection began
-    ''' it first.
+    ''' Guards the shared transaction tables below.
     ''' </summary>
-    Private Shared _Transaction As IDbTransaction
+    Private Shared ReadOnly _TransactionLock As New Object()
     ''' <summary>
-    ''' Nesting depth. BeginTransaction adds one, and CommitTransaction removes one and commits only
-    ''' on reaching zero.
+    ''' Shared across every instance in the process, keyed by connection. Nested BeginTransaction calls
+    ''' from any data layer on the same connection join the one transaction opened on that connection.
     ''' </summary>
-    Private Shared _TransactionLevel As Int32
+    Private Shared ReadOnly _Transactions As New Dictionary(Of IDbConnection, IDbTransaction)
+    ''' <summary>
+    ''' Nesting depth per connection. BeginTransaction adds one, and CommitTransaction removes one and
+    ''' commits only on reaching zero.
+    ''' </summary>
+    Private Shared ReadOnly _TransactionLevels As New Dictionary(Of IDbConnection, Int32)
 
 #End Region
 
@@ -156,9 +159,14 @@ Public MustInherit Class SqlDataLayerBase
         ' Only the outermost call opens a transaction. Inner calls only raise the level, and their
         ' isolationLevel is ignored. A transaction left behind by a failed save is over once its
         ' connection has closed (Connection is then Nothing), so a new one is begun.
-        If Me._Transaction IsNot Nothing AndAlso Me._Transaction.Connection Is Nothing Then Me._Transaction = Nothing : Me._TransactionLevel = 0
-        If Me._Transaction Is Nothing Then Me._Transaction = Me.Connection.BeginTransaction(isolationLevel)
-        Me._TransactionLevel += 1
+        SyncLock _TransactionLock
+            Dim Current As IDbTransaction = Nothing
+            If _Transactions.TryGetValue(Me.Connection, Current) AndAlso Current.Connection Is Nothing Then _Transactions.Remove(Me.Connection) : _TransactionLevels.Remove(Me.Connection)
+            If Not _Transactions.ContainsKey(Me.Connection) Then _Transactions(Me.Connection) = Me.Connection.BeginTransaction(isolationLevel)
+            Dim Level As Int32
+            _TransactionLevels.TryGetValue(Me.Connection, Level)
+            _TransactionLevels(Me.Connection) = Level + 1
+        End SyncLock
 
     End Sub
 
@@ -170,10 +178,16 @@ Public MustInherit Class SqlDataLayerBase
     Protected Sub ClearTransaction()
         ' Disposes only after every begun level has been committed. While levels remain, or when
         ' there is no transaction, it does nothing.
-        If Me._TransactionLevel > 0 OrElse Me._Transaction Is Nothing Then Exit Sub
+        SyncLock _TransactionLock
+            Dim Level As Int32
+            _TransactionLevels.TryGetValue(Me.Connection, Level)
+            Dim Current As IDbTransaction = Nothing
+            If Level > 0 OrElse Not _Transactions.TryGetValue(Me.Connection, Current) OrElse Current Is Nothing Then Exit Sub
 
-        Me._Transaction.Dispose()
-        Me._Transaction = Nothing
+            Current.Dispose()
+            _Transactions.Remove(Me.Connection)
+            _TransactionLevels.Remove(Me.Connection)
+        End SyncLock
 
     End Sub
 
@@ -186,12 +200,20 @@ Public MustInherit Class SqlDataLayerBase
         ' For example, two Begin calls give level 2. The first Commit drops it to 1 and commits
         ' nothing; the second drops it to 0 and commits. Extra commits are clamped at zero. The
         ' transaction stays set until ClearTransaction.
-        Me._TransactionLevel -= 1
-        If Me._TransactionLevel < 0 Then
-            Me._TransactionLevel = 0
-        ElseIf Me._TransactionLevel = 0 AndAlso Me._Transaction IsNot Nothing Then
-            Me._Transaction.Commit()
-        End If
+        SyncLock _TransactionLock
+            Dim Level As Int32
+            _TransactionLevels.TryGetValue(Me.Connection, Level)
+            Level -= 1
+            Dim Current As IDbTransaction = Nothing
+            If Level < 0 Then
+                _TransactionLevels(Me.Connection) = 0
+            Else
+                _TransactionLevels(Me.Connection) = Level
+                If Level = 0 AndAlso _Transactions.TryGetValue(Me.Connection, Current) AndAlso Current IsNot Nothing Then
+                    Current.Commit()
+                End If
+            End If
+        End SyncLock
 
     End Sub
 
@@ -312,7 +334,11 @@ Public MustInherit Class SqlDataLayerBase
     Protected ReadOnly Property Transaction() As IDbTransaction
         Get
             ' Nothing when no transaction has been begun, or after ClearTransaction has run.
-            Return Me._Transaction
+            SyncLock _TransactionLock
+                Dim Current As IDbTransaction = Nothing
+                _Transactions.TryGetValue(Me.Connection, Current)
+                Return Current
+            End SyncLock
         End Get
     End Property
 
