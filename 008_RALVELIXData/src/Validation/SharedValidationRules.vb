@@ -37,14 +37,14 @@ Friend NotInheritable Class SharedValidationRules
 
         ' Stays Nothing when the type is unknown and create is False.
         Dim result As ValidationRulesManager = Nothing
-        If Not m_Managers.TryGetValue(objectType, result) Then
-            If create Then
-                SyncLock m_Managers
+        SyncLock m_Managers
+            If Not m_Managers.TryGetValue(objectType, result) Then
+                If create Then
                     result = New ValidationRulesManager
                     m_Managers.Add(objectType, result)
-                End SyncLock
+                End If
             End If
-        End If
+        End SyncLock
 
         Return result
 
@@ -57,7 +57,9 @@ Friend NotInheritable Class SharedValidationRules
         ByVal objectType As Type) As Boolean
 
         ' True once a manager was created for the type, even if no rules were added to it.
-        Return m_Managers.ContainsKey(objectType)
+        SyncLock m_Managers
+            Return m_Managers.ContainsKey(objectType)
+        End SyncLock
 
     End Function
 
