@@ -107,8 +107,8 @@ Imports RALVELIX.Data
         Else
             Try
                 _BirthDate = New Date(CInt(matches.Groups("bYear").Value), CInt(matches.Groups("bMonth").Value), CInt(matches.Groups("bDay").Value)) 'this should throw, if the format is wrong, everything should blow
-            Catch ex As FormatException
-                _BirthDate = New Date(CInt(matches.Groups("bDay").Value), CInt(matches.Groups("bMonth").Value), CInt(matches.Groups("bYear").Value)) 'solves the month day reversed problem
+            Catch ex As ArgumentOutOfRangeException
+                _BirthDate = New Date(CInt(matches.Groups("bYear").Value), CInt(matches.Groups("bDay").Value), CInt(matches.Groups("bMonth").Value)) 'solves the month day reversed problem
             End Try
         End If
 
@@ -117,11 +117,14 @@ Imports RALVELIX.Data
                 ' Expiry code 77 means the licence has no expiry date.
                 _ExpirationDate = Date.MaxValue
             Case "88"
-                ' Expiry code 88 means the year after eYear, in the birth month, on day 30.
-                _ExpirationDate = New Date(CInt(String.Concat(Date.Now.Year.ToString(My.Application.Culture).Substring(0, 2), matches.Groups("eYear").Value)) + 1, CInt(matches.Groups("bMonth").Value), 30) 'Illinois style... expires on their 30 day
+                ' Expiry code 88 means the year after eYear, in the birth month, on day 30, or on
+                ' the last day of that month when it is shorter.
+                Dim expYear As Integer = CInt(String.Concat(Date.Now.Year.ToString(My.Application.Culture).Substring(0, 2), matches.Groups("eYear").Value)) + 1
+                Dim expMonth As Integer = _BirthDate.Month
+                _ExpirationDate = New Date(expYear, expMonth, Math.Min(30, Date.DaysInMonth(expYear, expMonth))) 'Illinois style... expires on their 30 day
             Case "99"
                 ' Expiry code 99 uses the birth month and day in the expiry year.
-                _ExpirationDate = New Date(CInt(String.Concat(Date.Now.Year.ToString(My.Application.Culture).Substring(0, 2), matches.Groups("eYear").Value)), CInt(matches.Groups("bMonth").Value), CInt(matches.Groups("bDay").Value)) 'does not expire
+                _ExpirationDate = New Date(CInt(String.Concat(Date.Now.Year.ToString(My.Application.Culture).Substring(0, 2), matches.Groups("eYear").Value)), _BirthDate.Month, _BirthDate.Day) 'does not expire
             Case Else
                 ' The first two digits of the current year are prefixed to the two-digit expiry
                 ' year, so "27" becomes 2027 during the 2000s.
@@ -136,7 +139,7 @@ Imports RALVELIX.Data
                     _ExpirationDate = New Date(year, month, day)
                 Else
                     ' Other states expire on the holder's birth day within the expiry month.
-                    _ExpirationDate = New Date(year, month, CInt(matches.Groups("bDay").Value))
+                    _ExpirationDate = New Date(year, month, _BirthDate.Day)
                 End If
 
         End Select

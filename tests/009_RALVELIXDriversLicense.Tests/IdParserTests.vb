@@ -59,6 +59,15 @@ Public Class IdParserTests
     End Sub
 
     <Fact>
+    Public Sub StripeDatesWithMonthAndDayReversedOrAFebruaryCode88Parse()
+        ' Birth block 19801503: month and day reversed, read as 15 March 1980; expires on the 15th.
+        Dim reversed As IIdentificationData = IdParser.Parse(Scans.MagneticStripe("CA", "ANYTOWN", "6360141234567=280819801503"))
+        Assert.Equal({New Date(1980, 3, 15), New Date(2028, 8, 15)}, {reversed.BirthDate, reversed.ExpirationDate})
+        ' Expiry code 88 for a holder born in February: the last day of February of the next year.
+        Assert.Equal(New Date(2029, 2, 28), IdParser.Parse(Scans.MagneticStripe("IL", "CHICAGO", "6360351234567=288819800215")).ExpirationDate)
+    End Sub
+
+    <Fact>
     Public Sub UnrecognisedReadsAreInvalidFormat()
         For Each read As String In {"%CAANYTOWN^?", "@not a barcode", "hello"}
             Assert.Equal(ParseIdFailedErrorCode.InvalidFormat, Assert.Throws(Of ParseIdException)(Function() IdParser.Parse(read)).ErrorCode)
