@@ -10,7 +10,8 @@ Public Class ParseIdException
 #Region " Fields "
 
 	''' <summary>
-	''' The protected constructors take no code, so they leave this at UnknownError.
+	''' The protected constructors take no code, so they leave this at UnknownError; the
+	''' deserializing one restores the serialized code.
 	''' </summary>
 	Private ReadOnly _ErrorCode As ParseIdFailedErrorCode
 
@@ -72,11 +73,22 @@ Public Class ParseIdException
 	''' <param name="context">The <see cref="StreamingContext"/> that contains contextual information about the source or destination.</param>
 	Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
 		MyBase.New(info, context)
+		_ErrorCode = CType(info.GetValue("ErrorCode", GetType(ParseIdFailedErrorCode)), ParseIdFailedErrorCode)
 	End Sub
 
 #End Region
 
 #Region " Methods "
+
+	''' <summary>
+	''' Sets the <see cref="SerializationInfo"/> with information about the exception, including the error code.
+	''' </summary>
+	''' <param name="info">The <see cref="SerializationInfo"/> that holds the serialized object data about the exception being thrown.</param>
+	''' <param name="context">The <see cref="StreamingContext"/> that contains contextual information about the source or destination.</param>
+	Public Overrides Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+		MyBase.GetObjectData(info, context)
+		info.AddValue("ErrorCode", _ErrorCode)
+	End Sub
 
 	''' <summary>
 	''' Case Else covers UnknownError and any value outside the defined members.
