@@ -29,6 +29,7 @@ Friend MustInherit Class IdParserBase
 	Protected _ResidenceAddress As String = String.Empty
 	Protected _ResidenceAddress2 As String = String.Empty
 	Protected _ResidenceCity As String = String.Empty
+	Protected _ResidenceState As Data.State
 	Protected _ResidenceZipCode As String = String.Empty
 	Protected _LicenseNumber As String = String.Empty
 	Protected _BirthDate As Date

@@ -103,7 +103,7 @@ Friend Class Pdf417BarcodeLicenseParser
           Case "DAN"
             _ResidenceCity = value
           Case "DAO"
-            _State = value
+            _ResidenceState = value
           Case "DAP"
             _ResidenceZipCode = value
           Case "DAQ"

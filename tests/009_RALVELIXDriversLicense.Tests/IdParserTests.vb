@@ -42,6 +42,11 @@ Public Class IdParserTests
     End Sub
 
     <Fact>
+    Public Sub APdf417ResidenceStateLeavesTheMailingState()
+        Assert.Equal(StateCode.CA, IdParser.Parse(Scans.Pdf417.Replace("DAJCA", "DAJCA" & vbLf & "DAONV")).State.StateCode)
+    End Sub
+
+    <Fact>
     Public Sub ParsesACode128Read()
         Dim id As IIdentificationData = IdParser.Parse(Scans.Code128)
 
