@@ -382,6 +382,7 @@ Partial Public Class EntityLookupForm : Inherits Common.Forms.RalvelixForm
 
       _AllowNew = value
       Me.UpdateNewButtonStatus()
+      Me.UpdateCopyButtonStatus()
     End Set
   End Property
 
