@@ -295,11 +295,14 @@ Public NotInheritable Class CustomPosButtonManager
 
         ' get the image format
         Dim imageFormat As ImageFormat = picture.RawFormat
+        If imageFormat.Equals(ImageFormat.MemoryBmp) Then
+            imageFormat = ImageFormat.Bmp
+        End If
 
         ' convert image to bytes
         Using memoryStream As New MemoryStream
             ' The image is saved in its own RawFormat, so the stored bytes keep its encoding,
-            ' e.g. a PNG stays a PNG.
+            ' e.g. a PNG stays a PNG. An in-memory bitmap is saved as a BMP.
             picture.Save(memoryStream, imageFormat)
             ' ToArray copies only the bytes that were written, not the stream's whole buffer
             ' capacity.
