@@ -600,6 +600,7 @@ Public NotInheritable Class EntityColumnManager
             ' Sized to its header text and left out of fill distribution. The second column,
             ' as the only fill column, takes all the remaining width.
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            .DataPropertyName = "ItemTypeText"
             .DefaultCellStyle = CenteredDataGridViewCellStyle
             .HeaderText = My.Resources.ItemPropertiesFormItemType_TypeColumnHeader
             .Name = .DataPropertyName
@@ -610,6 +611,7 @@ Public NotInheritable Class EntityColumnManager
         col = New DataGridViewTextBoxColumn
         With col
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            .DataPropertyName = "ItemLookupCode"
             .DefaultCellStyle = CenteredDataGridViewCellStyle
             .HeaderText = My.Resources.ItemPropertiesFormItemType_ItemLookupCodeColumnHeader
             .Name = .DataPropertyName
