@@ -193,21 +193,24 @@ Partial Public Class ItemPropertiesForm
     If e.Value Is Nothing Then Return
     If e.DesiredType Is GetType(Decimal) Then
       Dim Value As Decimal
-      ' A failed TryParse leaves Value at zero, and ParsingApplied stops the grid parsing it
-      ' again, so unparsable text is stored as 0 rather than rejected.
-      Decimal.TryParse(e.Value.ToString(), Value)
-      e.ParsingApplied = True
-      e.Value = Value
+      ' Empty text is stored as 0. Otherwise a failed TryParse leaves ParsingApplied False, so
+      ' the grid's own parsing rejects the unparsable text rather than storing 0.
+      If Decimal.TryParse(e.Value.ToString(), Value) OrElse e.Value.ToString().Trim().Length = 0 Then
+        e.ParsingApplied = True
+        e.Value = Value
+      End If
     ElseIf e.DesiredType Is GetType(Double) Then
       Dim Value As Double
-      Double.TryParse(e.Value.ToString(), Value)
-      e.ParsingApplied = True
-      e.Value = Value
+      If Double.TryParse(e.Value.ToString(), Value) OrElse e.Value.ToString().Trim().Length = 0 Then
+        e.ParsingApplied = True
+        e.Value = Value
+      End If
     End If
   End Sub
 
 
   Private Sub dgvPricingTable_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvPricingTable.EditingControlShowing
+    RemoveHandler e.Control.KeyPress, AddressOf DataGridViewCell_KeyPress
     AddHandler e.Control.KeyPress, AddressOf DataGridViewCell_KeyPress
   End Sub
 
