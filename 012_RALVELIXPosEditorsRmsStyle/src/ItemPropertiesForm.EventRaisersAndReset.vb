@@ -60,11 +60,19 @@ Partial Public Class ItemPropertiesForm
 
                 pbItemPicture.SizeMode = PictureBoxSizeMode.CenterImage
             End If
+            Dim previous_image As Image = pbItemPicture.Image
             pbItemPicture.Image = item_image
+            If previous_image IsNot Nothing Then
+                previous_image.Dispose()
+            End If
         Catch Ex As Exception
 
             ' just leave the picture box blank...
+            Dim shown_image As Image = pbItemPicture.Image
             pbItemPicture.Image = Nothing
+            If shown_image IsNot Nothing Then
+                shown_image.Dispose()
+            End If
         End Try
     End Sub
 
@@ -511,12 +519,12 @@ Partial Public Class ItemPropertiesForm
         End If
 
         ' Alias subtab
-        If _SuppliersTabInitialized Then
+        If _AliasTabInitialized Then
             bsAliases.Clear()
         End If
 
         ' Substitutes subtab
-        If _SuppliersTabInitialized Then
+        If _SubstitutionsTabInitialized Then
             bsSubstitutes.Clear()
         End If
 
