@@ -48,9 +48,9 @@ Friend NotInheritable Class RmsRegistrySettings
             Try
                 subkey = key.OpenSubKey(RmsStoreOperationsManagerPath, False)
                 If subkey Is Nothing Then
-                    ' Returning here also skips the logo read; the Finally blocks still close
-                    ' subkey and key.
-                    Return
+                    ' Leaving here skips only the pictures read; the logo read below still
+                    ' runs.
+                    Exit Try
                 End If
 
                 Try
