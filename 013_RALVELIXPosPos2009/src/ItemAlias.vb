@@ -101,6 +101,9 @@ Public Class ItemAlias
         Set(ByVal value As Integer)
             ' Events are raised only when the value actually changes.
             If Not ((Me._ItemId = value)) Then
+                If Me._Item.HasLoadedOrAssignedValue Then
+                    Throw New System.Data.Linq.ForeignKeyReferenceAlreadyHasValueException()
+                End If
                 Me.SendPropertyChanging()
                 Me._ItemId = value
                 Me.SendPropertyChanged("ItemId")
@@ -117,7 +120,7 @@ Public Class ItemAlias
             If Not (String.Equals(Me._Alias, value)) Then
                 Me.SendPropertyChanging()
                 Me._Alias = value
-                Me.SendPropertyChanged("[Alias]")
+                Me.SendPropertyChanged("Alias")
             End If
         End Set
     End Property
