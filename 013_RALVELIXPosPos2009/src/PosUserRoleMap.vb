@@ -136,6 +136,11 @@ Public Class PosUserRoleMap
             If ((Object.Equals(Me._PosUser.Entity, value) = False)) Then
                 Me.SendPropertyChanging()
                 Me._PosUser.Entity = value
+                If ((value Is Nothing) = False) Then
+                    Me._UserId = value.Id
+                Else
+                    Me._UserId = CType(Nothing, Integer)
+                End If
                 Me.SendPropertyChanged("PosUser")
             End If
         End Set
@@ -150,6 +155,11 @@ Public Class PosUserRoleMap
             If ((Object.Equals(Me._PosRole.Entity, value) = False)) Then
                 Me.SendPropertyChanging()
                 Me._PosRole.Entity = value
+                If ((value Is Nothing) = False) Then
+                    Me._ChildRoleId = value.Id
+                Else
+                    Me._ChildRoleId = CType(Nothing, Integer)
+                End If
                 Me.SendPropertyChanged("PosRole")
             End If
         End Set
