@@ -28,7 +28,7 @@ Public Class Currency
       With instance
         ' Code is cut to 17 characters, the width of its NVarChar(17) column.
         .Code = .Code.Truncate(17)
-        .Description = .Description.Truncate(30)
+        .Description = .Description.Truncate(25)
       End With
     End If
 
