@@ -656,14 +656,16 @@ Public Class Customer
         End Get
         Set(ByVal value As IShipTo)
             ' A value that is Nothing, or any IShipTo that is not a ShipTo, clears the link. In
-            ' that case the reference and the id are written straight to their fields, so no
-            ' change events are raised. A ShipTo goes through PrimaryShipTo and does raise them.
+            ' that case the reference and the id are written straight to their fields, between
+            ' the change events, so the cleared link is saved. A ShipTo goes through PrimaryShipTo.
             Dim newShipTo As ShipTo = TryCast(value, ShipTo)
             If newShipTo Is Nothing Then
                 ' The id becomes 0, not Nothing, which keeps the Int NOT NULL column satisfiable
                 ' without waiting for PrepareInstanceForUpdate.
+                Me.SendPropertyChanging()
                 _PrimaryShipTo = Nothing
                 _PrimaryShipToId = 0
+                Me.SendPropertyChanged("PrimaryShipTo")
             Else
                 PrimaryShipTo = newShipTo
             End If

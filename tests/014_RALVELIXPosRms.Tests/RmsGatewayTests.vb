@@ -96,6 +96,41 @@ Public Class RmsGatewayTests
             Assert.Throws(Of NotSupportedException)(Function() data.CreateInstance(Of IHQEntity)())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ClearedPrimaryShipToIsSaved()
+        Dim customerId As Integer
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.CreateInstance(Of ICustomer)()
+            customer.AccountNumber = "S" & DateTime.Now.Ticks.ToString().Substring(8)
+            customer.LastName = "Ship-to"
+            Dim shipTo As IShipTo = data.CreateInstance(Of IShipTo)()
+            shipTo.Name = "Home"
+            customer.ShipToAddresses.Add(shipTo)
+            data.InsertEntity(customer)
+            data.CommitChanges()
+            customer.PrimaryShipTo = shipTo
+            data.CommitChanges()
+            customerId = customer.Id
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.ListEntities(Of ICustomer)().Single(Function(c) c.Id = customerId)
+            Assert.NotNull(customer.PrimaryShipTo)
+            customer.PrimaryShipTo = Nothing
+            data.CommitChanges()
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.ListEntities(Of ICustomer)().Single(Function(c) c.Id = customerId)
+            Assert.Null(customer.PrimaryShipTo)
+            For Each shipTo As IShipTo In customer.ShipToAddresses.ToList()
+                data.DeleteEntity(shipTo)
+            Next
+            data.DeleteEntity(customer)
+            data.CommitChanges()
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
