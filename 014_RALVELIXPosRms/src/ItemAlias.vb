@@ -94,9 +94,9 @@ Public Class ItemAlias
             If (String.Equals(Me._Alias, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._Alias = value
-                ' The name raised includes the brackets, so a listener that filters by name must
-                ' match "[Alias]", not "Alias".
-                Me.SendPropertyChanged("[Alias]")
+                ' The name raised excludes the brackets, so a listener that filters by name must
+                ' match "Alias", not "[Alias]".
+                Me.SendPropertyChanged("Alias")
             End If
         End Set
     End Property
