@@ -678,7 +678,7 @@ Public Class Store
     ''' The parent is held in an EntityRef, which can defer loading the parent until it is first
     ''' read.
     ''' </summary>
-    <Association(Name:="Store_Store", Storage:="_ParentStore", ThisKey:="Id", OtherKey:="ParentStoreId", IsForeignKey:=True)> _
+    <Association(Name:="Store_Store", Storage:="_ParentStore", ThisKey:="ParentStoreId", OtherKey:="Id", IsForeignKey:=True)> _
      Public Property ParentStore() As Store
         Get
             Return _ParentStore.Entity

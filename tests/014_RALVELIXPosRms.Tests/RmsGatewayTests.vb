@@ -131,6 +131,26 @@ Public Class RmsGatewayTests
             data.CommitChanges()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StoreReadsItsParentStore()
+        Using connection As SqlConnection = OpenStore(), command As SqlCommand = connection.CreateCommand()
+            connection.Open()
+            command.Parameters.AddWithValue("@head", 9101)
+            command.Parameters.AddWithValue("@branch", 9102)
+            command.CommandText = "INSERT INTO Store (ID, Name, ParentStoreID) VALUES (@head, 'Head office', 0), (@branch, 'Branch', @head)"
+            command.ExecuteNonQuery()
+            Try
+                Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+                    Assert.Equal(9101, data.ListEntities(Of IStore)().Single(Function(s) s.Id = 9102).ParentStore.Id)
+                    Assert.Null(data.ListEntities(Of IStore)().Single(Function(s) s.Id = 9101).ParentStore)
+                End Using
+            Finally
+                command.CommandText = "DELETE FROM Store WHERE ID IN (@head, @branch)"
+                command.ExecuteNonQuery()
+            End Try
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
