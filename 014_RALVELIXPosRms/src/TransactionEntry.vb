@@ -80,6 +80,10 @@ Public Class TransactionEntry
             If Not .TaxChangeReasonCodeId.HasValue Then
                 .TaxChangeReasonCodeId = RALVELIX.Common.DEFAULT_INDENTITY_VALUE
             End If
+
+            If Not .QuantityDiscountId.HasValue Then
+                .QuantityDiscountId = RALVELIX.Common.DEFAULT_INDENTITY_VALUE
+            End If
         End With
     End Sub
 
@@ -87,7 +91,7 @@ Public Class TransactionEntry
 
     Public ReadOnly Property ExtendedPrice() As Decimal
         Get
-            Return Cost * Quantity
+            Return Price * Quantity
         End Get
     End Property
 

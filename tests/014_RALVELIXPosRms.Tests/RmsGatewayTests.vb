@@ -98,6 +98,25 @@ Public Class RmsGatewayTests
     End Sub
 
     <Fact>
+    Public Sub SaleLineIsSavedAndPricedFromItsPrice()
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim sale As ITransaction = data.CreateInstance(Of ITransaction)()
+            Dim line As ITransactionEntry = data.CreateInstance(Of ITransactionEntry)()
+            line.Price = 4.5D
+            line.Cost = 2D
+            line.Quantity = 2
+            sale.Entries.Add(line)
+            data.InsertEntity(sale)
+            data.CommitChanges()
+            Assert.False(line.IsNew)
+            Assert.Equal(9D, DirectCast(line, TransactionEntry).ExtendedPrice)
+            data.DeleteEntity(line)
+            data.DeleteEntity(sale)
+            data.CommitChanges()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ClearedPrimaryShipToIsSaved()
         Dim customerId As Integer
         Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
