@@ -54,9 +54,10 @@ Public Class TransactionHold
 	Private _DefaultReturnReasonCode As EntityRef(Of ReasonCode)
 	Private _DefaultTaxChangeReasonCode As EntityRef(Of ReasonCode)
 
-	Protected Friend Shared Sub PrepareInstanceForUpdate(instance As TransactionHold)
+	Protected Friend Shared Sub PrepareInstanceForUpdate(instance As TransactionHold, currentDateTime As DateTime)
 		If instance IsNot Nothing Then
 			With instance
+				If .ExpirationOrDueDate = Nothing Then .ExpirationOrDueDate = currentDateTime
 				.Comment = .Comment.Truncate(50)
 				If .CustomerId Is Nothing Then
 					.CustomerId = New Nullable(Of Integer)(0)
@@ -678,7 +679,7 @@ Public Class TransactionHold
 		End Get
 	End Property
 
-	<Column(Storage:="_ExpirationOrDueDate", DbType:="DateTime NOT NULL", IsDbGenerated:=True, UpdateCheck:=UpdateCheck.Never)> _
+	<Column(Storage:="_ExpirationOrDueDate", DbType:="DateTime NOT NULL", UpdateCheck:=UpdateCheck.Never)> _
 	Public Property ExpirationOrDueDate() As Date
 		Get
 			Return Me._ExpirationOrDueDate

@@ -163,7 +163,7 @@ Public Class RmsDataContext
 		Me.ExecuteDynamicInsert(instance)
 	End Sub
 	Private Sub InsertTransactionHold(ByVal instance As TransactionHold)
-		TransactionHold.PrepareInstanceForUpdate(instance)
+		TransactionHold.PrepareInstanceForUpdate(instance, GetSystemDate())
 		Me.ExecuteDynamicInsert(instance)
 	End Sub
 	Private Sub InsertTransactionHoldEntry(ByVal instance As TransactionHoldEntry)
@@ -483,7 +483,7 @@ Public Class RmsDataContext
 		Me.ExecuteDynamicUpdate(instance)
 	End Sub
 	Private Sub UpdateTransactionHold(ByVal instance As TransactionHold)
-		TransactionHold.PrepareInstanceForUpdate(instance)
+		TransactionHold.PrepareInstanceForUpdate(instance, GetSystemDate())
 		Dim changes As ModifiedMemberInfo() = Me.TransactionHolds.GetModifiedMembers(instance)
 		If (changes.Length = 0) Then
 			Return

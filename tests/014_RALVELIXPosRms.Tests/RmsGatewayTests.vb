@@ -152,6 +152,27 @@ Public Class RmsGatewayTests
     End Sub
 
     <Fact>
+    Public Sub HeldTransactionKeepsItsDueDate()
+        Dim holdId As Integer
+        Dim dueDate As New Date(2031, 5, 6)
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim hold As ITransactionHold = data.CreateInstance(Of ITransactionHold)()
+            hold.HoldComment = "Due date"
+            hold.ExpirationOrDueDate = dueDate
+            data.InsertEntity(hold)
+            data.CommitChanges()
+            holdId = hold.Id
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim hold As ITransactionHold = data.ListEntities(Of ITransactionHold)().Single(Function(h) h.Id = holdId)
+            Assert.Equal(dueDate, hold.ExpirationOrDueDate)
+            data.DeleteEntity(hold)
+            data.CommitChanges()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StoreReadsItsParentStore()
         Using connection As SqlConnection = OpenStore(), command As SqlCommand = connection.CreateCommand()
             connection.Open()
