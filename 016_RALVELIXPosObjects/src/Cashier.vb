@@ -143,7 +143,7 @@ Public Class Cashier
         Set(ByVal value As CashierDrawerNumber)
             ' The change is reported under the name passed here, which is what change and rule
             ' handling see for this property.
-            SetProperty("CashDrawerName", m_CashDrawerNumber, value)
+            SetProperty("CashDrawerNumber", m_CashDrawerNumber, value)
         End Set
     End Property
 
