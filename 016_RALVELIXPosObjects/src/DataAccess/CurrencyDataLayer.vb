@@ -35,7 +35,7 @@ Namespace DataAccess
 
                 tempMappings.Add("Code", "[Currency].[Code]", FilterType.String)
                 tempMappings.Add("Description", "[Currency].[Description]", FilterType.String)
-                tempMappings.Add("ExchangeRate", "[Currency].[ExchangeRate]", FilterType.Int32)
+                tempMappings.Add("ExchangeRate", "[Currency].[ExchangeRate]", FilterType.Numeric)
                 tempMappings.Add("HqId", "[Currency].[HQID]", FilterType.Int32, True)
                 tempMappings.Add("Id", "[Currency].[ID]", FilterType.Int32, True)
                 tempMappings.Add("Locale", "[Currency].[LocaleID]", FilterType.Int32)
