@@ -164,4 +164,19 @@ Public Class CustomerLookupTests
         Assert.Equal(1, shown)
     End Sub
 
+    ''' <summary>A layaway customer that is loaded and saved again keeps its layaway flag.</summary>
+    <Fact>
+    Public Sub SavedCustomerKeepsItsLayawayFlag()
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16LA'")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [LayawayCustomer]) VALUES ('T16LA', 'Tester016', 1)")
+        Using customers As New DataAccess.CustomerDataLayer(ConnectionManager.PrimaryConnection)
+            Dim customer As Customer = customers.GetSingle(CInt(StoreDatabase.Execute("SELECT [ID] FROM [Customer] WHERE [AccountNumber] = 'T16LA'")))
+            customer.FirstName = "Edited"
+            customers.SaveBusinessObject(customer)
+        End Using
+        Dim layaway As Object = StoreDatabase.Execute("SELECT [LayawayCustomer] FROM [Customer] WHERE [AccountNumber] = 'T16LA'")
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] = 'T16LA'")
+        Assert.True(CBool(layaway))
+    End Sub
+
 End Class

@@ -295,6 +295,7 @@ Public Class CustomerDataLayer
     customer.FirstName = CStr(record.Item("FirstName"))
     customer.GlobalCustomer = CBool(record.Item("GlobalCustomer"))
     customer.LastName = CStr(record.Item("LastName"))
+    customer.LayawayCustomer = CBool(record.Item("LayawayCustomer"))
     customer.LimitPurchase = CBool(record.Item("LimitPurchase"))
     ' A NULL note is read as an empty string, so Notes is never Nothing after mapping.
     If IsDBNull(record.Item("Notes")) Then
