@@ -57,7 +57,7 @@ Namespace DataAccess
     <Obsolete("Using a DatabaseConnection object implies we need to dispose.  disposeOfConnection will automatically be set to True.")> _
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     Public Sub New(ByVal connection As DatabaseConnection, ByVal disposeOfConnection As Boolean)
-      Me.New(connection.CreateDbConnection(), disposeOfConnection)
+      Me.New(connection.CreateDbConnection(), True)
     End Sub
 
     ''' <summary>
