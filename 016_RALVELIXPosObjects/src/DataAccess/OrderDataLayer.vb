@@ -90,8 +90,8 @@ Public Class OrderDataLayer
                 "ExpirationOrDueDate", _
                 "[Order].[ExpirationOrDueDate]", _
                 FilterType.Time)
-            ' Id and LastUpdated are flagged True. They are the mapped columns that InsertCommand
-            ' does not write.
+            ' Id, LastUpdated and Time are flagged True. They are the mapped columns that
+            ' InsertCommand does not write.
             mappings.Add( _
                 "Id", _
                 "[Order].[ID]", _
@@ -155,7 +155,8 @@ Public Class OrderDataLayer
             mappings.Add( _
                 "Time", _
                 "[Order].[Time]", _
-                FilterType.Time)
+                FilterType.Time, _
+                True)
             mappings.Add( _
                 "Total", _
                 "[Order].[Total]", _
