@@ -155,6 +155,7 @@ Public Class OrderEntryDataLayer
         entry.Comment = CStr(record("Comment"))
         entry.Cost = CDec(record("Cost"))
         entry.Description = CStr(record("Description"))
+        entry.FullPrice = CDec(record("FullPrice"))
         entry.PriceSold = CDec(record("Price"))
         ' CType on an enum does not check the number. A stored value with no matching PriceSource
         ' member is kept as an undefined enum value without error.
