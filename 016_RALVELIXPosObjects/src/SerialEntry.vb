@@ -82,11 +82,14 @@ Public Class SerialEntry
     End Get
   End Property
 
-  Private ReadOnly m_ItemID As Integer
-  Public ReadOnly Property ItemId() As Integer
+  Private m_ItemID As Integer
+  Public Property ItemId() As Integer
     Get
       Return m_ItemID
     End Get
+    Friend Set(ByVal value As Integer)
+      m_ItemID = value
+    End Set
   End Property
 
   Private ReadOnly m_LastUpdated As Date

@@ -44,6 +44,7 @@ Namespace DataAccess
             ' column read here, including the three serial number texts, makes its conversion
             ' throw.
             mapped = New SerialEntry(CInt(record("HQID")), CInt(record("ID")), CDate(record("LastUpdated")), CInt(record("StoreID")), CInt(record("TransactionEntryID")))
+            mapped.ItemId = CInt(record("ItemID"))
             mapped.SerialNumber1 = CStr(record("SerialNumber"))
             mapped.SerialNumber2 = CStr(record("SerialNumber2"))
             mapped.SerialNumber3 = CStr(record("SerialNumber3"))
