@@ -155,7 +155,7 @@ Namespace DataAccess
                 builder.Add("IncludePreviousTax", "[Tax].[IncludePreviousTax]", FilterType.Boolean)   ' <generate /> '
                 builder.Add("ItemMaximum", "[Tax].[ItemMaximum]", FilterType.Numeric)   ' <generate /> '
                 builder.Add("ItemMinimum", "[Tax].[ItemMinimum]", FilterType.Numeric)   ' <generate /> '
-                builder.Add("Precentage", "[Tax].[Percentage]", FilterType.Numeric) ' <generate /> '
+                builder.Add("Percentage", "[Tax].[Percentage]", FilterType.Numeric) ' <generate /> '
                 builder.Add("UsePartialDollar", "[Tax].[UsePartialDollar]", FilterType.Boolean) ' <generate /> '
                 ' Storing a read-only copy stops callers of the shared instance from altering it.
                 m_DataMappings = builder.GetReadOnlyCopy
@@ -181,7 +181,7 @@ Namespace DataAccess
         Protected Overrides ReadOnly Property InsertCommand() As String
             Get
                 ' ID and HQID are not in the column list, so they are never written on insert.
-                Return "INSERT INTO [Tax] ([ApplyOverMinimum], [Bracket00], [Bracket01], [Bracket02], [Bracket03], [Bracket04], [Bracket05], [Bracket06], [Bracket07], [Bracket08], [Bracket09], [Bracket10], [Code], [Description], [FixedAmount], [IncludePreviousTax], [ItemMaximum], [ItemMinimum], [Percentage], [UsePartialDollar]) VALUES (@ApplyOverMinimum, @Bracket00, @Bracket01, @Bracket02, @Bracket03, @Bracket04, @Bracket05, @Bracket06, @Bracket07, @Bracket08, @Bracket09, @Bracket10, @Code, @Description, @FixedAmount, @IncludPreviousTax, @ItemMaximum, @ItemMinimum, @Percentage, @UsePartialDollar)"
+                Return "INSERT INTO [Tax] ([ApplyOverMinimum], [Bracket00], [Bracket01], [Bracket02], [Bracket03], [Bracket04], [Bracket05], [Bracket06], [Bracket07], [Bracket08], [Bracket09], [Bracket10], [Code], [Description], [FixedAmount], [IncludePreviousTax], [ItemMaximum], [ItemMinimum], [Percentage], [UsePartialDollar]) VALUES (@ApplyOverMinimum, @Bracket00, @Bracket01, @Bracket02, @Bracket03, @Bracket04, @Bracket05, @Bracket06, @Bracket07, @Bracket08, @Bracket09, @Bracket10, @Code, @Description, @FixedAmount, @IncludePreviousTax, @ItemMaximum, @ItemMinimum, @Percentage, @UsePartialDollar)"
             End Get
         End Property
 
