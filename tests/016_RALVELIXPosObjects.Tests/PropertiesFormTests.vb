@@ -79,4 +79,33 @@ Public Class PropertiesFormTests
         Assert.Equal("Tester016", StoreDatabase.Execute("SELECT [Requisitioner] FROM [PurchaseOrder] WHERE [PONumber] = 'T16PO'"))
     End Sub
 
+    ''' <summary>
+    ''' CustomerPropertiesForm opened again for another customer after the options tab was shown
+    ''' keeps that customer's stored price level.
+    ''' </summary>
+    <Fact>
+    Public Sub ReopenedCustomerFormKeepsThePriceLevel()
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] IN ('T16PA', 'T16PB')")
+        StoreDatabase.Execute("INSERT INTO [Customer] ([AccountNumber], [LastName], [PriceLevel]) VALUES ('T16PA', 'Tester016', 2), ('T16PB', 'Tester016', 3)")
+        Dim open As Action(Of EditableObjectLookupForm, String) = Sub(f, account)
+                                                                       f.SelectSingleObject(CType(f.DataSource, IEnumerable).Cast(Of Customer)().Single(Function(c) c.AccountNumber = account))
+                                                                       UiDriver.Click(f, "btnProperties")
+                                                                   End Sub
+        Using process As New CustomerLookupProcessController(ConnectionManager.PrimaryConnection)
+            Dim driver As New UiDriver()
+            driver.When(Of EditableObjectLookupForm)(Function(f) UiDriver.Find(Of Button)(f, "btnNew").Enabled, Sub(f) open(f, "T16PA")) _
+                .When(Of CustomerPropertiesForm)(Sub(f)
+                                                    UiDriver.Find(Of TabControl)(f, "rtcMain").SelectedTab = UiDriver.Find(Of TabPage)(f, "tpCustomerOptions")
+                                                    UiDriver.Click(f, "btnCancel")
+                                                End Sub) _
+                .When(Of EditableObjectLookupForm)(Sub(f) open(f, "T16PB")) _
+                .When(Of CustomerPropertiesForm)(Sub(f) UiDriver.Click(f, "btnOk")) _
+                .When(Of EditableObjectLookupForm)(Sub(f) UiDriver.Click(f, "ButtonCancel"))
+            driver.Run(Sub() process.LookupObjects(LookupProcessModes.Editable))
+        End Using
+        Dim level As Object = StoreDatabase.Execute("SELECT [PriceLevel] FROM [Customer] WHERE [AccountNumber] = 'T16PB'")
+        StoreDatabase.Execute("DELETE FROM [Customer] WHERE [AccountNumber] IN ('T16PA', 'T16PB')")
+        Assert.Equal(3, CInt(level))
+    End Sub
+
 End Class

@@ -357,17 +357,19 @@ Namespace Forms
             ' is next selected.
             bsPurchaseHistory.Clear()
 
-            cmbPriceLevel.SelectedIndex = 0
             ' Detached so that later index changes do not reach the customer until
             ' InitializeCustomerOptionsTab loads the stored level and attaches the handler again.
             ' Removing a handler that was never added does nothing.
             RemoveHandler cmbPriceLevel.SelectedIndexChanged, AddressOf cmbPriceLevel_SelectedIndexChanged
+            cmbPriceLevel.SelectedIndex = 0
 
             MakeFormReadWrite()
 
             ' Tab contents load only from rtcMain_SelectedIndexChanged, which runs when the
-            ' selected tab actually changes.
+            ' selected tab actually changes; it is also called here because selecting the tab
+            ' already shown raises no change event.
             rtcMain.SelectTab(InitialTabPage)
+            rtcMain_SelectedIndexChanged(rtcMain, EventArgs.Empty)
 
             AcceptButton = btnOk
             CancelButton = btnCancel
@@ -421,7 +423,11 @@ Namespace Forms
 
             ' Cleared first so that a missing or unreadable file leaves the box empty rather than
             ' showing the last picture.
+            Dim oldImage As Image = pbPicture.Image
             pbPicture.Image = Nothing
+            If oldImage IsNot Nothing Then
+                oldImage.Dispose()
+            End If
 
             Dim existsName As Boolean
             ' An empty PictureName makes the path the directory itself, and File.Exists returns
