@@ -107,6 +107,7 @@ Partial Public Class CustomerPropertiesForm
                 Return
             End If
 
+            If Customer IsNot Nothing Then RemoveHandler Customer.PropertyChanged, AddressOf Customer_PropertyChanged
             AddHandler value.PropertyChanged, AddressOf Customer_PropertyChanged
 
             If value.IsNew Then
