@@ -170,6 +170,13 @@ Public Class ItemGroupLookupForm
         End If
     End Sub
 
+    Private Sub ResetCurrencyManager()
+        If m_CurrencyManager IsNot Nothing Then
+            RemoveHandler m_CurrencyManager.ListChanged, AddressOf CurrencyManager_ListChanged
+            m_CurrencyManager = Nothing
+        End If
+    End Sub
+
     Private Sub UpdateEntriesLabel()
         Dim NumEntries As Integer
         If CurrencyManager IsNot Nothing Then
@@ -193,7 +200,8 @@ Public Class ItemGroupLookupForm
 
     ''' <summary>
     ''' The first call that finds a data source caches the manager and hooks ListChanged. Later
-    ''' calls return that cached manager, so the handler is added only once. With no data source,
+    ''' calls return that cached manager until DataSource or DataMember is assigned again, so the
+    ''' handler is added only once per manager. With no data source,
     ''' Nothing is returned and nothing is cached.
     ''' </summary>
     Public ReadOnly Property CurrencyManager() As CurrencyManager
@@ -230,6 +238,7 @@ Public Class ItemGroupLookupForm
         End Get
         Set(ByVal value As String)
             rdgvMain.DataMember = value
+            ResetCurrencyManager()
         End Set
     End Property
 
@@ -239,6 +248,7 @@ Public Class ItemGroupLookupForm
         End Get
         Set(ByVal value As Object)
             rdgvMain.DataSource = value
+            ResetCurrencyManager()
         End Set
     End Property
 
