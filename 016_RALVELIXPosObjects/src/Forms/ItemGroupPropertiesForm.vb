@@ -36,6 +36,7 @@ Public Class ItemGroupPropertiesForm
 
       child.SetParent(args.Result.ID)
       txtParent.Text = args.Result.Name
+      txtParent.Modified = True
 
     Finally
       Cursor = Cursors.Default
@@ -158,7 +159,11 @@ Public Class ItemGroupPropertiesForm
 
       Dim args As New LookupItemGroupEventArgs(child.Parent, child.Level - 1)
       OnResolvingItemGroup(args)
-      txtParent.Text = args.Result.Name
+      If args.Result IsNot Nothing Then
+        txtParent.Text = args.Result.Name
+      Else
+        txtParent.Text = String.Empty
+      End If
 
     Else
 
