@@ -15,7 +15,7 @@ Public Class SerialNumbersAddedEventArgs
 #Region "Constructors"
     Public Sub New(ByVal numbers As IEnumerable(Of SerialEntry))
         If numbers Is Nothing Then
-            ThrowNullObjectArgumentNullException("number", GetType(IEnumerable(Of SerialEntry)))
+            ThrowNullObjectArgumentNullException("numbers", GetType(IEnumerable(Of SerialEntry)))
         End If
 
         ' The sequence reference is kept as given, not copied. A lazy sequence is re-enumerated on
