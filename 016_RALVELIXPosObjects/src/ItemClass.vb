@@ -33,6 +33,7 @@ Public Class ItemClass
         ' These fields are set directly, so none of these values pass through SetProperty or
         ' the rules until they are next assigned.
         m_ClassType = classType
+        m_Components = New ItemClassComponentCollection(Me)
         m_Description = String.Empty
         m_Dimensions = dimensions
         m_HQID = hqId
