@@ -206,7 +206,7 @@ Public Class Order
 
   Public Overridable ReadOnly Property DepositChanged() As Boolean
     Get
-      Return Deposit = OriginalDeposit
+      Return Deposit <> OriginalDeposit
     End Get
   End Property
 
@@ -407,7 +407,7 @@ Public Class Order
       Return m_ShipToAddressId
     End Get
     Set(ByVal value As Integer)
-      SetProperty(Of Integer)("ShipToAddressId", m_ShipToAddressId, value)
+      SetProperty(Of Integer)("ShipToId", m_ShipToAddressId, value)
     End Set
   End Property
 
