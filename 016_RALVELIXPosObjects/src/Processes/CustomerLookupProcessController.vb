@@ -40,7 +40,7 @@ Namespace Processes
         <Obsolete("Using a DatabaseConnection object implies we need to dispose.  disposeOfConnection will automatically be set to True."),
          System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
         Public Sub New(ByVal connection As DatabaseConnection, ByVal disposeOfConnection As Boolean)
-            Me.New(connection.CreateDbConnection(), disposeOfConnection)
+            Me.New(connection.CreateDbConnection(), True)
         End Sub
 
 #End Region
