@@ -18,6 +18,7 @@ Namespace Processes
 
 		Private m_Categories As RalvelixBindingListView(Of Category)
 		Private m_CategoryDataLayer As CategoryDataLayer
+		Private ReadOnly m_ConnectionLock As New Object
 		Private m_DataThread As BackgroundWorker
 		Private m_DepartmentAndCategoryPropertiesForm As DepartmentAndCategoryPropertiesForm
 		Private m_DepartmentDataLayer As DepartmentDataLayer
@@ -121,7 +122,9 @@ Namespace Processes
 			If result <> DialogResult.OK Then Return
 			' The object returned by the save replaces the local one and is what the form
 			' receives.
-			category = CategoryDataLayer.SaveBusinessObject(category)
+			SyncLock m_ConnectionLock
+				category = CategoryDataLayer.SaveBusinessObject(category)
+			End SyncLock
 			e.Result = category
 		End Sub
 
@@ -130,7 +133,9 @@ Namespace Processes
 			Dim department As Department = CreateNewDepartment()
 			Dim result As DialogResult = ShowItemGroupPropertiesForm(My.Resources.Resources.Department, department, DepartmentAndCategoryPropertiesForm)
 			If result <> DialogResult.OK Then Return
-			department = DepartmentDataLayer.SaveBusinessObject(department)
+			SyncLock m_ConnectionLock
+				department = DepartmentDataLayer.SaveBusinessObject(department)
+			End SyncLock
 			e.Result = department
 		End Sub
 
@@ -141,7 +146,9 @@ Namespace Processes
 			If result <> DialogResult.Yes Then e.Cancel = True : Return
 			' Delete is called before the save so that the save carries the deletion.
 			e.ValidationObject.Delete()
-			CategoryDataLayer.SaveBusinessObject(e.ValidationObject)
+			SyncLock m_ConnectionLock
+				CategoryDataLayer.SaveBusinessObject(e.ValidationObject)
+			End SyncLock
 		End Sub
 
 		Protected Overridable Sub OnDeletingDepartment(ByVal e As ValidationEventArgs(Of Department))
@@ -149,7 +156,9 @@ Namespace Processes
 			Dim result As DialogResult = RALVELIX.Common.RalvelixMessageBox.Show(My.Resources.Resources.DeleteDepartmentPrompt, My.Resources.Resources.DeleteDepartment, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question, System.Windows.Forms.MessageBoxDefaultButton.Button2)
 			If result <> DialogResult.Yes Then e.Cancel = True : Return
 			e.ValidationObject.Delete()
-			DepartmentDataLayer.SaveBusinessObject(e.ValidationObject)
+			SyncLock m_ConnectionLock
+				DepartmentDataLayer.SaveBusinessObject(e.ValidationObject)
+			End SyncLock
 		End Sub
 
 		Protected Overridable Sub OnEditingCategory(ByVal e As SavingEventArgs(Of Category))
@@ -160,7 +169,9 @@ Namespace Processes
 			Dim category As Category = e.Item.Clone
 			Dim result As System.Windows.Forms.DialogResult = ShowItemGroupPropertiesForm(My.Resources.Resources.Category, category, DepartmentAndCategoryPropertiesForm)
 			If result <> DialogResult.OK Then e.Cancel = True : Return
-			category = Me.CategoryDataLayer.SaveBusinessObject(category)
+			SyncLock m_ConnectionLock
+				category = Me.CategoryDataLayer.SaveBusinessObject(category)
+			End SyncLock
 			e.Item = category
 		End Sub
 
@@ -170,7 +181,9 @@ Namespace Processes
 			Dim department As Department = e.Item.Clone
 			Dim result As System.Windows.Forms.DialogResult = ShowItemGroupPropertiesForm(My.Resources.Resources.Department, department, DepartmentAndCategoryPropertiesForm)
 			If result <> DialogResult.OK Then e.Cancel = True : Return
-			department = Me.DepartmentDataLayer.SaveBusinessObject(department)
+			SyncLock m_ConnectionLock
+				department = Me.DepartmentDataLayer.SaveBusinessObject(department)
+			End SyncLock
 			e.Item = department
 		End Sub
 
@@ -197,16 +210,20 @@ Namespace Processes
 		Protected Overridable Sub OnRefreshingDataSource(ByVal e As DoWorkEventArgs)
 			' Runs on the worker thread. Both lists are read one after the other on the shared
 			' connection.
-			e.Result = New Object() {DepartmentDataLayer.ListBusinessObjects, CategoryDataLayer.ListBusinessObjects}
+			SyncLock m_ConnectionLock
+				e.Result = New Object() {DepartmentDataLayer.ListBusinessObjects, CategoryDataLayer.ListBusinessObjects}
+			End SyncLock
 		End Sub
 
 		Protected Overridable Sub OnResolvingItemGroup(ByVal e As LookupItemGroupEventArgs)
 			' Level 0 resolves a department. Every other level resolves a category.
-			If e.GroupLevel = 0 Then
-				e.Result = DepartmentDataLayer.GetSingle(e.Key)
-			Else
-				e.Result = CategoryDataLayer.GetSingle(e.Key)
-			End If
+			SyncLock m_ConnectionLock
+				If e.GroupLevel = 0 Then
+					e.Result = DepartmentDataLayer.GetSingle(e.Key)
+				Else
+					e.Result = CategoryDataLayer.GetSingle(e.Key)
+				End If
+			End SyncLock
 		End Sub
 
 		Protected Overridable Sub OnSelectedCategoryChanged(ByVal e As EventArgs)
@@ -221,7 +238,9 @@ Namespace Processes
 			' Only level 1 (a category) picks a parent. The department lookup is shown modally
 			' over the properties form.
 			If e.GroupLevel <> 1 Then Return
-			DepartmentLookupProcess.LookupObjects(Me.ItemGroupPropertiesForm)
+			SyncLock m_ConnectionLock
+				DepartmentLookupProcess.LookupObjects(Me.ItemGroupPropertiesForm)
+			End SyncLock
 			e.Result = DepartmentLookupProcess.SelectedObject
 		End Sub
 
@@ -235,7 +254,10 @@ Namespace Processes
 			' Category codes compare case-sensitively, while department code and name below
 			' compare with current-culture ignore-case.
 			If TypeOf e.ValidationObject Is Category AndAlso Not String.Equals(e.OriginalCode, e.ValidationObject.Code) Then
-				Dim categoryCodeExists As Boolean = CategoryDataLayer.CategoryCodeExists(e.ValidationObject.Code)
+				Dim categoryCodeExists As Boolean
+				SyncLock m_ConnectionLock
+					categoryCodeExists = CategoryDataLayer.CategoryCodeExists(e.ValidationObject.Code)
+				End SyncLock
 				If categoryCodeExists Then
 					RALVELIX.Common.RalvelixMessageBox.Show(My.Resources.Resources.CodeMustBeUnique, My.Resources.Resources.Category, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
 					e.Cancel = True
@@ -245,8 +267,10 @@ Namespace Processes
 				' combined message.
 				Dim departmentCodeExists As Boolean
 				Dim departmentNameExists As Boolean
-				If Not String.Equals(e.OriginalCode, e.ValidationObject.Code, StringComparison.CurrentCultureIgnoreCase) Then departmentCodeExists = DepartmentDataLayer.DepartmentCodeExists(e.ValidationObject.Code)
-				If Not String.Equals(e.OriginalName, e.ValidationObject.Name, StringComparison.CurrentCultureIgnoreCase) Then departmentNameExists = DepartmentDataLayer.DepartmentNameExists(e.ValidationObject.Name)
+				SyncLock m_ConnectionLock
+					If Not String.Equals(e.OriginalCode, e.ValidationObject.Code, StringComparison.CurrentCultureIgnoreCase) Then departmentCodeExists = DepartmentDataLayer.DepartmentCodeExists(e.ValidationObject.Code)
+					If Not String.Equals(e.OriginalName, e.ValidationObject.Name, StringComparison.CurrentCultureIgnoreCase) Then departmentNameExists = DepartmentDataLayer.DepartmentNameExists(e.ValidationObject.Name)
+				End SyncLock
 				If departmentCodeExists OrElse departmentNameExists Then
 					RALVELIX.Common.RalvelixMessageBox.Show(My.Resources.Resources.DepartmentNameAndCodeMustBeUnique, My.Resources.Resources.Department, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
 					e.Cancel = True
