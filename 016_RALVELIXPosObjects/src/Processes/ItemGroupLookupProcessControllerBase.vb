@@ -24,8 +24,8 @@ Namespace Processes
 		End Sub
 
 		Protected Overrides Sub OnDataSourceRefreshed(ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
-			' A cancelled load leaves the list as it was.
-			If e.Cancelled Then Return
+			' A cancelled or failed load leaves the list as it was.
+			If e.Cancelled OrElse e.Error IsNot Nothing Then Return
 
 			' The list is cleared before the result is checked, so a result that is not an
 			' IEnumerable(Of T) leaves the list empty.
