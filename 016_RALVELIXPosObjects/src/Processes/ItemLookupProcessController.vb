@@ -52,7 +52,7 @@ Public Class ItemLookupProcessController : Inherits LookupProcessControllerBase(
     <EditorBrowsable(EditorBrowsableState.Never)> _
     <Obsolete("Using a DatabaseConnection object implies we need to dispose.  disposeOfConnection will automatically be set to True.")> _
     Public Sub New(ByVal connection As DatabaseConnection, ByVal disposeOfConnection As Boolean)
-        Me.New(connection.CreateDbConnection, disposeOfConnection)
+        Me.New(connection.CreateDbConnection, True)
     End Sub
 
 #End Region
