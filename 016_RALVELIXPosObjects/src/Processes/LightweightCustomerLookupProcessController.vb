@@ -94,7 +94,7 @@ Namespace Processes
         ''' </summary>
         <EditorBrowsable(EditorBrowsableState.Never), Obsolete("Using a DatabaseConnection object implies we need to dispose.  disposeOfConnection will automatically be set to True.")> _
         Public Sub New(ByVal connection As DatabaseConnection, ByVal disposeOfConnection As Boolean)
-            Me.New(connection.CreateDbConnection, disposeOfConnection)
+            Me.New(connection.CreateDbConnection, True)
         End Sub
 
         ''' <summary>
