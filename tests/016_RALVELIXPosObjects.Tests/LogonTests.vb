@@ -47,4 +47,21 @@ Public Class LogonTests
         Assert.Null(cashier)
     End Sub
 
+    ''' <summary>A log-on that is cancelled after an earlier one succeeded returns no cashier.</summary>
+    <Fact>
+    Public Sub CancelledLogonAfterAnEarlierOneReturnsNoCashier()
+        AddCashier()
+        Dim cashiers As New List(Of Cashier)
+        Using process As New LogonProcessController()
+            Dim driver As New UiDriver()
+            driver.When(LogOn("pw16")).When(Of LoginForm)(Sub(f) UiDriver.Click(f, "btnCancel"))
+            driver.Run(Sub()
+                           cashiers.Add(process.Start("Tests", LogonRights.Any))
+                           cashiers.Add(process.Start("Tests", LogonRights.Any))
+                       End Sub)
+        End Using
+        Assert.Equal("T16LOG", cashiers(0).Number)
+        Assert.Null(cashiers(1))
+    End Sub
+
 End Class

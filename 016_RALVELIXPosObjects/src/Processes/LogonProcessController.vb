@@ -140,6 +140,9 @@ Namespace Processes
             Me.LogonForm.ShowOfflineConnection = showOffline
             Me.LogonForm.ShowPrimaryConnection = showPrimary
 
+            ' Clear any user from an earlier log on.
+            Me.m_AuthenticatedUser = Nothing
+
             ' Display the Log On Screen
             Me.ShowLogonForm(owner)
 
