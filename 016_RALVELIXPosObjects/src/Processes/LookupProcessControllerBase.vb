@@ -54,6 +54,12 @@ Namespace Processes
             ' Runs after DoWork finishes, whether the run was cancelled or not.
             Me.OnDataSourceRefreshed(e)
 
+            ' Start a refresh that was requested while a cancelled run was still finishing.
+            If m_RefreshPending Then
+                m_RefreshPending = False
+                Me.RefreshDataSource()
+            End If
+
         End Sub
         Private Sub EditableLookupForm_CopyingObject(ByVal sender As Object, ByVal e As SelectionMadeEventArgs)
 
@@ -228,6 +234,12 @@ Namespace Processes
             ' Clear out the data source.
             Me.DataSource.Clear()
 
+            ' Re-enable the form and exit if retrieving the data failed.
+            If e.Error IsNot Nothing Then
+                Me.EnableLookupForm()
+                Exit Sub
+            End If
+
             ' Try to convert the results into a collection of objects.
             Dim result As IEnumerable(Of T) = TryCast(e.Result, IEnumerable(Of T))
 
@@ -353,13 +365,27 @@ Namespace Processes
         Protected Sub RefreshDataSource()
 
             ' Exit if the previous thread is still running.
-            If Me.DataThread.IsBusy Then Exit Sub
+            If Me.DataThread.IsBusy Then
+                ' A cancelled run is followed by a new refresh once it completes.
+                If Me.DataThread.CancellationPending Then m_RefreshPending = True
+                Exit Sub
+            End If
+
+            Me.OnRefreshingDataSource()
 
             ' Disable the current form.
             Me.DisableLookupForm()
 
             ' Clear out the data source.
             Me.DataSource.Clear()
+
+            ' Retrieve the data on the calling thread when async retrieval is disabled.
+            If Me.DisableAsyncDataRetrieval Then
+                Dim args As New DoWorkEventArgs(Nothing)
+                Me.OnDataThreadDoWork(args)
+                Me.OnDataSourceRefreshed(New RunWorkerCompletedEventArgs(args.Result, Nothing, args.Cancel))
+                Exit Sub
+            End If
 
             ' Call the async method.
             Me.DataThread.RunWorkerAsync()
@@ -372,6 +398,7 @@ Namespace Processes
 
             ' CancelAsync only sets CancellationPending. The DoWork override must stop by itself
             ' and set e.Cancel before the completion handler sees Cancelled.
+            m_RefreshPending = False
             Me.DataThread.CancelAsync()
 
         End Sub
@@ -912,6 +939,10 @@ Namespace Processes
         ''' Holds the modes passed to the most recent LookupObjects call.
         ''' </summary>
         Private m_Modes As LookupProcessModes
+        ''' <summary>
+        ''' Set when a refresh is requested while a cancelled run is still finishing.
+        ''' </summary>
+        Private m_RefreshPending As Boolean
         ''' <summary>
         ''' Created with the instance, so SelectedObjects is never Nothing.
         ''' </summary>
