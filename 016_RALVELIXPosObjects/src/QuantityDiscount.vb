@@ -92,7 +92,7 @@ Public Class QuantityDiscount
             Return m_Type
         End Get
         Set(ByVal value As QuantityDiscountType)
-            SetProperty(Of QuantityDiscountType)("QuantityDiscountType", m_Type, value)
+            SetProperty(Of QuantityDiscountType)("DiscountType", m_Type, value)
         End Set
     End Property
 
