@@ -1,6 +1,6 @@
 ' Stand-in for what the host POS program's setup writes to the registry and the code reads:
-' HKLM\SOFTWARE\Microsoft\Retail Management System\Store Operations, with its Pictures and Logo
-' values and its Manager and POSUser path keys.
+' HKLM\SOFTWARE\Microsoft\Retail Management System\Store Operations, with its Manager\Path key
+' holding the Pictures value and its POSUser\Path key holding the Logo value.
 Imports Microsoft.Win32
 
 Namespace StoreOperations
@@ -17,10 +17,12 @@ Namespace StoreOperations
     ''' </summary>
     Public Shared Sub Install(ByVal picturesPath As String, ByVal logoPath As String)
       Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(StoreOperationsKey)
-        key.SetValue("Pictures", picturesPath)
-        key.SetValue("Logo", logoPath)
-        key.CreateSubKey("Manager\Path").Close()
-        key.CreateSubKey("POSUser\Path").Close()
+        Using managerPath As RegistryKey = key.CreateSubKey("Manager\Path")
+          managerPath.SetValue("Pictures", picturesPath)
+        End Using
+        Using posUserPath As RegistryKey = key.CreateSubKey("POSUser\Path")
+          posUserPath.SetValue("Logo", logoPath)
+        End Using
       End Using
     End Sub
 

@@ -47,7 +47,7 @@ Public NotInheritable Class RmsRegistrySettings
                 Try
                     ' CStr converts a non-string value; a missing value yields the String.Empty
                     ' default.
-                    m_PicturesPath = CStr(RmsKey.GetValue(RmsPicturesValueName, String.Empty))
+                    m_PicturesPath = CStr(RmsPath.GetValue(RmsPicturesValueName, String.Empty))
                 Catch ex As System.Security.SecurityException
                     LogException(ex, RalvelixLogLevel.Error)
                 Catch ex As ObjectDisposedException
@@ -74,7 +74,7 @@ Public NotInheritable Class RmsRegistrySettings
                 If RmsPath Is Nothing Then Return
 
                 Try
-                    m_LogoPath = CStr(RmsKey.GetValue(RmsLogoValueName, String.Empty))
+                    m_LogoPath = CStr(RmsPath.GetValue(RmsLogoValueName, String.Empty))
                 Catch ex As System.Security.SecurityException
                     LogException(ex, RalvelixLogLevel.Error)
                 Catch ex As ObjectDisposedException
