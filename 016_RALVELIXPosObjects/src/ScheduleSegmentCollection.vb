@@ -53,7 +53,9 @@ Public Class ScheduleSegmentCollection
   ''' Rows added through data binding are created with the owning schedule's id as well.
   ''' </summary>
   Protected Overrides Function AddNewCore() As Object
-    Return New ScheduleSegment(Me.Owner.Id)
+    Dim itemToAdd As New ScheduleSegment(Me.Owner.Id)
+    MyBase.Add(itemToAdd)
+    Return itemToAdd
   End Function
 
   ''' <summary>
