@@ -39,6 +39,7 @@ Public Class SerialEntry
   ''' </summary>
   Protected Friend Sub New(ByVal itemId As Integer, ByVal storeId As Integer)
     Me.New(Nothing, Nothing, Nothing, storeId, Nothing)
+    m_ItemID = itemId
     Me.MarkNew()
   End Sub
 
