@@ -49,7 +49,9 @@ Public Class ShippingServiceCollection
   ''' Services added through data binding get the owning carrier's id.
   ''' </summary>
   Protected Overrides Function AddNewCore() As Object
-    Return New ShippingService(Me.Owner.Id)
+    Dim itemToAdd As New ShippingService(Me.Owner.Id)
+    MyBase.Add(itemToAdd)
+    Return itemToAdd
   End Function
 
 #End Region
