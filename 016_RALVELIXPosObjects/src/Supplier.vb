@@ -114,15 +114,15 @@ Public Class Supplier : Inherits BusinessObjectBase(Of Supplier) : Implements IS
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
                                 New MaxLengthRuleArgs("Country", 20))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
-                                New MaxLengthRuleArgs("CustomerText1", 30))
+                                New MaxLengthRuleArgs("CustomText1", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
-                                New MaxLengthRuleArgs("CustomerText2", 30))
+                                New MaxLengthRuleArgs("CustomText2", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
-                                New MaxLengthRuleArgs("CustomerText3", 30))
+                                New MaxLengthRuleArgs("CustomText3", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
-                                New MaxLengthRuleArgs("CustomerText4", 30))
+                                New MaxLengthRuleArgs("CustomText4", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
-                                New MaxLengthRuleArgs("CustomerText5", 30))
+                                New MaxLengthRuleArgs("CustomText5", 30))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
                                 New MaxLengthRuleArgs("EmailAddress", 255))
         ValidationRules.AddRule(AddressOf CommonRules.StringMaxLength, _
