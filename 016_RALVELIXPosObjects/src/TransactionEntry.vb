@@ -255,9 +255,8 @@ Imports RALVELIX.Data
       Return m_Taxable
     End Get
     Set(ByVal value As Boolean)
-      ' Assigned straight to the field. Unlike the other setters it does not go through
-      ' SetProperty, and it raises no change notification.
-      m_Taxable = value
+      ' Set through SetProperty, like the other setters, and it raises a change notification.
+      SetProperty(Of Boolean)("Taxable", m_Taxable, value)
     End Set
   End Property
 
