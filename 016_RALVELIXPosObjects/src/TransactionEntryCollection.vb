@@ -39,7 +39,7 @@ Imports RALVELIX.Data
   ''' <summary>
   ''' fullPrice is used as both the full price and the sold price, with quantity 1.
   ''' </summary>
-  Public Sub Add(ByVal cost As Decimal, ByVal fullPrice As Integer, ByVal itemID As Integer)
+  Public Sub Add(ByVal cost As Decimal, ByVal fullPrice As Decimal, ByVal itemID As Integer)
     Add(cost, fullPrice, itemID, fullPrice, 1)
   End Sub
 
