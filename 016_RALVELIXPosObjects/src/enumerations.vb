@@ -241,7 +241,7 @@ Public Enum UserRights
     ChangeTaxStatus = 2 ^ 11
     PerformNoSales = 2 ^ 12
     PerformDropsAndPayouts = 2 ^ 13
-    PutTransactionsOnHold = 16284
+    PutTransactionsOnHold = 2 ^ 14
     PerformCloseouts = 2 ^ 15
 
     AdministratorRights = 2 ^ 16
