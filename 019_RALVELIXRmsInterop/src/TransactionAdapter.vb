@@ -1080,7 +1080,7 @@ Public NotInheritable Class TransactionAdapter
     ''' </remarks>
     Public Property ReasonCode() As ReasonCodeAdapter
         Get
-            If (Me.RawObject.TaxChangeReasonCode() Is Nothing) Then Return Nothing
+            If (Me.RawObject.ReasonCode() Is Nothing) Then Return Nothing
             Return New ReasonCodeAdapter(Me.RawObject.ReasonCode(), Me.RawSessionObject())
         End Get
         Set(ByVal value As ReasonCodeAdapter)
