@@ -188,9 +188,9 @@ Namespace Processes
 		End Sub
 
 		Protected Overridable Sub OnDataSourceRefreshed(ByVal e As RunWorkerCompletedEventArgs)
-			' On cancel both lists keep their old contents. Otherwise they are cleared first, so a
-			' bad result leaves them empty, or throws below.
-			If e.Cancelled Then Return
+			' On cancel or a failed load both lists keep their old contents. Otherwise they are
+			' cleared first, so a bad result leaves them empty, or throws below.
+			If e.Cancelled OrElse e.Error IsNot Nothing Then Return
 			Categories.Clear()
 			Departments.Clear()
 			Dim categoryList As IEnumerable(Of Category)
