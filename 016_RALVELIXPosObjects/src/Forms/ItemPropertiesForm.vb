@@ -444,7 +444,9 @@ Partial Public Class ItemPropertiesForm
     End Sub
 
     Private Sub LoadItemImage()
+        Dim oldImage As Image = pbItemPicture.Image
         pbItemPicture.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         If String.IsNullOrEmpty(Item.PictureName) OrElse String.IsNullOrEmpty(PictureDirectory) Then Return
         Try
             pbItemPicture.Image = Image.FromFile(IO.Path.Combine(PictureDirectory, Item.PictureName))
@@ -705,7 +707,7 @@ Partial Public Class ItemPropertiesForm
     Private Sub btnPictureNameClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPictureNameClear.Click
         Item.PictureName = String.Empty
         txtPictureName.Text = String.Empty
-        pbItemPicture.Image = Nothing
+        LoadItemImage()
     End Sub
 
     ''' <summary>
