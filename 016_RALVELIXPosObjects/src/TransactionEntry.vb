@@ -255,7 +255,6 @@ Imports RALVELIX.Data
       Return m_Taxable
     End Get
     Set(ByVal value As Boolean)
-      ' Set through SetProperty, like the other setters, and it raises a change notification.
       SetProperty(Of Boolean)("Taxable", m_Taxable, value)
     End Set
   End Property
