@@ -429,15 +429,12 @@ Namespace Forms
                 oldImage.Dispose()
             End If
 
-            Dim existsName As Boolean
             ' An empty PictureName makes the path the directory itself, and File.Exists returns
             ' False for a directory, so no image is loaded. A rooted PictureName replaces
             ' PictureDirectory entirely.
             Dim pictureName As String = Path.Combine(PictureDirectory, Customer.PictureName)
 
-            existsName = File.Exists(pictureName)
-
-            If Not existsName Then
+            If Not File.Exists(pictureName) Then
                 Exit Sub
             End If
 
