@@ -555,9 +555,7 @@ Public Class OrderEntry
 				Else
 					Me._OrderId = 0
 				End If
-				' The reported name is "[Order]", in brackets, not "Order". Handlers that filter
-				' by name must use the bracketed form.
-				Me.SendPropertyChanged("[Order]")
+				Me.SendPropertyChanged("Order")
 			End If
 		End Set
 	End Property
