@@ -302,7 +302,7 @@ Public Class OrderHistory
         Else
           Me._OrderId = New Nullable(Of Integer)()
         End If
-        Me.SendPropertyChanged("[Order]")
+        Me.SendPropertyChanged("Order")
       End If
     End Set
   End Property
