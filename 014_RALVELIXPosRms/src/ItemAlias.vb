@@ -94,8 +94,6 @@ Public Class ItemAlias
             If (String.Equals(Me._Alias, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._Alias = value
-                ' The name raised excludes the brackets, so a listener that filters by name must
-                ' match "Alias", not "[Alias]".
                 Me.SendPropertyChanged("Alias")
             End If
         End Set
