@@ -474,7 +474,11 @@ Partial Public Class CustomerPropertiesForm
     Protected Sub UpdatePictureControls()
         ' The old image is cleared first, so a missing or unreadable file leaves the box empty
         ' instead of showing the previous picture.
+        Dim shownImage As Image = Me.pbPicture.Image
         Me.pbPicture.Image = Nothing
+        If shownImage IsNot Nothing Then
+            shownImage.Dispose()
+        End If
         Dim eventArgs As New SelectingEntityEventArgs(Of String)
         Me.OnResolvingPictureDirectory(eventArgs)
         Dim filePath As String = Path.Combine(eventArgs.Selection, Me.Customer.PictureName)
