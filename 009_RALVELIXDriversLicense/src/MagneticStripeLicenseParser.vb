@@ -1,4 +1,3 @@
-Imports System.FormatException
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports RALVELIX.Common.Extensions
