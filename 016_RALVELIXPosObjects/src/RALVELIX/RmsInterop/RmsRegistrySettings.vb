@@ -42,7 +42,8 @@ Public NotInheritable Class RmsRegistrySettings
             Dim RmsPath As RegistryKey = Nothing
             Try
                 RmsPath = RmsKey.OpenSubKey(RmsStoreOperationsManagerPath, False)
-                If RmsPath Is Nothing Then Return
+                ' Leaving here skips only the pictures read; the logo read below still runs.
+                If RmsPath Is Nothing Then Exit Try
 
                 Try
                     ' CStr converts a non-string value; a missing value yields the String.Empty
@@ -64,7 +65,7 @@ Public NotInheritable Class RmsRegistrySettings
             Catch ex As System.Security.SecurityException
                 LogException(ex, RalvelixLogLevel.Error)
             Finally
-                ' Closing in Finally releases the handle on every path, including the Return
+                ' Closing in Finally releases the handle on every path, including the Exit Try
                 ' above; RmsPath is then reused for the second subkey.
                 If RmsPath IsNot Nothing Then RmsPath.Close()
             End Try
