@@ -169,8 +169,9 @@ Namespace DataAccess
 
         Private Shared Function GetPictureAsBytes(ByVal picture As Image) As Byte()
             ' Saving in the image's RawFormat keeps the encoding the image was loaded with, rather
-            ' than converting it.
+            ' than converting it. An in-memory bitmap has no encoder and is saved as a BMP.
             Dim format As Imaging.ImageFormat = picture.RawFormat
+            If format.Equals(Imaging.ImageFormat.MemoryBmp) Then format = Imaging.ImageFormat.Bmp
 
             Using stream As New MemoryStream()
                 picture.Save(stream, format)
