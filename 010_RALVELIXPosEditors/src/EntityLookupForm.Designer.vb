@@ -8,6 +8,10 @@ Partial Class EntityLookupForm
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        If disposing AndAlso tmrLoading IsNot Nothing Then
+            tmrLoading.Stop()
+            tmrLoading.Dispose()
+        End If
         MyBase.Dispose(disposing)
     End Sub
 
