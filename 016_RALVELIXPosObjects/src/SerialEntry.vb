@@ -39,6 +39,7 @@ Public Class SerialEntry
   ''' </summary>
   Protected Friend Sub New(ByVal itemId As Integer, ByVal storeId As Integer)
     Me.New(Nothing, Nothing, Nothing, storeId, Nothing)
+    m_ItemID = itemId
     Me.MarkNew()
   End Sub
 
@@ -82,11 +83,14 @@ Public Class SerialEntry
     End Get
   End Property
 
-  Private ReadOnly m_ItemID As Integer
-  Public ReadOnly Property ItemId() As Integer
+  Private m_ItemID As Integer
+  Public Property ItemId() As Integer
     Get
       Return m_ItemID
     End Get
+    Friend Set(ByVal value As Integer)
+      m_ItemID = value
+    End Set
   End Property
 
   Private ReadOnly m_LastUpdated As Date

@@ -42,6 +42,11 @@ Public Class IdParserTests
     End Sub
 
     <Fact>
+    Public Sub APdf417ResidenceStateLeavesTheMailingState()
+        Assert.Equal(StateCode.CA, IdParser.Parse(Scans.Pdf417.Replace("DAJCA", "DAJCA" & vbLf & "DAONV")).State.StateCode)
+    End Sub
+
+    <Fact>
     Public Sub ParsesACode128Read()
         Dim id As IIdentificationData = IdParser.Parse(Scans.Code128)
 
@@ -56,6 +61,15 @@ Public Class IdParserTests
         Assert.Equal("A1234567", IdParser.Parse(Scans.MagneticStripe("AZ", "PHOENIX", "636026011234567=280819800315")).LicenseNumber)
         ' Illinois: a licence expires on the last day of its month (February 2028 has 29 days).
         Assert.Equal(New Date(2028, 2, 29), IdParser.Parse(Scans.MagneticStripe("IL", "CHICAGO", "6360351234567=280219800315")).ExpirationDate)
+    End Sub
+
+    <Fact>
+    Public Sub StripeDatesWithMonthAndDayReversedOrAFebruaryCode88Parse()
+        ' Birth block 19801503: month and day reversed, read as 15 March 1980; expires on the 15th.
+        Dim reversed As IIdentificationData = IdParser.Parse(Scans.MagneticStripe("CA", "ANYTOWN", "6360141234567=280819801503"))
+        Assert.Equal({New Date(1980, 3, 15), New Date(2028, 8, 15)}, {reversed.BirthDate, reversed.ExpirationDate})
+        ' Expiry code 88 for a holder born in February: the last day of February of the next year.
+        Assert.Equal(New Date(2029, 2, 28), IdParser.Parse(Scans.MagneticStripe("IL", "CHICAGO", "6360351234567=288819800215")).ExpirationDate)
     End Sub
 
     <Fact>

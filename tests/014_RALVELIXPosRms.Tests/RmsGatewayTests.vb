@@ -96,6 +96,101 @@ Public Class RmsGatewayTests
             Assert.Throws(Of NotSupportedException)(Function() data.CreateInstance(Of IHQEntity)())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SaleLineIsSavedAndPricedFromItsPrice()
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim sale As ITransaction = data.CreateInstance(Of ITransaction)()
+            Dim line As ITransactionEntry = data.CreateInstance(Of ITransactionEntry)()
+            line.Price = 4.5D
+            line.Cost = 2D
+            line.Quantity = 2
+            sale.Entries.Add(line)
+            data.InsertEntity(sale)
+            data.CommitChanges()
+            Assert.False(line.IsNew)
+            Assert.Equal(9D, DirectCast(line, TransactionEntry).ExtendedPrice)
+            data.DeleteEntity(line)
+            data.DeleteEntity(sale)
+            data.CommitChanges()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClearedPrimaryShipToIsSaved()
+        Dim customerId As Integer
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.CreateInstance(Of ICustomer)()
+            customer.AccountNumber = "S" & DateTime.Now.Ticks.ToString().Substring(8)
+            customer.LastName = "Ship-to"
+            Dim shipTo As IShipTo = data.CreateInstance(Of IShipTo)()
+            shipTo.Name = "Home"
+            customer.ShipToAddresses.Add(shipTo)
+            data.InsertEntity(customer)
+            data.CommitChanges()
+            customer.PrimaryShipTo = shipTo
+            data.CommitChanges()
+            customerId = customer.Id
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.ListEntities(Of ICustomer)().Single(Function(c) c.Id = customerId)
+            Assert.NotNull(customer.PrimaryShipTo)
+            customer.PrimaryShipTo = Nothing
+            data.CommitChanges()
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim customer As ICustomer = data.ListEntities(Of ICustomer)().Single(Function(c) c.Id = customerId)
+            Assert.Null(customer.PrimaryShipTo)
+            For Each shipTo As IShipTo In customer.ShipToAddresses.ToList()
+                data.DeleteEntity(shipTo)
+            Next
+            data.DeleteEntity(customer)
+            data.CommitChanges()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HeldTransactionKeepsItsDueDate()
+        Dim holdId As Integer
+        Dim dueDate As New Date(2031, 5, 6)
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim hold As ITransactionHold = data.CreateInstance(Of ITransactionHold)()
+            hold.HoldComment = "Due date"
+            hold.ExpirationOrDueDate = dueDate
+            data.InsertEntity(hold)
+            data.CommitChanges()
+            holdId = hold.Id
+        End Using
+
+        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+            Dim hold As ITransactionHold = data.ListEntities(Of ITransactionHold)().Single(Function(h) h.Id = holdId)
+            Assert.Equal(dueDate, hold.ExpirationOrDueDate)
+            data.DeleteEntity(hold)
+            data.CommitChanges()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StoreReadsItsParentStore()
+        Using connection As SqlConnection = OpenStore(), command As SqlCommand = connection.CreateCommand()
+            connection.Open()
+            command.Parameters.AddWithValue("@head", 9101)
+            command.Parameters.AddWithValue("@branch", 9102)
+            command.CommandText = "INSERT INTO Store (ID, Name, ParentStoreID) VALUES (@head, 'Head office', 0), (@branch, 'Branch', @head)"
+            command.ExecuteNonQuery()
+            Try
+                Using data As IPosDataContext = PosGateway.CreatePosDataLayer(OpenStore(), "RMS", False)
+                    Assert.Equal(9101, data.ListEntities(Of IStore)().Single(Function(s) s.Id = 9102).ParentStore.Id)
+                    Assert.Null(data.ListEntities(Of IStore)().Single(Function(s) s.Id = 9101).ParentStore)
+                End Using
+            Finally
+                command.CommandText = "DELETE FROM Store WHERE ID IN (@head, @branch)"
+                command.ExecuteNonQuery()
+            End Try
+        End Using
+    End Sub
 End Class
 
 ''' <summary>

@@ -42,12 +42,13 @@ Public NotInheritable Class RmsRegistrySettings
             Dim RmsPath As RegistryKey = Nothing
             Try
                 RmsPath = RmsKey.OpenSubKey(RmsStoreOperationsManagerPath, False)
-                If RmsPath Is Nothing Then Return
+                ' Leaving here skips only the pictures read; the logo read below still runs.
+                If RmsPath Is Nothing Then Exit Try
 
                 Try
                     ' CStr converts a non-string value; a missing value yields the String.Empty
                     ' default.
-                    m_PicturesPath = CStr(RmsKey.GetValue(RmsPicturesValueName, String.Empty))
+                    m_PicturesPath = CStr(RmsPath.GetValue(RmsPicturesValueName, String.Empty))
                 Catch ex As System.Security.SecurityException
                     LogException(ex, RalvelixLogLevel.Error)
                 Catch ex As ObjectDisposedException
@@ -64,7 +65,7 @@ Public NotInheritable Class RmsRegistrySettings
             Catch ex As System.Security.SecurityException
                 LogException(ex, RalvelixLogLevel.Error)
             Finally
-                ' Closing in Finally releases the handle on every path, including the Return
+                ' Closing in Finally releases the handle on every path, including the Exit Try
                 ' above; RmsPath is then reused for the second subkey.
                 If RmsPath IsNot Nothing Then RmsPath.Close()
             End Try
@@ -74,7 +75,7 @@ Public NotInheritable Class RmsRegistrySettings
                 If RmsPath Is Nothing Then Return
 
                 Try
-                    m_LogoPath = CStr(RmsKey.GetValue(RmsLogoValueName, String.Empty))
+                    m_LogoPath = CStr(RmsPath.GetValue(RmsLogoValueName, String.Empty))
                 Catch ex As System.Security.SecurityException
                     LogException(ex, RalvelixLogLevel.Error)
                 Catch ex As ObjectDisposedException
