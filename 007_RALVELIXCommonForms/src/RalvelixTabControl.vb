@@ -413,18 +413,7 @@ Public Class RalvelixTabControl
 
             ' Draw the image. 
             If DrawTabImage(graphics, i, rectTab) Then
-                ' Horizontal tabs keep the image at the left, so the text moves right by the image
-                ' width. Right tabs keep it at the top, and Left tabs keep it at the bottom. This
-                ' matches where DrawTabImage places it.
-                If Alignment <= TabAlignment.Bottom Then
-                    rectTab.Width = rectTab.Width - ImageList.ImageSize.Width
-                    rectTab.Offset(ImageList.ImageSize.Width, 0)
-                ElseIf Alignment = TabAlignment.Left Then
-                    rectTab.Height = rectTab.Height - ImageList.ImageSize.Height
-                Else
-                    rectTab.Height = rectTab.Height - ImageList.ImageSize.Height
-                    rectTab.Offset(0, ImageList.ImageSize.Height)
-                End If
+                rectTab = TextRectAfterImage(rectTab)
             End If
 
             DrawTabText(graphics, i, rectTab)
@@ -617,6 +606,9 @@ Public Class RalvelixTabControl
     End Sub
 
     Private Function TextRectAfterImage(ByVal tabRect As Rectangle) As Rectangle
+        ' Horizontal tabs keep the image at the left, so the text moves right by the image
+        ' width. Right tabs keep it at the top, and Left tabs keep it at the bottom. This
+        ' matches where DrawTabImage places it.
         If Alignment <= TabAlignment.Bottom Then
             tabRect.Width = tabRect.Width - ImageList.ImageSize.Width
             tabRect.Offset(ImageList.ImageSize.Width, 0)
