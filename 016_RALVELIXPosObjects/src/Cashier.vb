@@ -118,7 +118,10 @@ Public Class Cashier
 
     Private Function IsInRole(ByVal role As String) As Boolean Implements System.Security.Principal.IPrincipal.IsInRole
 
-        Return True
+        ' The role is the name of a UserRights member; the cashier holds it when Privileges has its bits.
+        If Not [Enum].IsDefined(GetType(UserRights), role) Then Return False
+        Dim rights As UserRights = DirectCast([Enum].Parse(GetType(UserRights), role), UserRights)
+        Return (Privileges And rights) = rights
 
     End Function
 

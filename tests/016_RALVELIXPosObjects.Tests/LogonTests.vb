@@ -15,10 +15,13 @@ Public Class LogonTests
 
     Private Shared Sub AddCashier()
         StoreDatabase.Execute("DELETE FROM [Cashier] WHERE [Number] = 'T16LOG'")
-        StoreDatabase.Execute("INSERT INTO [Cashier] ([Number], [Name], [Password], [Privileges]) VALUES ('T16LOG', 'Tester016', 'pw16', 0)")
+        StoreDatabase.Execute("INSERT INTO [Cashier] ([Number], [Name], [Password], [Privileges]) VALUES ('T16LOG', 'Tester016', 'pw16', 4096)")
     End Sub
 
-    ''' <summary>A wrong password is refused on the form; the right one returns the cashier.</summary>
+    ''' <summary>
+    ''' A wrong password is refused on the form; the right one returns the cashier, in the roles of
+    ''' its rights alone.
+    ''' </summary>
     <Fact>
     Public Sub CashierLogsOnWithNumberAndPassword()
         AddCashier()
@@ -32,6 +35,8 @@ Public Class LogonTests
         Assert.NotEqual(String.Empty, messages.Single())
         Assert.Equal("T16LOG", cashier.Number)
         Assert.True(DirectCast(cashier, Security.Principal.IIdentity).IsAuthenticated)
+        Assert.True(DirectCast(cashier, Security.Principal.IPrincipal).IsInRole("PerformNoSales"))
+        Assert.False(DirectCast(cashier, Security.Principal.IPrincipal).IsInRole("ManagerRights"))
     End Sub
 
     ''' <summary>A cashier without manager rights cannot log on where a manager is asked for.</summary>
