@@ -20,7 +20,7 @@ Public Class LogonTests
 
     ''' <summary>
     ''' A wrong password is refused on the form; the right one returns the cashier, in the roles of
-    ''' its rights alone.
+    ''' its rights alone, as is its read-only copy.
     ''' </summary>
     <Fact>
     Public Sub CashierLogsOnWithNumberAndPassword()
@@ -37,6 +37,7 @@ Public Class LogonTests
         Assert.True(DirectCast(cashier, Security.Principal.IIdentity).IsAuthenticated)
         Assert.True(DirectCast(cashier, Security.Principal.IPrincipal).IsInRole("PerformNoSales"))
         Assert.False(DirectCast(cashier, Security.Principal.IPrincipal).IsInRole("ManagerRights"))
+        Assert.False(DirectCast(cashier.GetReadOnlyCopy(), Security.Principal.IPrincipal).IsInRole("ManagerRights"))
     End Sub
 
     ''' <summary>A cashier without manager rights cannot log on where a manager is asked for.</summary>

@@ -75,7 +75,9 @@ Namespace [ReadOnly]
         End Function
 
         Private Function System_Security_Principal_IPrincipal_IsInRole(ByVal role As String) As Boolean Implements System.Security.Principal.IPrincipal.IsInRole
-            Return True
+            If Not [Enum].IsDefined(GetType(UserRights), role) Then Return False
+            Dim rights As UserRights = DirectCast([Enum].Parse(GetType(UserRights), role), UserRights)
+            Return (Privileges And rights) = rights
         End Function
 
         Protected Friend Sub MarkAsAuthenicated()
