@@ -355,6 +355,9 @@ Public Class ItemTests
         Assert.Equal(2.0, CDbl(Scalar("ParentQuantity", "M")))
         Assert.Equal(id, StoreDatabase.Execute("SELECT [ItemID] FROM [Alias] WHERE [Alias] = @p0", m_Prefix & "AL"))
         Assert.Equal(Scalar("ID", "S"), StoreDatabase.Execute("SELECT [SubstituteItemID] FROM [Substitute] WHERE [ItemID] = @p0", id))
+        Using substitutes As New SubstituteDataLayer(ConnectionManager.PrimaryConnection)
+            Assert.Empty(substitutes.Query(New RALVELIX.Data.DataFilter(substitutes.DataMappings("ItemId"), id), New RALVELIX.Data.DataFilter(substitutes.DataMappings("SubstituteItemId"), Scalar("ID", "S"), RALVELIX.Data.OperatorType.NotEqual)))
+        End Using
         Dim supplierId As Object = StoreDatabase.Execute("SELECT [ID] FROM [Supplier] WHERE [Code] = @p0", m_Prefix)
         Assert.Equal(supplierId, StoreDatabase.Execute("SELECT [SupplierID] FROM [SupplierList] WHERE [ItemID] = @p0", id))
         Assert.Equal(supplierId, Scalar("SupplierID", "M"))

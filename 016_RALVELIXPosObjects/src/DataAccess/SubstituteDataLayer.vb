@@ -47,7 +47,7 @@ Namespace DataAccess
                     End With
                     ' The name is the property's, so the saved value and @SubstituteItemID come from
                     ' SubstituteItemId.
-                    With .Add("SubstituteItemId", "[Substitute].[SubstituteItemID]", FilterType.DateTime)
+                    With .Add("SubstituteItemId", "[Substitute].[SubstituteItemID]", FilterType.String)
                     End With
 
                 End With
