@@ -1070,7 +1070,7 @@ Public Class Item
       Throw New ArgumentOutOfRangeException("percent", My.Resources.InvalidProfitMargint100Percent)
     End If
 
-    If Me.Cost = 0 AndAlso Me.Price = 0 Then
+    If Me.Cost = 0 AndAlso (Me.Price = 0 OrElse percent = 100) Then
       Me.OnPropertyChanged("ProfitMargin")
       Return
     End If

@@ -37,4 +37,12 @@ Public Class ItemProfitMarginTests
         End Try
     End Sub
 
+    ''' <summary>A margin of 100 percent over a zero cost keeps the price, which already gives it.</summary>
+    <Fact>
+    Public Sub FullMarginOverZeroCostKeepsThePrice()
+        Dim item As New Item With {.Price = 5D}
+        item.SetProfitMargin(100)
+        Assert.Equal(5D, item.Price)
+    End Sub
+
 End Class
