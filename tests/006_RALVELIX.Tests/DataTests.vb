@@ -34,6 +34,20 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub ClearingTheFilterTextOrPredicateShowsEveryItemAgain()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.Filter = "([Color]<>'red')"
+        view.Filter = String.Empty
+        Assert.Equal({"bolt", "axle", "cog", "nut"}, view.Select(Function(w) w.Name).ToArray())
+        Assert.False(view.IsFiltered)
+
+        view.FilterPredicate = Function(w) w.Color = "blue"
+        Assert.Equal({"axle"}, view.Select(Function(w) w.Name).ToArray())
+        view.FilterPredicate = Nothing
+        Assert.Equal(4, view.Count)
+    End Sub
+
+    <Fact>
     Public Sub SortingByAnUnknownPropertyIsRefused()
         Dim view As RalvelixBindingListView(Of Widget) = Widgets()
         Assert.Throws(Of ArgumentException)(Sub() view.ApplySort("Weight", ListSortDirection.Ascending))

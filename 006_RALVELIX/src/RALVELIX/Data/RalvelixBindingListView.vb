@@ -257,6 +257,10 @@ Namespace RALVELIX.Data
         ''' </remarks>
         Protected Overridable Sub ApplyFilterCore()
 
+            ' Set first, so that an empty string filter, which ApplyStringFilter hands to
+            ' RemoveFilter, leaves the view unfiltered.
+            _Filtered = True
+
             ' A predicate takes precedence, and the string filter is used only when no predicate
             ' is set.
             If FilterPredicate Is Nothing Then
@@ -264,8 +268,6 @@ Namespace RALVELIX.Data
             Else
                 ApplyFilterPredicate()
             End If
-
-            _Filtered = True
 
             ' When reached from ApplySortCore, the flag is set and that method sorts and raises
             ' the event itself. Otherwise a sorted view is re-sorted, which raises Reset, and an
