@@ -48,6 +48,17 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub SearchAndIndexQueriesOfASortedViewGoToTheSource()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.ApplySort("Name", ListSortDirection.Ascending)
+        Dim name As PropertyDescriptor = TypeDescriptor.GetProperties(GetType(Widget))("Name")
+
+        Assert.False(view.SupportsSearching)
+        view.AddIndex(name)
+        view.RemoveIndex(name)
+    End Sub
+
+    <Fact>
     Public Sub SortingByAnUnknownPropertyIsRefused()
         Dim view As RalvelixBindingListView(Of Widget) = Widgets()
         Assert.Throws(Of ArgumentException)(Sub() view.ApplySort("Weight", ListSortDirection.Ascending))

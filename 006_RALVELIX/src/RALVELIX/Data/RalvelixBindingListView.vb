@@ -180,7 +180,7 @@ Namespace RALVELIX.Data
 
             If Not SupportsBinding Then Return
 
-            CType(ActiveList, IBindingList).AddIndex([property])
+            CType(OriginalList, IBindingList).AddIndex([property])
 
         End Sub
 
@@ -1056,7 +1056,7 @@ Namespace RALVELIX.Data
 
             If Not SupportsBinding Then Return
 
-            CType(ActiveList, IBindingList).RemoveIndex([property])
+            CType(OriginalList, IBindingList).RemoveIndex([property])
 
         End Sub
 
@@ -1630,7 +1630,7 @@ Namespace RALVELIX.Data
             Get
                 If (Not SupportsBinding) Then Return False
 
-                Return CType(ActiveList, IBindingList).SupportsSearching
+                Return CType(OriginalList, IBindingList).SupportsSearching
             End Get
         End Property
 
