@@ -276,7 +276,7 @@ Public Class RalvelixLookupControl
 
     If e.Column IsNot SelectedColumn Then Exit Sub
 
-    If (e.StateChanged And DataGridViewElementStates.Visible) = DataGridViewElementStates.Visible Then Exit Sub
+    If (e.StateChanged And DataGridViewElementStates.Visible) <> DataGridViewElementStates.Visible Then Exit Sub
 
     SelectNextColumn()
   End Sub

@@ -139,4 +139,20 @@ Public Class LookupTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheSearchLeavesAHiddenColumn()
+        Using form = NewLookupForm(People())
+            form.Show()
+            Application.DoEvents()
+            Dim control = form.Lookup
+
+            ' Hiding the Name search column moves the search to City, sorted ascending. Mono's grid
+            ' raises no ColumnStateChanged for it, so the test raises it as .NET's grid does.
+            control.Columns(0).Visible = False
+            Dialogs.Raise(control.LookupDataGridView, "OnColumnStateChanged", New DataGridViewColumnStateChangedEventArgs(control.Columns(0), DataGridViewElementStates.Visible))
+            Assert.Equal("Austin", DirectCast(control.DataSource, IList)(0).City)
+            form.Close()
+        End Using
+    End Sub
+
 End Class
