@@ -856,7 +856,8 @@ Public Class RalvelixLookupControl
     ' visible row.
     rowIndex = LookupDataGridView.Rows.GetNextRow(rowIndex, DataGridViewElementStates.Visible)
 
-    If rowIndex > bindingSource.Count - 1 Then
+    ' Past the last row GetNextRow returns -1, and the last row stays selected.
+    If rowIndex < 0 OrElse rowIndex > bindingSource.Count - 1 Then
       SelectLastRow()
       Exit Sub
     End If

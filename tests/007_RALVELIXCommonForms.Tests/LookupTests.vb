@@ -140,7 +140,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub TheSearchLeavesAHiddenColumn()
+    Public Sub TheSearchLeavesAHiddenColumnAndDownStopsAtTheLastRow()
         Using form = NewLookupForm(People())
             form.Show()
             Application.DoEvents()
@@ -151,6 +151,11 @@ Public Class LookupTests
             control.Columns(0).Visible = False
             Dialogs.Raise(control.LookupDataGridView, "OnColumnStateChanged", New DataGridViewColumnStateChangedEventArgs(control.Columns(0), DataGridViewElementStates.Visible))
             Assert.Equal("Austin", DirectCast(control.DataSource, IList)(0).City)
+
+            ' Down on the last row keeps it selected.
+            control.SelectLastRow()
+            Dialogs.Raise(control.LookupTextBox, "OnKeyDown", New KeyEventArgs(Keys.Down))
+            Assert.Equal("Chicago", control.CurrentSelection.City)
             form.Close()
         End Using
     End Sub
