@@ -111,15 +111,13 @@ Public Class EditControlManager
             Exit Sub
         End If
 
-        ' The event is raised before the field is cleared, so handlers still see the control
-        ' that is losing focus as ActiveControl. Swapping these two steps would hand them
-        ' Nothing.
+        ' The field is cleared first, so handlers see no active control.
         If Ctrl Is ActiveControl Then
-            ' Raise the changed event
-            OnActiveControlChanged(EventArgs.Empty)
-
             ' Unassign the current control
             m_CurrentControl = Nothing
+
+            ' Raise the changed event
+            OnActiveControlChanged(EventArgs.Empty)
         End If
     End Sub
 

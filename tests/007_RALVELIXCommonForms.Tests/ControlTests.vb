@@ -176,4 +176,19 @@ Public Class ControlTests
         Assert.NotEqual("Application description", description)
     End Sub
 
+    <Fact>
+    Public Sub TheEditControlManagerTracksTheFocusedBox()
+        ' The class is marked obsolete as an error, so the test reaches it late bound.
+        Dim manager As Object = Activator.CreateInstance(GetType(RalvelixTextBox).Assembly.GetType("RALVELIX.Common.Forms.EditControlManager"))
+        Using box As New TextBox()
+            manager.SetTrackingEnabled(box, True)
+            Dim seen As New List(Of Object)
+            manager.GetType().GetEvent("ActiveControlChanged").AddEventHandler(manager, New EventHandler(Sub(s, e) seen.Add(manager.ActiveControl)))
+            Dialogs.Raise(box, "OnGotFocus", EventArgs.Empty)
+            Dialogs.Raise(box, "OnLostFocus", EventArgs.Empty)
+            Assert.Equal(New Object() {box, Nothing}, seen.ToArray())
+            Assert.Null(manager.ActiveControl)
+        End Using
+    End Sub
+
 End Class
