@@ -23,12 +23,29 @@ Public Class HqGatewayTests
             data.InsertEntity(user)
             data.CommitChanges()
         End Using
-        Using data As IPosDataContext = PosGateway.CreatePosDataLayer(New SqlConnection(HeadquartersConnectionString), "RMSHQ", True)
-            Dim listed As IHQUser = data.ListEntities(Of IHQUser)().ToList().Single(Function(u) u.Account = account)
-            Assert.False(listed.IsNew)
-            Assert.Equal("Test manager", listed.Name)
-            Assert.True(listed.IsInRole("AdministratorPrivleges"))
+        ' A user whose privileges column is NULL lists as a user without rights.
+        Using connection As New SqlConnection(HeadquartersConnectionString), command As New SqlCommand("INSERT INTO HQUser (Account, UserName, Password, UserPrivileges) VALUES (@Account, 'No rights', 'secret', NULL)", connection)
+            command.Parameters.AddWithValue("@Account", account & "n")
+            connection.Open()
+            command.ExecuteNonQuery()
         End Using
+        Try
+            Using data As IPosDataContext = PosGateway.CreatePosDataLayer(New SqlConnection(HeadquartersConnectionString), "RMSHQ", True)
+                Dim users As List(Of IHQUser) = data.ListEntities(Of IHQUser)().ToList()
+                Dim listed As IHQUser = users.Single(Function(u) u.Account = account)
+                Assert.False(listed.IsNew)
+                Assert.Equal("Test manager", listed.Name)
+                Assert.True(listed.IsInRole("AdministratorPrivleges"))
+                Assert.Equal(HqUserRights.None, users.Single(Function(u) u.Account = account & "n").UserPrvileges)
+            End Using
+        Finally
+            Using connection As New SqlConnection(HeadquartersConnectionString), command As New SqlCommand("DELETE FROM HQUser WHERE Account IN (@Account, @NoRights)", connection)
+                command.Parameters.AddWithValue("@Account", account)
+                command.Parameters.AddWithValue("@NoRights", account & "n")
+                connection.Open()
+                command.ExecuteNonQuery()
+            End Using
+        End Try
     End Sub
 
     <Fact>

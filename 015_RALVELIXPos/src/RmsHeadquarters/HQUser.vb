@@ -20,7 +20,7 @@ Namespace RmsHeadquarters
         Private _Account As String
         Private _UserName As String
         Private _Password As String
-        Private _UserPrivileges As HqUserRights
+        Private _UserPrivileges As HqUserRights? = HqUserRights.None
         Private _DBTimeStamp As Binary = Nothing
         Private _SecurityLevel As Integer
         Private _EmailAddress As String
@@ -30,7 +30,7 @@ Namespace RmsHeadquarters
 #Region " Custom Overrided or Added Methods "
 
         Public Function HasRights(ByVal rights As HqUserRights) As Boolean
-            Return (Me.UserPrivileges And rights) = rights
+            Return (Me.UserPrivileges.GetValueOrDefault() And rights) = rights
         End Function
 
         Private Function IPrincipal_IsInRole(ByVal role As String) As Boolean Implements IPrincipal.IsInRole
@@ -105,7 +105,7 @@ Namespace RmsHeadquarters
 
         Private Property IHQUser_UserPrvileges() As HqUserRights Implements IHQUser.UserPrvileges
             Get
-                Return UserPrivileges
+                Return UserPrivileges.GetValueOrDefault()
             End Get
             Set(ByVal value As HqUserRights)
                 UserPrivileges = value
@@ -199,11 +199,11 @@ Namespace RmsHeadquarters
         End Property
 
         <Column(storage:="_UserPrivileges", dbtype:="Int", CanBeNull:=True, UpdateCheck:=UpdateCheck.Never)> _
-        Public Property UserPrivileges() As HqUserRights
+        Public Property UserPrivileges() As HqUserRights?
             Get
                 Return Me._UserPrivileges
             End Get
-            Set(ByVal value As HqUserRights)
+            Set(ByVal value As HqUserRights?)
                 If (Object.Equals(Me._UserPrivileges, value) = False) Then
                     Me.SendPropertyChanging()
                     Me._UserPrivileges = value
