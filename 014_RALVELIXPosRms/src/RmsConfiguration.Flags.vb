@@ -342,7 +342,7 @@ Public Enum ConfigurationOptions2
     ''' <summary>
     ''' Mask Credit Card Numbers Option
     ''' </summary>
-    MaskCreditCardNumbers = &H4000001
+    MaskCreditCardNumbers = &H8000000
 
     ''' <summary>
     ''' Drops must have Reason Codes

@@ -13,6 +13,7 @@ Public Class EntityRuleTests
         Assert.True(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
         Assert.True(configuration.IsOptionSet(ConfigurationOption.MaskCreditCardNumbers))
         Assert.False(configuration.IsOptionSet(ConfigurationOption.CalculateKitCost))
+        Assert.False(configuration.IsOptionSet(ConfigurationOption.DontRoundFoodStamps))
         Assert.Equal(ConfigurationOptions1.AllowNewCustomer, configuration.Options1)
 
         configuration.SetOption(ConfigurationOption.AllowNewCustomer, False)
