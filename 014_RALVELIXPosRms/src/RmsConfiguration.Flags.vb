@@ -212,7 +212,7 @@ Public Enum ConfigurationOptions1
     <SuppressMessage("Microsoft.Naming", "CA1704:IdentifiersShouldBeSpelledCorrectly", MessageId:="SNs", Justification:="Used to maintain compatiability.")> _
     SynchQuantityWithSNs = 1073741824
 
-    IncludeDuplicate = &H40000001
+    IncludeDuplicate = &H80000000
 End Enum
 
 ''' <summary>

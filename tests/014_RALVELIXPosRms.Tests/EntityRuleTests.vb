@@ -19,6 +19,8 @@ Public Class EntityRuleTests
         configuration.SetOption(ConfigurationOption.AllowNewCustomer, False)
         Assert.False(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
         Assert.True(configuration.IsOptionSet(ConfigurationOption.MaskCreditCardNumbers))
+        configuration.SetOption(ConfigurationOption.IncludeDuplicate, True)
+        Assert.False(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
     End Sub
 
     <Fact>
