@@ -252,7 +252,9 @@ Public MustInherit Class KeyedBusinessObjectList(Of T As KeyedBusinessObjectList
                 ExceptionHelper.ThrowNullObjectArgumentNullException("key", GetType(K))
             End If
             If Me.Dictionary IsNot Nothing Then
-                Return Me.Dictionary(key)
+                Dim value As V
+                Me.Dictionary.TryGetValue(key, value)
+                Return value
             End If
             ' Without a dictionary, the first item whose key matches under KeyComparer is
             ' returned.

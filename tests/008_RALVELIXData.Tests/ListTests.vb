@@ -38,6 +38,7 @@ Public Class ListTests
         list.Add("Bolt", New Widget(1, "Bolt", 3))
         list.Add(New Widget(2, "Nut", 5))
         Assert.Equal(5, list("Nut").Quantity)
+        Assert.Null(list("Washer"))
         Assert.True(list.ContainsKey("Bolt"))
         Assert.Throws(Of ArgumentException)(Sub() list.Add(New Widget(3, "Bolt", 9)))
         Assert.Equal(2, list.Count)
