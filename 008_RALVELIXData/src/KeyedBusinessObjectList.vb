@@ -280,7 +280,7 @@ Public MustInherit Class KeyedBusinessObjectList(Of T As KeyedBusinessObjectList
             ExceptionHelper.ThrowNullObjectArgumentNullException("key", GetType(K))
         End If
 
-        If Me.Dictionary Is Nothing Then Return False
+        If Me.Dictionary Is Nothing Then Return Me.ContainsKey(key) AndAlso MyBase.Remove(Me.Item(key))
         ' Return False if the Dictionary does not have the specified key
         If Not Me.Dictionary.ContainsKey(key) Then Return False
 

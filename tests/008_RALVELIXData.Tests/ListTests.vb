@@ -48,6 +48,12 @@ Public Class ListTests
         Assert.Equal("Bolt", list.DeletedList.Single().Name)
         list.Add(New Widget(4, "Bolt", 9))
         Assert.Equal(9, list("Bolt").Quantity)
+
+        ' Below the threshold the keys are found by a scan.
+        Dim scanned As New WidgetsByName(5)
+        scanned.Add(New Widget(1, "Bolt", 3))
+        Assert.True(scanned.Remove("Bolt"))
+        Assert.Empty(scanned)
     End Sub
 
     <Fact>

@@ -64,6 +64,10 @@ End Class
 Public Class WidgetsByName
     Inherits KeyedBusinessObjectList(Of WidgetsByName, String, Widget)
 
+    Public Sub New(Optional ByVal dictionaryCreationThreshold As Integer = 0)
+        MyBase.New(Nothing, dictionaryCreationThreshold)
+    End Sub
+
     Protected Overrides Function GetKeyForItem(ByVal item As Widget) As String
         Return item.Name
     End Function
