@@ -116,6 +116,28 @@ Public Class ConnectionManagerTests
     End Sub
 
     <Fact>
+    Public Sub OkValidatesTheTabShownFirst()
+        DirectCast(ConnectionManager.PrimaryConnection, IInternalDatabaseConnection).DatabaseName = String.Empty
+        Dim messages As New List(Of String)
+
+        DialogDriver.WhenShown(
+            Function(f) f.Name = "ConnectionManagerForm",
+            Sub(form)
+                DialogDriver.WhenShown(
+                    Function(f) f IsNot form AndAlso f.Text = "Missing Information",
+                    Sub(box)
+                        messages.Add(DialogDriver.Find(Of Label)(box, "lblMessageText").Text)
+                        DialogDriver.Find(Of Button)(box, "button1").PerformClick()
+                        form.BeginInvoke(New Action(Sub() DialogDriver.Find(Of Button)(form, "btnCancel").PerformClick()))
+                    End Sub)
+                DialogDriver.Find(Of Button)(form, "btnOK").PerformClick()
+            End Sub)
+
+        Assert.Equal(DialogResult.Cancel, ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.All))
+        Assert.Equal({"Please enter the name of the database."}, messages)
+    End Sub
+
+    <Fact>
     Public Sub HeadquartersAloneIsShownAndCancelledWithoutAMessage()
         Dim pageVisible As Boolean
         Dim timeoutText As String = Nothing

@@ -207,6 +207,8 @@ Partial Friend Class ConnectionManagerForm
         Me.ActiveControl = Me.dgvCustom
         Me.dgvCustom.Focus()
       End If
+      ' The tab shown first raises no SelectedIndexChanged, so it is marked here.
+      Me.tcMain_SelectedIndexChanged(Me.tcMain, EventArgs.Empty)
     Finally
       Me.Cursor = Cursors.Default
     End Try
