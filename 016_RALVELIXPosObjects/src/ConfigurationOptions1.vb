@@ -1,8 +1,8 @@
 Imports System.Diagnostics.CodeAnalysis
 ''' <summary>
-''' Bit flags in one Integer: each member from AllowNewCustomer to SynchQuantityWithSNs is a single
-''' bit, 1 to 1073741824 (bit 30). Combine with Or and test with And ... &lt;&gt; 0. No member uses
-''' bit 31, so every value here is non-negative.
+''' Bit flags in one Integer: each member from AllowNewCustomer to IncludeDuplicate is a single
+''' bit, 1 to 1073741824 (bit 30) and then bit 31, which is negative. Combine with Or and test
+''' with And ... &lt;&gt; 0.
 ''' </summary>
 <Flags()> _
 Public Enum ConfigurationOptions1
@@ -41,5 +41,5 @@ Public Enum ConfigurationOptions1
     RequireSalesRep = 1 << 29
     <SuppressMessage("Microsoft.Naming", "CA1704:IdentifiersShouldBeSpelledCorrectly", MessageId := "SNs", Justification:="Used to maintain compatiability.")> _
     SynchQuantityWithSNs = 1 << 30
-    IncludeDuplicate = 1 << 30 Or 1 << 0
+    IncludeDuplicate = 1 << 31
 End Enum

@@ -35,7 +35,7 @@ Public Enum ConfigurationOptions2
 	ReasonCodeRequiredOnPhysicalInventoryCountAdjustment = 1 << 25
 	<SuppressMessage("Microsoft.Naming", "CA1726:UsePreferredTerms", MessageId:="Dont", Justification:="Done to match RMS Syntax.")> _
 	DontRoundFoodStamps = 1 << 26
-	MaskCreditCardNumbers = DontRoundFoodStamps Or 1 << 0
+	MaskCreditCardNumbers = 1 << 27
 	ReasonCodeRequiredOnDrops = 1 << 28
 	ReasonCodeRequiredOnPayouts = 1 << 29
 	<SuppressMessage("Microsoft.Naming", "CA1726:UsePreferredTerms", MessageId:="Dont", Justification:="Done to match RMS Syntax.")> _

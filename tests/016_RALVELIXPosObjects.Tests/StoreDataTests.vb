@@ -37,6 +37,11 @@ Public Class StoreDataTests
                 options.StoreCity = oldCity
                 configuration.UpdateLocalStoreConfiguration(options)
             End Try
+            ' Each option keeps to its own bit.
+            options.SetOption(ConfigurationOption.MaskCreditCardNumbers, True)
+            options.SetOption(ConfigurationOption.IncludeDuplicate, True)
+            Assert.False(options.IsOptionSet(ConfigurationOption.DontRoundFoodStamps))
+            Assert.False(options.IsOptionSet(ConfigurationOption.AllowNewCustomer))
         End Using
     End Sub
 
