@@ -13,11 +13,14 @@ Public Class EntityRuleTests
         Assert.True(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
         Assert.True(configuration.IsOptionSet(ConfigurationOption.MaskCreditCardNumbers))
         Assert.False(configuration.IsOptionSet(ConfigurationOption.CalculateKitCost))
+        Assert.False(configuration.IsOptionSet(ConfigurationOption.DontRoundFoodStamps))
         Assert.Equal(ConfigurationOptions1.AllowNewCustomer, configuration.Options1)
 
         configuration.SetOption(ConfigurationOption.AllowNewCustomer, False)
         Assert.False(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
         Assert.True(configuration.IsOptionSet(ConfigurationOption.MaskCreditCardNumbers))
+        configuration.SetOption(ConfigurationOption.IncludeDuplicate, True)
+        Assert.False(configuration.IsOptionSet(ConfigurationOption.AllowNewCustomer))
     End Sub
 
     <Fact>

@@ -180,7 +180,7 @@ Namespace RALVELIX.Data
 
             If Not SupportsBinding Then Return
 
-            CType(ActiveList, IBindingList).AddIndex([property])
+            CType(OriginalList, IBindingList).AddIndex([property])
 
         End Sub
 
@@ -257,6 +257,10 @@ Namespace RALVELIX.Data
         ''' </remarks>
         Protected Overridable Sub ApplyFilterCore()
 
+            ' Set first, so that an empty string filter, which ApplyStringFilter hands to
+            ' RemoveFilter, leaves the view unfiltered.
+            _Filtered = True
+
             ' A predicate takes precedence, and the string filter is used only when no predicate
             ' is set.
             If FilterPredicate Is Nothing Then
@@ -264,8 +268,6 @@ Namespace RALVELIX.Data
             Else
                 ApplyFilterPredicate()
             End If
-
-            _Filtered = True
 
             ' When reached from ApplySortCore, the flag is set and that method sorts and raises
             ' the event itself. Otherwise a sorted view is re-sorted, which raises Reset, and an
@@ -1054,7 +1056,7 @@ Namespace RALVELIX.Data
 
             If Not SupportsBinding Then Return
 
-            CType(ActiveList, IBindingList).RemoveIndex([property])
+            CType(OriginalList, IBindingList).RemoveIndex([property])
 
         End Sub
 
@@ -1628,7 +1630,7 @@ Namespace RALVELIX.Data
             Get
                 If (Not SupportsBinding) Then Return False
 
-                Return CType(ActiveList, IBindingList).SupportsSearching
+                Return CType(OriginalList, IBindingList).SupportsSearching
             End Get
         End Property
 
