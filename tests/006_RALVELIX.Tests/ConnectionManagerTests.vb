@@ -92,24 +92,7 @@ Public Class ConnectionManagerTests
         DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName = String.Empty
         Dim messages As New List(Of String)
 
-        DialogDriver.WhenShown(
-            Function(f) f.Name = "ConnectionManagerForm",
-            Sub(form)
-                Dim tabs As TabControl = DialogDriver.Find(Of TabControl)(form, "tcMain")
-                tabs.SelectedTab = DialogDriver.Find(Of TabPage)(form, "tabHeadquarters")
-                DialogDriver.WhenShown(
-                    Function(f) f IsNot form AndAlso f.Text = "Missing Information",
-                    Sub(box)
-                        messages.Add(DialogDriver.Find(Of Label)(box, "lblMessageText").Text)
-                        DialogDriver.Find(Of Button)(box, "button1").PerformClick()
-                        form.BeginInvoke(New Action(Sub() DialogDriver.Find(Of Button)(form, "btnCancel").PerformClick()))
-                    End Sub)
-                DialogDriver.Find(Of Button)(form, "btnOK").PerformClick()
-            End Sub)
-
-        Dim result As DialogResult = ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.All)
-
-        Assert.Equal(DialogResult.Cancel, result)
+        Assert.Equal(DialogResult.Cancel, PressOkOnTab("tabHeadquarters", messages))
         Assert.Equal({"Please enter the name of the database."}, messages)
         ' Cancel drops the unsaved change.
         Assert.Equal("rmshq", DirectCast(ConnectionManager.HeadquartersConnection, IInternalDatabaseConnection).DatabaseName)
@@ -120,9 +103,19 @@ Public Class ConnectionManagerTests
         DirectCast(ConnectionManager.PrimaryConnection, IInternalDatabaseConnection).DatabaseName = String.Empty
         Dim messages As New List(Of String)
 
+        Assert.Equal(DialogResult.Cancel, PressOkOnTab(Nothing, messages))
+        Assert.Equal({"Please enter the name of the database."}, messages)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the Connection Manager, selects the named tab (none: the one shown first) and presses OK.
+    ''' Each "Missing Information" message is noted and closed, and the dialog is then cancelled.
+    ''' </summary>
+    Private Shared Function PressOkOnTab(ByVal tabName As String, ByVal messages As List(Of String)) As DialogResult
         DialogDriver.WhenShown(
             Function(f) f.Name = "ConnectionManagerForm",
             Sub(form)
+                If tabName IsNot Nothing Then DialogDriver.Find(Of TabControl)(form, "tcMain").SelectedTab = DialogDriver.Find(Of TabPage)(form, tabName)
                 DialogDriver.WhenShown(
                     Function(f) f IsNot form AndAlso f.Text = "Missing Information",
                     Sub(box)
@@ -133,9 +126,8 @@ Public Class ConnectionManagerTests
                 DialogDriver.Find(Of Button)(form, "btnOK").PerformClick()
             End Sub)
 
-        Assert.Equal(DialogResult.Cancel, ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.All))
-        Assert.Equal({"Please enter the name of the database."}, messages)
-    End Sub
+        Return ConnectionManager.ShowConnectionManager(Nothing, DatabaseConnectionTypes.All)
+    End Function
 
     <Fact>
     Public Sub HeadquartersAloneIsShownAndCancelledWithoutAMessage()
