@@ -56,6 +56,9 @@ Public Class DataTests
         Assert.False(view.SupportsSearching)
         view.AddIndex(name)
         view.RemoveIndex(name)
+
+        view(0).Color = Nothing
+        Assert.Equal(2, view.Find("Color", "green"))
     End Sub
 
     <Fact>

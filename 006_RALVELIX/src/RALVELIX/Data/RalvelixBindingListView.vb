@@ -626,10 +626,10 @@ Namespace RALVELIX.Data
         ''' <param name="key">The value of the property to match.</param>
         Protected Overridable Function FindCore(ByVal prop As PropertyDescriptor, ByVal key As Object) As Integer
             ' Searches the active list, so the returned index is a view position. The first match
-            ' wins, and -1 means no match.
+            ' wins, and -1 means no match. An item whose value is Nothing matches only a Nothing key.
             For i = 0 To ActiveList.Count - 1
 
-                If prop.GetValue(ActiveList(i)).Equals(key) Then
+                If Object.Equals(prop.GetValue(ActiveList(i)), key) Then
                     Return i
                 End If
 
