@@ -62,6 +62,20 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub AStringFilterHoldsForAddedItemsAndSourceResets()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.Filter = "([Color]<>'red')"
+
+        view.Add(New Widget With {.Name = "pin", .Color = "red"})
+        view.Add(New Widget With {.Name = "gear", .Color = "grey"})
+        Assert.Equal({"axle", "cog", "gear"}, view.Select(Function(w) w.Name).ToArray())
+
+        CType(view.OriginalList, BindingList(Of Widget)).ResetBindings()
+        Assert.False(view.IsSorted)
+        Assert.Equal({"axle", "cog", "gear"}, view.Select(Function(w) w.Name).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub SortingByAnUnknownPropertyIsRefused()
         Dim view As RalvelixBindingListView(Of Widget) = Widgets()
         Assert.Throws(Of ArgumentException)(Sub() view.ApplySort("Weight", ListSortDirection.Ascending))

@@ -926,7 +926,10 @@ Namespace RALVELIX.Data
         End Function
 
         Private Function MatchesFilter(ByVal item As T) As Boolean
-            If FilterPredicate Is Nothing Then Return True
+            ' Without a predicate, the string filter decides as ApplyStringFilter does: an item
+            ' passes unless one listed property holds one of its values, and null items pass.
+            If FilterPredicate Is Nothing Then Return _StringFilter Is Nothing OrElse item Is Nothing OrElse _
+                Not _StringFilter.Properties.Any(Function(name) ItemPropertyMatchesCriteria(item, name, _StringFilter.GetPropertyValues(name)))
             Return FilterPredicate.Invoke(item)
         End Function
 
@@ -1135,8 +1138,8 @@ Namespace RALVELIX.Data
         ''' Simply passes along all events received from the underlying <see cref="OriginalList">list</see>
         ''' unless a sort or <see cref="Filter">filter</see> has been applied
         ''' and <see cref="AutoSort"/> is set to True.
-        ''' Then simply reapplies the existing <see cref="SortDirection">sort</see> (even if no <see cref="SortProperty"/> 
-        ''' is specified.
+        ''' Then simply reapplies the existing <see cref="Filter">filter</see> and <see cref="SortDirection">sort</see>,
+        ''' and a view that is only filtered stays unsorted.
         ''' </remarks>
         Private Sub SourceChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
             ' Changes made by this class are already in the view and announced by the caller, so
@@ -1157,10 +1160,10 @@ Namespace RALVELIX.Data
                     Dim item As T = OriginalList(e.NewIndex)
 
                     ' With AutoSort the whole view is rebuilt from the source. The rebuild
-                    ' re-filters when a filter is set and raises a single Reset in place of
-                    ' ItemAdded.
+                    ' re-filters when a filter is set, sorts only a sorted view, and raises a
+                    ' single Reset in place of ItemAdded.
                     If AutoSort Then
-                        ApplySortCore(SortProperty, SortDirection)
+                        If IsSorted Then ApplySortCore(SortProperty, SortDirection) Else ApplyFilterCore()
                         Exit Sub
                     End If
 
@@ -1179,7 +1182,7 @@ Namespace RALVELIX.Data
                     ' Same rebuild as for additions, because a changed value may move the item or
                     ' change whether it passes the filter.
                     If AutoSort Then
-                        ApplySortCore(SortProperty, SortDirection)
+                        If IsSorted Then ApplySortCore(SortProperty, SortDirection) Else ApplyFilterCore()
                         Exit Sub
                     End If
 
@@ -1221,15 +1224,16 @@ Namespace RALVELIX.Data
                 Case ListChangedType.Reset
 
                     ' A source reset can change any item, so the view is rebuilt from the source
-                    ' and a Reset is raised whether or not AutoSort is on.
-                    ApplySortCore(SortProperty, SortDirection)
+                    ' and a Reset is raised whether or not AutoSort is on. Only a sorted view is
+                    ' sorted again, and a view that is only filtered is filtered again.
+                    If IsSorted Then ApplySortCore(SortProperty, SortDirection) Else ApplyFilterCore()
 
                 Case Else
 
                     ' Other change types, such as deletes and moves, update the view only when
                     ' AutoSort is on.
                     If AutoSort Then
-                        ApplySortCore(SortProperty, SortDirection)
+                        If IsSorted Then ApplySortCore(SortProperty, SortDirection) Else ApplyFilterCore()
                     End If
 
             End Select
