@@ -76,6 +76,28 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub AFilteredViewReportsEndsAndCancelsRowsByViewPosition()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.FilterPredicate = Function(w) w.Color <> "red"
+        Dim changes As New List(Of ListChangedEventArgs)
+        AddHandler view.ListChanged, Sub(sender, e) changes.Add(e)
+
+        CType(view.OriginalList, BindingList(Of Widget)).ResetItem(2)
+        Assert.Equal(ListChangedType.ItemChanged, changes.Last().ListChangedType)
+        Assert.Equal(1, changes.Last().NewIndex)
+
+        Dim kept As Widget = CType(view.AddNew(), Widget)
+        view.EndNew(2)
+        view.CancelNew(2)
+        Assert.Same(kept, view(2))
+
+        view.AddNew()
+        view.CancelNew(3)
+        Assert.Equal(3, view.Count)
+        Assert.Equal(5, view.OriginalList.Count)
+    End Sub
+
+    <Fact>
     Public Sub SortingByAnUnknownPropertyIsRefused()
         Dim view As RalvelixBindingListView(Of Widget) = Widgets()
         Assert.Throws(Of ArgumentException)(Sub() view.ApplySort("Weight", ListSortDirection.Ascending))

@@ -512,9 +512,18 @@ Namespace RALVELIX.Data
          Implements System.ComponentModel.ICancelAddNew.CancelNew
 
             ' When the source lacks ICancelAddNew, the item is removed through this view, so
-            ' itemIndex is read against the active list.
-            If SupportsCancellation Then
+            ' itemIndex is read against the active list. A sorted or filtered view hands the
+            ' source the item's source index, and drops the item itself once the source has.
+            If SupportsCancellation AndAlso Not IsModified Then
                 CType(OriginalList, ICancelAddNew).CancelNew(itemIndex)
+            ElseIf SupportsCancellation Then
+                Dim item As T = ModifiedList(itemIndex)
+                _InitiatedLocally = True
+                CType(OriginalList, ICancelAddNew).CancelNew(OriginalList.IndexOf(item))
+                _InitiatedLocally = False
+                If OriginalList.Contains(item) Then Return
+                ModifiedList.RemoveAt(itemIndex)
+                OnListChanged(New ListChangedEventArgs(ListChangedType.ItemDeleted, itemIndex))
             Else
                 RemoveAt(itemIndex)
             End If
@@ -588,7 +597,8 @@ Namespace RALVELIX.Data
 
             If Not SupportsCancellation Then Return
 
-            CType(OriginalList, ICancelAddNew).EndNew(itemIndex)
+            ' A sorted or filtered view hands the source the item's source index.
+            CType(OriginalList, ICancelAddNew).EndNew(If(IsModified, OriginalList.IndexOf(ModifiedList(itemIndex)), itemIndex))
 
         End Sub
 
@@ -1199,7 +1209,8 @@ Namespace RALVELIX.Data
                         Exit Sub
                     End If
 
-                    Dim index As Integer = e.NewIndex
+                    ' The source index is turned into the item's view position.
+                    Dim index As Integer = ModifiedList.IndexOf(item)
                     Dim ltc As ListChangedType = e.ListChangedType
 
                     If matches And Not containedWithin Then
