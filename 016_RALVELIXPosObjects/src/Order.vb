@@ -18,10 +18,11 @@ Public Class Order
 #Region " Private "
 
   ''' <summary>
-  ''' Loads an existing order. Every key and timestamp comes from the caller, so read-only values
-  ''' such as OrderNumber, DateCreated and StoreId can only be set here.
+  ''' Loads an existing order. Every key and timestamp and the stored deposit come from the caller,
+  ''' so read-only values such as OrderNumber, DateCreated, OriginalDeposit and StoreId can only be
+  ''' set here.
   ''' </summary>
-  Protected Friend Sub New(ByVal customerId As Integer, ByVal dateCreated As DateTime, ByVal defaultDiscountReasonCodeId As Integer, ByVal defaultReturnReasonCodeId As Integer, ByVal defaultTaxChangeReasonCodeId As Integer, ByVal id As Integer, ByVal lastUpdated As DateTime, ByVal reasonCodeId As Integer, ByVal salesRepId As Integer, ByVal shippingServiceId As Integer, ByVal shipToAddressId As Integer, ByVal storeId As Integer)
+  Protected Friend Sub New(ByVal customerId As Integer, ByVal dateCreated As DateTime, ByVal defaultDiscountReasonCodeId As Integer, ByVal defaultReturnReasonCodeId As Integer, ByVal defaultTaxChangeReasonCodeId As Integer, ByVal id As Integer, ByVal lastUpdated As DateTime, ByVal originalDeposit As Decimal, ByVal reasonCodeId As Integer, ByVal salesRepId As Integer, ByVal shippingServiceId As Integer, ByVal shipToAddressId As Integer, ByVal storeId As Integer)
     m_CustomerId = customerId
     m_DateCreated = dateCreated
     m_DefaultDiscountReasonCodeId = defaultDiscountReasonCodeId
@@ -32,6 +33,7 @@ Public Class Order
     m_Entries = New OrderEntryCollection(Me)
     m_Id = id
     m_LastUpdated = lastUpdated
+    m_OriginalDeposit = originalDeposit
     m_ReasonCodeId = reasonCodeId
     m_SalesRepId = salesRepId
     m_ShippingServiceId = shippingServiceId
@@ -48,7 +50,7 @@ Public Class Order
   ''' order is saved and reloaded through the Friend constructor.
   ''' </summary>
   Public Sub New(ByVal storeId As Integer)
-    Me.New(0, Date.MinValue, 0, 0, 0, 0, Date.MinValue, 0, 0, 0, 0, storeId)
+    Me.New(0, Date.MinValue, 0, 0, 0, 0, Date.MinValue, 0, 0, 0, 0, 0, storeId)
     ' Flags the object as new so a save inserts it instead of updating it. This must run after the
     ' chained constructor has set the fields.
     MarkNew()

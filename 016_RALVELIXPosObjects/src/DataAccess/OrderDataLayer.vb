@@ -245,7 +245,7 @@ Public Class OrderDataLayer
     Protected Overrides Function Map(ByVal record As IDataRecord) As Order
         ' Each column is converted with a function that throws on DBNull, so every column read
         ' here must be non-null.
-        Dim mappedOrder As New Order(CInt(record("CustomerID")), CDate(record("Time")), CInt(record("DefaultDiscountReasonCodeID")), CInt(record("DefaultReturnReasonCodeID")), CInt(record("DefaultTaxChangeReasonCodeID")), CInt(record("ID")), CDate(record("LastUpdated")), CInt(record("ReasonCodeID")), CInt(record("SalesRepID")), CInt(record("ShippingServiceID")), CInt(record("ShipToID")), CInt(record("StoreID")))
+        Dim mappedOrder As New Order(CInt(record("CustomerID")), CDate(record("Time")), CInt(record("DefaultDiscountReasonCodeID")), CInt(record("DefaultReturnReasonCodeID")), CInt(record("DefaultTaxChangeReasonCodeID")), CInt(record("ID")), CDate(record("LastUpdated")), CDec(record("Deposit")), CInt(record("ReasonCodeID")), CInt(record("SalesRepID")), CInt(record("ShippingServiceID")), CInt(record("ShipToID")), CInt(record("StoreID")))
 
         mappedOrder.Closed = CBool(record("Closed"))
         mappedOrder.Comment = CStr(record("Comment"))
