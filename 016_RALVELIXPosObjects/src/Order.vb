@@ -389,7 +389,7 @@ Public Class Order
     End Set
   End Property
 
-  Private m_ShippingTrackingNumber As String
+  Private m_ShippingTrackingNumber As String = String.Empty
   Public Overridable Property ShippingTrackingNumber() As String
     Get
       Return m_ShippingTrackingNumber

@@ -4,13 +4,13 @@ Imports RALVELIX.PosObjects.DataAccess
 
 Public Class OrderTests
 
-    ''' <summary>A stored order with a deposit, loaded, keeps that deposit as its original until the deposit changes.</summary>
+    ''' <summary>A new order with a deposit is saved; loaded, it keeps that deposit as its original until the deposit changes.</summary>
     <Fact>
     Public Sub LoadedOrderKeepsItsDepositAsOriginal()
         StoreDatabase.Execute("DELETE FROM [Order] WHERE [ReferenceNumber] = 'T16OD'")
-        StoreDatabase.Execute("INSERT INTO [Order] ([ReferenceNumber], [Deposit]) VALUES ('T16OD', 25)")
         Try
             Using orders As New OrderDataLayer(ConnectionManager.PrimaryConnection)
+                orders.SaveBusinessObject(New Order(1) With {.ReferenceNumber = "T16OD", .Deposit = 25D})
                 Dim loaded As Order = orders.GetSingle("T16OD")
                 Assert.Equal(25D, loaded.OriginalDeposit)
                 Assert.False(loaded.DepositChanged)
