@@ -56,6 +56,45 @@ Public Class DataTests
         Assert.False(view.SupportsSearching)
         view.AddIndex(name)
         view.RemoveIndex(name)
+
+        view(0).Color = Nothing
+        Assert.Equal(2, view.Find("Color", "green"))
+    End Sub
+
+    <Fact>
+    Public Sub AStringFilterHoldsForAddedItemsAndSourceResets()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.Filter = "([Color]<>'red')"
+
+        view.Add(New Widget With {.Name = "pin", .Color = "red"})
+        view.Add(New Widget With {.Name = "gear", .Color = "grey"})
+        Assert.Equal({"axle", "cog", "gear"}, view.Select(Function(w) w.Name).ToArray())
+
+        CType(view.OriginalList, BindingList(Of Widget)).ResetBindings()
+        Assert.False(view.IsSorted)
+        Assert.Equal({"axle", "cog", "gear"}, view.Select(Function(w) w.Name).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AFilteredViewReportsEndsAndCancelsRowsByViewPosition()
+        Dim view As RalvelixBindingListView(Of Widget) = Widgets()
+        view.FilterPredicate = Function(w) w.Color <> "red"
+        Dim changes As New List(Of ListChangedEventArgs)
+        AddHandler view.ListChanged, Sub(sender, e) changes.Add(e)
+
+        CType(view.OriginalList, BindingList(Of Widget)).ResetItem(2)
+        Assert.Equal(ListChangedType.ItemChanged, changes.Last().ListChangedType)
+        Assert.Equal(1, changes.Last().NewIndex)
+
+        Dim kept As Widget = CType(view.AddNew(), Widget)
+        view.EndNew(2)
+        view.CancelNew(2)
+        Assert.Same(kept, view(2))
+
+        view.AddNew()
+        view.CancelNew(3)
+        Assert.Equal(3, view.Count)
+        Assert.Equal(5, view.OriginalList.Count)
     End Sub
 
     <Fact>
